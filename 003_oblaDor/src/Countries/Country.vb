@@ -350,7 +350,7 @@ Namespace Countries
         ''' CurrentDate, ordered by ascending type value. Types with no entry started yet are left
         ''' out, and an empty table gives an empty list.
         ''' </summary>
-        Public Function GetVATs(CurrentDate As Date) As List(Of Countries.VAT)
+        Public Function GetVATs(CurrentDate As Date) As List(Of VAT)
 
             Dim Result As New List(Of VAT)
 

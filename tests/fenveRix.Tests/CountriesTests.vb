@@ -1,0 +1,29 @@
+Imports oblaDor.Countries
+
+Public Class CountriesTests
+
+    <Fact>
+    Public Sub GetVATsKeepsTheLatestRateOfEachType()
+        Using list As New Countries()
+            Dim vats = list.FindByCountryCode("DE").VATs.GetVATs(New Date(2020, 9, 15))
+            Assert.Equal(2, vats.Count)
+            Assert.Equal(VAT.VATTypes.Reduced1, vats(0).VATType)
+            Assert.Equal(5.0, vats(0).Percentage)
+            Assert.Equal(16.0, vats(1).Percentage)
+            Assert.Equal(19D, list.FindByCountryCode("DE").GetNormalVATRate(New Date(2021, 1, 1)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LookupsByCountryCode()
+        Using list As New Countries()
+            Assert.Equal("Deutschland", list.FindByCountryCode(" deu ").CountryName)
+            Assert.IsType(Of EUCountry)(list.FindByCountryCode("FR"))
+            Assert.Null(list.FindByCountryCode("QQ"))
+            Assert.Throws(Of ApplicationException)(Function() list.FindByCountryCode(" "))
+            Assert.True(list.ExistsEUCountryISO2("at"))
+            Assert.False(list.ExistsEUCountryISO2("CH"))
+        End Using
+    End Sub
+
+End Class
