@@ -289,7 +289,7 @@ Friend Class AccountMappings
         End If
 
         Dim tColumnName As String = ""
-        tColumnName = GetControlDataProperty(c)
+        tColumnName = Universal.GetControlDataProperty(c)
 
         Result = Validate(tValue, tColumnName)
 

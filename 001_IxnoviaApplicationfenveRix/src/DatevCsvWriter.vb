@@ -1,4 +1,5 @@
 Imports System.Text
+Imports Ixnovia.Application.fenveRix.Universal
 
 ''' <summary>
 ''' Dieses Objekt exportiert Daten im DATEV-kompatiblen CSV-Format.

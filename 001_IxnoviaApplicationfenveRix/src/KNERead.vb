@@ -1,3 +1,5 @@
+Imports Ixnovia.Application.fenveRix.Declarations
+
 Public Class KNERead
 
     Private myEncoding As System.Text.Encoding

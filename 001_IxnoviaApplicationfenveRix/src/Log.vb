@@ -1,11 +1,10 @@
-Imports Ixnovia.Contracts
 
 ''' <summary>
 ''' Log entries live in the session's DataSet table tabLog, so the log shares the session's lifetime
 ''' and a new Log object sees the entries already there.
 ''' </summary>
 Friend Class Log
-    Implements Ixnovia.Contracts.ILog
+    Implements ILog
     Private _Session As Session = Nothing
 
     '' vom Session aufzurufen zum Erzeugen des Log-Objekts

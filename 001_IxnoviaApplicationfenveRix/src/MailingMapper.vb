@@ -1,4 +1,3 @@
-Imports Ixnovia.Contracts
 
 ''' <summary>
 ''' Picks the converter from the file name prefix, counts good and failed files, and moves processed
@@ -6,7 +5,7 @@ Imports Ixnovia.Contracts
 ''' </summary>
 Friend Class MailingMapper
     Private _session As Session = Nothing
-    Private _log As Ixnovia.Contracts.ILog = Nothing
+    Private _log As ILog = Nothing
     Private _CountFilesOK As Integer
 
     Private _CountFilesError As Integer
@@ -14,7 +13,7 @@ Friend Class MailingMapper
     Private _LastDatasetOBE As DataBaseOBE
 
     '------------------------------------------------------------------------------------
-    Friend Sub New(log As Ixnovia.Contracts.ILog)
+    Friend Sub New(log As ILog)
         _log = log
     End Sub
 

@@ -220,7 +220,7 @@ Friend Class MandateSettings
     Dim DataColumnName As String = ""
     ' The column is found from the control's data property; a name not handled in the Select
     ' throws there.
-    DataColumnName = GetControlDataProperty(c)
+    DataColumnName = Universal.GetControlDataProperty(c)
     Result = Validate(Value, DataColumnName)
     Return Result
   End Function

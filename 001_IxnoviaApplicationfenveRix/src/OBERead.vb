@@ -1,6 +1,6 @@
-Imports Ixnovia.Universal
-Imports Ixnovia.Declarations
-Imports Ixnovia.DataBaseOBE
+Imports Ixnovia.Application.fenveRix.Universal
+Imports Ixnovia.Application.fenveRix.Declarations
+Imports Ixnovia.Application.fenveRix.DataBaseOBE
 Imports System.IO
 
 Public Class OBERead

@@ -1,6 +1,4 @@
 Imports System.Data
-Imports Ixnovia.Data.DatabaseExtenders
-Imports Ixnovia.Error
 
 ''' <summary>
 ''' Transferrs DE files to ED files

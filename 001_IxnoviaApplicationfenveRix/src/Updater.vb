@@ -1,4 +1,4 @@
-Imports Ixnovia.Universal
+Imports Ixnovia.Application.fenveRix.Universal
 
 ''' <summary>Auslesen einer vorhandenen Datafiles,
 ''' umwandeln in das aktuelle Format,

@@ -59,7 +59,7 @@ Partial Friend Class dlgAccountMapping
 
         ' Bindings, validation, commit and Cancel all act on this one row. ID -1 marks a new
         ' mapping.
-        Me._CurrentAccountMappingRow = Me._AccountMappings.Item(Me._AccountMappingID)
+        Me._CurrentAccountMappingRow = Me._AccountMappings.AccountMappingRow(Me._AccountMappingID)
 
         ' Variante über Datenbindung
         Me.TextBoxOldAccountNo.DataBindings.Clear()

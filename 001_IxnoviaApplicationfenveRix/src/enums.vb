@@ -11,7 +11,9 @@ End Enum
 Friend Enum ValidationLevel
     None = -1
     ValueCapture = 0
+    Import = 1
     Convert = 2
+    Handler = 3
 End Enum
 
 ''' <summary>
@@ -51,4 +53,18 @@ Public Enum DatevFileType As Integer
     DatevEDFibu = 60
     DatevFileUnknown = 80
     NoDatevFile = 99
+End Enum
+
+''' <summary>
+''' OBE (DE) file types and the KNE (ED) types they become, with the values of DatevFileType.
+''' </summary>
+Friend Enum DateiTyp As Integer
+    BNC = DatevFileType.DatevDEFibu
+    DEK = DatevFileType.DatevDEKontenstamm
+    DEB = DatevFileType.DatevDEPersonenstamm
+    DES = DatevFileType.DatevDEZahlungsbedingungen
+    EDE = DatevFileType.DatevEDFibu
+    EDK = DatevFileType.DatevEDKontenstamm
+    EDB = DatevFileType.DatevEDPersonenstamm
+    EDS = DatevFileType.DatevEDZahlungsbedingungen
 End Enum

@@ -1,4 +1,4 @@
-Imports Ixnovia.Universal
+Imports Ixnovia.Application.fenveRix.Universal
 
 Friend Class frmInternalTables
     Private _DataSet As DataSet = Nothing
