@@ -106,6 +106,7 @@ Namespace Validators
     Public Class UstIDValidator
         Inherits Validator
 
+        Private Shared ReadOnly _Countries As New Countries.Countries
         Private Shared ReadOnly _Formats As New Dictionary(Of String, String) From {
             {"AT", "U\d{8}"}, {"BE", "[01]\d{9}"}, {"BG", "\d{9,10}"}, {"CY", "\d{8}[A-Z]"},
             {"CZ", "\d{8,10}"}, {"DE", "\d{9}"}, {"DK", "\d{8}"}, {"EE", "\d{9}"}, {"EL", "\d{9}"},
@@ -123,11 +124,8 @@ Namespace Validators
         Public Property ErrorText As String = ""
 
         Protected Overrides Function Check(Value As String) As Boolean
-            Dim Country As Countries.EUCountry
+            Dim Country As Countries.EUCountry = _Countries.OfType(Of Countries.EUCountry).FirstOrDefault(Function(c) c.CountryCodeEU = Left(Value, 2))
             EUCountryCodeISO2 = ""
-            Using List As New Countries.Countries
-                Country = List.OfType(Of Countries.EUCountry).FirstOrDefault(Function(c) c.CountryCodeEU = Left(Value, 2))
-            End Using
             If Country Is Nothing Then
                 ErrorText = "Unbekannte Länderkennung der USt-IdNr."
                 Return False
