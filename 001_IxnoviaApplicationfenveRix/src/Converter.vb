@@ -82,13 +82,7 @@ Partial Friend Class Converter
     ''' </summary>
     Friend ReadOnly Property DataPath As String
         Get
-            Return oblaDor.xmlDBManager.GetDataPath(RegistryKeyPath)
-        End Get
-    End Property
-
-    Friend Shared ReadOnly Property RegistryKeyPath As String
-        Get
-            Return "Software\ixnovia\fenveRix\Settings"
+            Return _XMLDBManager.DataPath
         End Get
     End Property
 
@@ -177,7 +171,7 @@ Partial Friend Class Converter
     Friend Sub Init()
         Try
             _DataSet = New DataBase
-            _XMLDBManager = New oblaDor.xmlDBManager(RegistryKeyPath, _DataSet, DATABASEFILENAME, DATABASEVERSION_REQUIRED,
+            _XMLDBManager = New oblaDor.xmlDBManager("Software\ixnovia\fenveRix\Settings", _DataSet, DATABASEFILENAME, DATABASEVERSION_REQUIRED,
                                                      "fenveRix.V1-DataLock.XML", AddressOf Me.CreateDataBase, Nothing)
             With _XMLDBManager
                 .LoadWhenLocked = True

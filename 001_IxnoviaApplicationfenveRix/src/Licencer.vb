@@ -118,8 +118,10 @@ Friend Class Licencer
                         ' when either the user name or the password is not blank.
                         If LicenceSettingsRow.ProxyIP.Trim.Length > 0 Then
                             NewProxy = New System.Net.WebProxy(LicenceSettingsRow.ProxyIP.Trim, LicenceSettingsRow.ProxyPort)
-                            If LicenceSettingsRow.ProxyUserName.Trim.Length > 0 Or LicenceSettingsRow.ProxyPassword.Trim.Length > 0 Then
-                                Dim Credential As New System.Net.NetworkCredential(LicenceSettingsRow.ProxyUserName, LicenceSettingsRow.ProxyPassword)
+                            Dim ProxyPassword As String = oblaDor.Strings.DecryptString(Parent.CSSLayer, LicenceSettingsRow.ProxyPassword.Trim)
+                            If ProxyPassword = "leer" Then ProxyPassword = ""
+                            If LicenceSettingsRow.ProxyUserName.Trim.Length > 0 Or ProxyPassword.Length > 0 Then
+                                Dim Credential As New System.Net.NetworkCredential(LicenceSettingsRow.ProxyUserName, ProxyPassword)
                                 NewProxy.Credentials = Credential
                             End If
                         End If

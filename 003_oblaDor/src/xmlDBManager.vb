@@ -52,6 +52,12 @@ Public Class xmlDBManager
     Public Property MinimumShowTime As Integer = 0
     Public Property AutoBackupFileName As String = ""
 
+    Public ReadOnly Property DataPath As String
+        Get
+            Return _DataPath
+        End Get
+    End Property
+
     Public ReadOnly Property IsReadonly As Boolean
         Get
             Return _IsReadonly
