@@ -228,16 +228,14 @@ Partial Friend Class Converter
     End Sub
 
     ''' <summary>
-    ''' Adds a mandate with the next free ID and number to the mandate list and returns its ID.
+    ''' Adds a mandate with the next free number to the mandate list and returns its ID.
     ''' </summary>
     Friend Function AddMandate() As Integer
-        Dim NewID As Integer = 1
         Dim NewNo As Integer = 1
         For Each Row As DataBase.tabMandateListRow In _DataSet.tabMandateList
-            NewID = Math.Max(NewID, Row.MandateID + 1)
             If IsNumeric(Row.MandateNo) Then NewNo = Math.Max(NewNo, CInt(Row.MandateNo) + 1)
         Next
-        _DataSet.tabMandateList.AddtabMandateListRow(NewID, NewNo.ToString, "Neuer Mandant")
+        Dim NewID As Integer = _DataSet.tabMandateList.AddtabMandateListRow(NewNo.ToString, "Neuer Mandant").MandateID
         Save(False, False)
         Return NewID
     End Function
