@@ -134,7 +134,7 @@ Friend Class ItemSearchCore
         ' All options take only lines with a higher index than the anchor's and sort by ascending
         ' UpperBound. Here the item must lie wholly inside the anchor's horizontal span. Any other
         ' option value leaves TargetItems Nothing, so Nothing is returned.
-        If SearchOptions = GetNextPDFLineItemsBelowSearchOption.StartsBelowAndEndsNotToTheRightOfFirstWord Then
+        If SearchOptions = GetNextPDFLineItemsBelowSearchOption.FullOverlay Then
             TargetItems = (From CurrentPDFItem As PDFLineItem In PageWords _
             Where (CurrentPDFItem.PDFLine.Index > FirstWordItem.PDFLine.Index AndAlso Not CurrentPDFItem.LeftBound < minVal) And CurrentPDFItem.RightBound <= FirstWordItem.RightBound _
             Order By CurrentPDFItem.UpperBound).ToList

@@ -771,14 +771,3 @@ Public Class PDF
     End Class
 End Class
 
-#Region "Exceptions"
-''' <summary>
-''' Thrown by the file, argument and page-range checks in this class, with the message as its only
-''' content.
-''' </summary>
-Public Class PDFException : Inherits Exception
-    Public Sub New(ByVal ErrorMessage As String)
-        MyBase.New(ErrorMessage)
-    End Sub
-End Class
-#End Region
