@@ -7,6 +7,17 @@ Public Class dlgLicenceInfo
     ''' </summary>
     Private _DoValidateEvents As Boolean = False
 
+    ''' <summary>Numbers of this dialog's messages in Converter.Messenger.</summary>
+    Private Enum eMessage
+        LICENCE_ACCEPTED = 51
+        CANCEL_OR_TRY_AGAIN = 52
+        TEMPORARY_LICENCE_INFO = 62
+        ERR_TEMPORARY_LICENCING_INVALID = 63
+        ERR_TEMPORARY_LICENCING_TIME_EXCEEDED = 69
+        QUE_DATA_INVALID_SAVE_ANYWAY = 70
+        ERR_EXCEPTION = 71
+    End Enum
+
     Friend Sub New(Licenser As Licencer)
         InitializeComponent()
         ' Needed so Escape reaches the form's KeyDown handler.
@@ -72,7 +83,7 @@ Public Class dlgLicenceInfo
     Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Dim gotoSave As Boolean = True
         Try
-            If Not ValidateForm() Then gotoSave = False : _Messenger.GetMessage(eMessage.QUE_DATA_INVALID_SAVE_ANYWAY).Show()
+            If Not ValidateForm() Then gotoSave = False : Converter.Messenger.Message(eMessage.QUE_DATA_INVALID_SAVE_ANYWAY).Show()
             If gotoSave Then
                 ' Only the password is written back here; the other fields already reached the row
                 ' through data binding.
@@ -85,7 +96,7 @@ Public Class dlgLicenceInfo
             End If
         Catch ex As Exception
             Dim s = ex.Message + vbCrLf + ex.StackTrace
-            _Messenger.GetMessage(eMessage.ERR_EXCEPTION).Show(s)
+            Converter.Messenger.Message(eMessage.ERR_EXCEPTION).Show(s)
         End Try
     End Sub
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
@@ -121,9 +132,9 @@ Public Class dlgLicenceInfo
                             LicenceAvailable = True
                             LabelCustomerNoInfo.Text = _Licencer.CustomerNo.ToString
                             LabelCustomerNameInfo.Text = _Licencer.CustomerName
-                            _Messenger.GetMessage(eMessage.LICENCE_ACCEPTED).Show()
+                            Converter.Messenger.Message(eMessage.LICENCE_ACCEPTED).Show()
                         Else
-                            If _Messenger.GetMessage(eMessage.CANCEL_OR_TRY_AGAIN).Show(LicenceReadResult.MessageToShow) = MsgBoxResult.Yes Then
+                            If Converter.Messenger.Message(eMessage.CANCEL_OR_TRY_AGAIN).Show(LicenceReadResult.MessageToShow) = MsgBoxResult.Yes Then
                                 'User will eine andere Datei auswerten
                             Else
                                 'User gibt es auf
@@ -148,19 +159,19 @@ Public Class dlgLicenceInfo
                 Me._Licencer.LicenceBridgingCode = LicenceBridgingCode
                 ' Day.Month.Year, a comma, then hours:minutes in 24-hour form followed by " Uhr.".
                 Dim BypassLicencingUntilDate As String = Format(_Licencer.ByPassLicencingUntilDateTime, "dd.MM.yyyy") + ", " + Format(_Licencer.ByPassLicencingUntilDateTime, "HH:mm") + " Uhr."
-                _Messenger.GetMessage(eMessage.TEMPORARY_LICENCE_INFO).Show(BypassLicencingUntilDate)
+                Converter.Messenger.Message(eMessage.TEMPORARY_LICENCE_INFO).Show(BypassLicencingUntilDate)
             Catch ex As Exception
                 Dim customException = False
                 If TypeOf ex Is LicenceBridgingCodeIsInvalidException Then
                     customException = True
-                    _Messenger.GetMessage(eMessage.ERR_TEMPORARY_LICENCING_INVALID).Show()
+                    Converter.Messenger.Message(eMessage.ERR_TEMPORARY_LICENCING_INVALID).Show()
                 End If
                 If TypeOf ex Is LicenceBridgingCodeTimeExceededException Then
                     customException = True
-                    _Messenger.GetMessage(eMessage.ERR_TEMPORARY_LICENCING_TIME_EXCEEDED).Show()
+                    Converter.Messenger.Message(eMessage.ERR_TEMPORARY_LICENCING_TIME_EXCEEDED).Show()
                 End If
                 If customException = False Then
-                    _Messenger.GetMessage(eMessage.ERR_EXCEPTION).Show(ex.Message)
+                    Converter.Messenger.Message(eMessage.ERR_EXCEPTION).Show(ex.Message)
                 End If
             End Try
         End If
@@ -213,10 +224,10 @@ Public Class dlgLicenceInfo
             Dim validateResult As ValidateResult = _Licencer.Validate(CType(sender, Control))
             If Not validateResult.IsValid Then
                 With _ErrorProvider
-                    .SetError(sender, _Messenger.GetMessage(validateResult.MessageID).Text(validateResult.MsgParams))
+                    .SetError(sender, Converter.Messenger.Message(validateResult.MessageID).Text(validateResult.MsgParams))
                     .SetIconAlignment(sender, ErrorIconAlignment.MiddleLeft)
                 End With
-                _Messenger.GetMessage(validateResult.MessageID).Show(validateResult.MsgParams)
+                Converter.Messenger.Message(validateResult.MessageID).Show(validateResult.MsgParams)
                 ' Keeps the focus in the invalid box. Cancel_Button does not cause validation, so
                 ' it can still close the dialog.
                 e.Cancel = True
@@ -241,7 +252,7 @@ Public Class dlgLicenceInfo
                     If Not validateResult.IsValid Then
                         ValidateForm = False
                         With _ErrorProvider
-                            .SetError(aControl, _Messenger.GetMessage(validateResult.MessageID).Text(validateResult.MsgParams))
+                            .SetError(aControl, Converter.Messenger.Message(validateResult.MessageID).Text(validateResult.MsgParams))
                             .SetIconAlignment(aControl, ErrorIconAlignment.MiddleLeft)
                         End With
                     End If
