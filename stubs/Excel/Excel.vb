@@ -57,7 +57,7 @@ Public Class Worksheet
 
     Public ReadOnly Property Columns(Index As Integer) As Range
         Get
-            Return New Range(Me, 1, Index, 1048576, 1)
+            Return New Range(Me, 1, Index, 1048576, 1) ' a whole column of the sheet
         End Get
     End Property
 
