@@ -48,7 +48,7 @@ Partial Friend Class Converter
     Public ReadOnly Property DataBaseVersion As ixnoviaVersionInfo Implements IrenbeZo.DataBaseVersion
         Get
             If _DataSet Is Nothing OrElse _DataSet.tabDataBaseVersion.Count = 0 Then Return Nothing
-            Dim Parts() As String = _DataSet.tabDataBaseVersion(0).Version.Split("."c)
+            Dim Parts() As String = _DataSet.tabDataBaseVersion.Rows(0)("Version").ToString.Split("."c)
             Return New ixnoviaVersionInfo(CInt(Parts(0)), CInt(Parts(1)), CInt(Parts(2)))
         End Get
     End Property
