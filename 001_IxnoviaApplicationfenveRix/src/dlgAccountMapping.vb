@@ -36,7 +36,7 @@ Partial Friend Class dlgAccountMapping
         Me._AccountMappingID = AccountMappingID
 
         Me._ErrorProvider = New ErrorProvider
-        Me._ErrorProvider.BlinkRate = 0
+        Me._ErrorProvider.BlinkStyle = ErrorBlinkStyle.NeverBlink
 
         ' Titeltext anpassen
         Select Case Me._AccountMappingID

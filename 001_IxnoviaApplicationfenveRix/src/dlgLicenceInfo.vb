@@ -26,7 +26,7 @@ Public Class dlgLicenceInfo
 
         _Licencer = Licenser
         _ErrorProvider = New ErrorProvider()
-        _ErrorProvider.BlinkRate = 0
+        _ErrorProvider.BlinkStyle = ErrorBlinkStyle.NeverBlink
 
         ToolStrip1.Renderer = New ToolStripProfessionalRenderer(_Licencer.Parent.ixnoviaToolStripColorScheme)
 

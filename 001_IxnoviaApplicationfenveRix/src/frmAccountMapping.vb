@@ -34,7 +34,7 @@ Friend Class frmAccountMapping
 
         _ErrorProvider = New ErrorProvider()
         ' 0 keeps the error icon from blinking.
-        _ErrorProvider.BlinkRate = 0
+        _ErrorProvider.BlinkStyle = ErrorBlinkStyle.NeverBlink
 
         ' apply toolstrip design
         Me.ToolStrip1.Renderer = New ToolStripProfessionalRenderer(_AccountMappings.Parent.Parent.ixnoviaToolStripColorScheme)

@@ -26,7 +26,7 @@ Friend Class frmMandateSettings
 
         _ErrorProvider = New ErrorProvider
         ' A rate of 0 keeps the error icon from blinking.
-        _ErrorProvider.BlinkRate = 0
+        _ErrorProvider.BlinkStyle = ErrorBlinkStyle.NeverBlink
 
         SetDataBindings()
 
