@@ -1,0 +1,68 @@
+Imports Ixnovia.Application.fenveRix
+
+<Collection("Program data")>
+Public Class ConverterTests
+
+    <Fact>
+    Public Sub StartCreatesTheDataBaseOnceAndKeepsTheMandates()
+        Using Data As New TestMandate()
+            Assert.True(Data.Converter.DataBaseCreated)
+            Assert.Equal("18.1.1", Data.Converter.DataBaseVersion.VersionString)
+            Assert.True(IO.File.Exists(IO.Path.Combine(Data.DataPath, "fenveRix.XML")))
+            Data.Converter.Save(False, True)
+            Data.Converter.Dispose()
+
+            Dim Again As New Converter()
+            Again.Init()
+            Assert.False(Again.DataBaseCreated)
+            Assert.True(Again.HasMandates)
+            Again.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewMandateIsListedAndItsSettingsChangeTheList()
+        Using Data As New TestMandate()
+            Dim View As DataView = Data.Converter.MandateSelectionListView
+            Assert.Equal(1, View.Count)
+            Assert.Equal(Data.Session.MandateID, CInt(View(0)("MandateID")))
+            Assert.Equal("Neuer Mandant (1)", View(0)("Entry"))
+
+            Data.Session.OnMandateSettingsChanged("4711", "Alpha", False)
+            Assert.Equal("Alpha (4711)", Data.Converter.MandateSelectionListView(0)("Entry"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ASecondProgramOnTheSameMandateIsRefused()
+        Using Data As New TestMandate()
+            Data.Converter.Save(False, False)
+            Dim Second As New Converter()
+            Second.Init()
+            Assert.Throws(Of MandateLockedException)(Sub() Second.CreateNewSession(Data.Session.MandateID))
+            Second.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeleteMandateRemovesItsFileAndEntry()
+        Using Data As New TestMandate()
+            Dim ID As Integer = Data.Session.MandateID
+            Data.Converter.DeleteMandate()
+            Assert.Null(Data.Session)
+            Assert.False(Data.Converter.HasMandates)
+            Assert.False(IO.File.Exists(IO.Path.Combine(Data.DataPath, ID.ToString & ".XML")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TreeShowsAccountMappingsOnlyWhenMappingIsOn()
+        Using Data As New TestMandate(), Tree As New MainTreeview()
+            Tree.Build(Data.Session)
+            Assert.Equal({"  Neuer Mandant (1)", "Einstellungen"}, Tree.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+            Tree.SetAccountMappingNodeVisibility(True)
+            Assert.Equal("Kontenüberleitungen", Tree.Nodes(2).Text)
+        End Using
+    End Sub
+
+End Class
