@@ -184,8 +184,8 @@ Friend Class Updater
 
         If checksOK Then
             For Each row As DataRow In tab.Rows
-                ' Each mandate's data is in "<DataPath>\<MandateID>.xml", e.g. 42 gives
-                ' "42.xml".
+                ' Each mandate's data is in "<DataPath>\<MandateID>.XML", e.g. 42 gives
+                ' "42.XML".
                 Dim id As Integer = row("MandateID")
 
                 SessionUpdate_To_18_1_1(id)
@@ -202,7 +202,7 @@ Friend Class Updater
     Private Sub SessionUpdate_To_18_1_1(MandateID As Integer)
         ' Lesen des Tabellen-XML-Files
         Using ds As New DataSet
-            Dim fName As String = _Converter.DataPath & "\" & MandateID.ToString & ".xml"
+            Dim fName As String = _Converter.DataPath & "\" & MandateID.ToString & ".XML"
             ' The file must exist. Only the version row changes, and the rest is written back
             ' as read.
             ds.ReadXml(fName)

@@ -21,6 +21,26 @@ Public Class ConverterTests
     End Sub
 
     <Fact>
+    Public Sub StartBringsOlderDataUpToTheCurrentVersion()
+        Using Data As New TestMandate()
+            Dim ID As String = Data.Session.MandateID.ToString
+            Data.Converter.Save(False, True)
+            Data.Converter.Dispose()
+            For Each FileName As String In {"fenveRix.XML", ID & ".XML"}
+                Dim Xml As String = IO.File.ReadAllText(IO.Path.Combine(Data.DataPath, FileName))
+                IO.File.WriteAllText(IO.Path.Combine(Data.DataPath, FileName), Xml.Replace("<Version>18.1.1</Version>", "<Version>17.12.1</Version>"))
+            Next
+
+            Dim Again As New Converter()
+            Again.Init()
+            Assert.Equal("18.1.1", Again.DataBaseVersion.VersionString)
+            Again.CreateNewSession(CInt(ID))
+            Assert.Equal("18.1.1", Again.Session.DataBaseVersion)
+            Again.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NewMandateIsListedAndItsSettingsChangeTheList()
         Using Data As New TestMandate()
             Dim View As DataView = Data.Converter.MandateSelectionListView
