@@ -194,11 +194,11 @@ Friend Class AccountMapper
                 Dim DataCategory As Integer = CType(DummyFileHeaderFields(2), Integer)
                 Dim DatevFileInfo As DataSession.tabDatevFileInfosRow = GetDatevFileInfo(DataCategory)
 
-                ' The export name is "EXTF_", the row's file name, a timestamp and ".csv". The
+                ' The export name is "EXTF_", the row's file name ("/" as "_"), a timestamp and ".csv". The
                 ' writer does not append, so a second export of the same category in the same
                 ' second replaces the first.
                 ExportFile = Path.Combine(_Session.MandateSettings.MandateSettingsRow.ExportPath,
-                                   String.Format("{0}_{1:yyyyMMdd-HH_mm_ss}{2}", "EXTF_" & DatevFileInfo.DatevFileName, Now, ".csv"))
+                                   String.Format("{0}_{1:yyyyMMdd-HH_mm_ss}{2}", "EXTF_" & DatevFileInfo.DatevFileName.Replace("/", "_"), Now, ".csv"))
 
                 oSW = New StreamWriter(ExportFile, False, oEnc)
 

@@ -581,7 +581,6 @@ Public Class KNERead
                             ' of BuchungsdatenRow, which is the row written most recently. If no
                             ' row has been written yet, the reference is Nothing, and the read
                             ' ends as ReadError through the Catch below.
-                            ZusatzInfoCounter = ZusatzInfoCounter + 1
                             GetEDBuchungsdatenRowFromZusatzinfosatz(ZusatzInfoSatz, ZusatzInfoCounter, BuchungsdatenRow)
 
                             BuchungsdatenRow.AcceptChanges()
@@ -817,7 +816,7 @@ Public Class KNERead
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(187) Or char1 = Convert.ToChar(188) Or char1 = "k" Or char1 = "h" Or char1 = Convert.ToChar(30) Or char1 = Convert.ToChar(186) Or char1 = "j" Or char1 = Convert.ToChar(179) Then
+                If char1 = Convert.ToChar(187) Or char1 = Convert.ToChar(188) Or char1 = "k" Or char1 = "h" Or char1 = Convert.ToChar(30) Or char1 = Convert.ToChar(186) Or char1 = "j" Or char1 = Convert.ToChar(179) Or char1 = "y" Then
                     Position = i
                     EDBuRow.Konto = searchString.Trim
                     Exit For
