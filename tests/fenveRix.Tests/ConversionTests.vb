@@ -12,15 +12,14 @@ Public Class ConversionTests
     Private Shared ReadOnly FS As String = ChrW(28), TX As String = ChrW(30)
 
     ''' <summary>Mandate settings as a user enters them; with mapping, accounts go from 4 to 6 digits.</summary>
-    Private Shared Function Setup(Data As TestMandate, Optional Mapping As Boolean = False) As DataSession.tabMandateSettingsRow
+    Private Shared Sub Setup(Data As TestMandate, Optional Mapping As Boolean = False)
         Dim Row As DataSession.tabMandateSettingsRow = Data.Session.MandateSettings.MandateSettingsRow
         Row.MandateNo = "4711" : Row.DatevAdvisorNo = "12345" : Row.Initials = "AB" : Row.LockingUp = True
         Row.FiscalYear = #1/1/2025#
         Row.DoAccountMapping = Mapping : Row.PersonalAccountMode = If(Mapping, 1, 0)
         Row.OldImpersonalAccountsLength = 4 : Row.NewImpersonalAccountsLength = If(Mapping, 6, 4)
         Row.ImportPath = Data.SubFolder("Import") : Row.ExportPath = Data.SubFolder("Export") : Row.ArchivePath = Data.SubFolder("Archiv")
-        Return Row
-    End Function
+    End Sub
 
     ''' <summary>Writes an input file in code page 1252; lines are joined by CR LF.</summary>
     Private Shared Function Put(Data As TestMandate, Name As String, ParamArray Lines() As String) As String
@@ -155,7 +154,9 @@ Public Class ConversionTests
             Assert.Equal({1, 1}, {Result.FilesMapped, Result.FilesWithWarning})
             Assert.False(File.Exists(Unknown))
             Assert.Contains("Warnung  Die Datei " & Unknown & " hat einen unbekannten Dateityp und wurde nur archiviert.", File.ReadAllText(LogFile, Cp1252))
-            Assert.Equal("%PDF", File.ReadAllText(LogFile.Replace(".txt", ".pdf")).Substring(0, 4))
+            Using Pdf = UglyToad.PdfPig.PdfDocument.Open(LogFile.Replace(".txt", ".pdf"))
+                Assert.Contains("unbekanntenDateityp", Pdf.GetPage(1).Text.Replace(" ", ""))
+            End Using
         End Using
     End Sub
 
