@@ -476,8 +476,8 @@ Friend Class Licencer
 
 
         If IsValid Then
-            Dim ConverterLicFileName As String = My.Application.Info.DirectoryPath & "\" & CONVERTERLICFILENAME
-            Dim ConverterBackupLicFileName As String = My.Application.Info.DirectoryPath & "\" & CONVERTERBACKUPLICFILENAME
+            Dim ConverterLicFileName As String = My.Application.Info.DirectoryPath & "\" & Licencer.CONVERTERLICFILENAME
+            Dim ConverterBackupLicFileName As String = My.Application.Info.DirectoryPath & "\" & Licencer.CONVERTERBACKUPLICFILENAME
 
             If IO.File.Exists(ConverterLicFileName) Then
                 IO.File.Copy(ConverterLicFileName, ConverterBackupLicFileName, True)
