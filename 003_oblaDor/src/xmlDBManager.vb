@@ -90,6 +90,7 @@ Public Class xmlDBManager
                 End Try
             Else
                 _DataSet.ReadXml(InDataPath(_FileName))
+                _DataSet.AcceptChanges()
             End If
         Catch
             Unlock()
