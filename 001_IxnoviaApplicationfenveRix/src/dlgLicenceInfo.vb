@@ -100,16 +100,17 @@ Public Class dlgLicenceInfo
         End Try
     End Sub
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        ' Reverts the bound edits to the settings row.
-        _Licencer.LicenceSettingsRow.RejectChanges()
+        ' Closing validates the boxes, which writes them to the settings row again (Mono), so the
+        ' bound edits are reverted after it.
         Me.Close()
+        _Licencer.LicenceSettingsRow.RejectChanges()
 
     End Sub
 
     Private Sub dlgLicenceInfo_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
-            _Licencer.LicenceSettingsRow.RejectChanges()
             Me.Close()
+            _Licencer.LicenceSettingsRow.RejectChanges()
             Exit Sub
         End If
     End Sub
