@@ -101,7 +101,8 @@ Public Class dlgLicenceInfo
     End Sub
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         ' Closing validates the boxes, which writes them to the settings row again (Mono), so the
-        ' bound edits are reverted after it.
+        ' bound edits are reverted after it; no field message may stop the closing.
+        _DoValidateEvents = False
         Me.Close()
         _Licencer.LicenceSettingsRow.RejectChanges()
 
@@ -109,6 +110,7 @@ Public Class dlgLicenceInfo
 
     Private Sub dlgLicenceInfo_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
+            _DoValidateEvents = False
             Me.Close()
             _Licencer.LicenceSettingsRow.RejectChanges()
             Exit Sub
