@@ -186,7 +186,7 @@ Friend Class MandateSettings
           ' below, or the Case Else throws.
           Dim ValidateResult As ValidateResult = Validate(MandateSettingsRow(ScanDataColumn).ToString(), ScanDataColumn.ColumnName)
           If Not ValidateResult.IsValid Then
-            MandateSettingsRow.SetColumnError(ScanDataColumn.ColumnName, Converter.Messenger.Message(ValidateResult.MessageID).Text())
+            MandateSettingsRow.SetColumnError(ScanDataColumn.ColumnName, Converter.Messenger.Message(ValidateResult.MessageID).Text(ValidateResult.MsgParams))
             IsValid = False
           End If
         Next

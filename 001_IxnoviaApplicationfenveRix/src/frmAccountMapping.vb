@@ -608,8 +608,10 @@ Friend Class frmAccountMapping
 
 
             ' Löschen der Zeilen durchführen
-            For Each Row As DataGridViewRow In DataGridViewAccountMappings.SelectedRows
-                DataGridViewAccountMappings.Rows.Remove(Row)
+            ' The rows are taken from the selection first: deleting them from the table, not from the
+            ' bound grid, changes the grid's rows.
+            For Each Mapping As DataRow In (From r As DataGridViewRow In DataGridViewAccountMappings.SelectedRows Select DirectCast(r.DataBoundItem, DataRowView).Row).ToList()
+                Mapping.Delete()
             Next
 
 
