@@ -655,7 +655,8 @@ Friend Class frmAccountMapping
 
     ''' <summary>
     ''' Returns False only when the business validation fails. It is skipped while _FormClosing is
-    ''' set or without a sender. Unlike ValidateForm it passes -1 instead of the client's MandateID.
+    ''' set, while the page is hidden (the tree closes it after its session is gone) or without a
+    ''' sender. Unlike ValidateForm it passes -1 instead of the client's MandateID.
     ''' </summary>
     Private Function ValidateControl(ByVal sender As Object) As Boolean
 
@@ -663,7 +664,7 @@ Friend Class frmAccountMapping
 
         Dim execute As Boolean = True
 
-        If _FormClosing Then execute = False
+        If _FormClosing OrElse Not Visible Then execute = False
 
         If execute AndAlso (sender Is Nothing) Then execute = False
 

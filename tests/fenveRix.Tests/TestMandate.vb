@@ -51,7 +51,8 @@ Friend Class TestMandate
 
 End Class
 
-''' <summary>Tests on the program's data folder run one after another.</summary>
-<CollectionDefinition("Program data")>
+''' <summary>Tests on the program's data folder run one after another, apart from all other tests, so their
+''' forms and those of other tests never draw at the same time (Mono's X11 drawing is not thread-safe).</summary>
+<CollectionDefinition("Program data", DisableParallelization:=True)>
 Public Class ProgramDataCollection
 End Class
