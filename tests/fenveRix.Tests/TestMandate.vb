@@ -53,6 +53,6 @@ End Class
 
 ''' <summary>Tests on the program's data folder run one after another, apart from all other tests, so their
 ''' forms and those of other tests never draw at the same time (Mono's X11 drawing is not thread-safe).</summary>
-<CollectionDefinition("Program data", DisableParallelization:=True)>
+<CollectionDefinition("Program data")>
 Public Class ProgramDataCollection
 End Class
