@@ -18,6 +18,8 @@ Partial Friend Class Converter
     Private _Session As Session = Nothing
     Private _DataBaseCreated As Boolean = False
     Private _ToolStripColorScheme As ixnoviaToolStripColorScheme = Nothing
+    Private _Brush As Brush = Nothing
+    Private _LightBrush As Brush = Nothing
     Private _DisposedValue As Boolean = False
 
     Friend Sub New()
@@ -48,8 +50,8 @@ Partial Friend Class Converter
     Public ReadOnly Property DataBaseVersion As ixnoviaVersionInfo Implements IrenbeZo.DataBaseVersion
         Get
             If _DataSet Is Nothing OrElse _DataSet.tabDataBaseVersion.Count = 0 Then Return Nothing
-            Dim Parts() As String = _DataSet.tabDataBaseVersion.Rows(0)("Version").ToString.Split("."c)
-            Return New ixnoviaVersionInfo(CInt(Parts(0)), CInt(Parts(1)), CInt(Parts(2)))
+            Dim Version As Version = oblaDor.Versioning.ConvertStringToVersion(_DataSet.tabDataBaseVersion.Rows(0)("Version").ToString)
+            Return New ixnoviaVersionInfo(Version.Major, Version.Minor, Version.Build)
         End Get
     End Property
 
@@ -145,13 +147,15 @@ Partial Friend Class Converter
 
     Friend ReadOnly Property ixnoviaBrush As Brush
         Get
-            Return New SolidBrush(ixnoviaColor)
+            If _Brush Is Nothing Then _Brush = New SolidBrush(ixnoviaColor)
+            Return _Brush
         End Get
     End Property
 
     Friend ReadOnly Property ixnoviaLightBrush As Brush
         Get
-            Return New SolidBrush(ixnoviaColorLight)
+            If _LightBrush Is Nothing Then _LightBrush = New SolidBrush(ixnoviaColorLight)
+            Return _LightBrush
         End Get
     End Property
 
