@@ -293,50 +293,50 @@ Public Class PDFPage
         Return Result
     End Function
     Public Function SearchFirstWordItem(FirstWord As String, SearchSmooth As Boolean, SearchDirection As SearchDirection) As PDFLineItem
-        ' ItemSearchCore receives the page as PageNo - 1 in this and every search below.
-        Return _ItemSearchCore.SearchFirstWordItem(FirstWord, SearchSmooth, Me.PageNo - 1, -1, SearchDirection)
+        ' ItemSearchCore receives the page's index in Pages in this and every search below.
+        Return _ItemSearchCore.SearchFirstWordItem(FirstWord, SearchSmooth, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
     End Function
     Public Function SearchContainingItems(ContainingString As String, SearchSmooth As Boolean, SearchDirection As SearchDirection) As List(Of PDFLineItem)
-        Return _ItemSearchCore.SearchContainingItems(ContainingString, SearchSmooth, Me.PageNo - 1, -1, SearchDirection)
+        Return _ItemSearchCore.SearchContainingItems(ContainingString, SearchSmooth, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsBelow(FirstWord As String, SearchDirection As SearchDirection) As List(Of PDFLineItem)
         ' The short overloads default to StartsInRange and SearchSmooth True. Overloads
         ' without a direction search forward.
-        Return _ItemSearchCore.GetNextPDFLineItemsBelow(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, Me.PageNo - 1, -1, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsBelow(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsBelow(FirstWord As String) As List(Of PDFLineItem)
-        Return _ItemSearchCore.GetNextPDFLineItemsBelow(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, Me.PageNo - 1, -1, SearchDirection.Forward)
+        Return _ItemSearchCore.GetNextPDFLineItemsBelow(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection.Forward)
     End Function
     Public Function GetNextPDFLineItemsBelow(FirstWord As String, SearchOptions As GetNextPDFLineItemsBelowSearchOption, SearchSmooth As Boolean, SearchLineBelowFirstWord As Integer, SearchDirection As SearchDirection) As List(Of PDFLineItem)
-        Return _ItemSearchCore.GetNextPDFLineItemsBelow(FirstWord, SearchOptions, SearchSmooth, Me.PageNo - 1, SearchLineBelowFirstWord, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsBelow(FirstWord, SearchOptions, SearchSmooth, _CurrentPDF.Pages.IndexOf(Me), SearchLineBelowFirstWord, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsBelow(Of T)(FirstWord As String, SearchDirection As SearchDirection) As List(Of T)
-        Return _ItemSearchCore.GetNextPDFLineItemsBelow(Of T)(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, Me.PageNo - 1, -1, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsBelow(Of T)(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsBelow(Of T)(FirstWord As String) As List(Of T)
-        Return _ItemSearchCore.GetNextPDFLineItemsBelow(Of T)(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, Me.PageNo - 1, -1, SearchDirection.Forward)
+        Return _ItemSearchCore.GetNextPDFLineItemsBelow(Of T)(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection.Forward)
     End Function
     Public Function GetNextPDFLineItemsBelow(Of T)(FirstWord As String, SearchOptions As GetNextPDFLineItemsBelowSearchOption, SearchSmooth As Boolean, SearchLineBelowFirstWord As Integer, SearchDirection As SearchDirection) As List(Of T)
-        Return _ItemSearchCore.GetNextPDFLineItemsBelow(Of T)(FirstWord, SearchOptions, SearchSmooth, Me.PageNo - 1, SearchLineBelowFirstWord, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsBelow(Of T)(FirstWord, SearchOptions, SearchSmooth, _CurrentPDF.Pages.IndexOf(Me), SearchLineBelowFirstWord, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsRight(FirstWord As String, SearchDirection As SearchDirection) As List(Of PDFLineItem)
         ' The short overloads use 0.1 for both tolerances and SearchSmooth True.
-        Return _ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, 0.1D, 0.1D, True, Me.PageNo - 1, -1, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, 0.1D, 0.1D, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsRight(FirstWord As String) As List(Of PDFLineItem)
-        Return _ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, 0.1D, 0.1D, True, Me.PageNo - 1, -1, SearchDirection.Forward)
+        Return _ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, 0.1D, 0.1D, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection.Forward)
     End Function
     Public Function GetNextPDFLineItemsRight(FirstWord As String, LowerTolerance As Decimal, UpperTolerance As Decimal, SearchSmooth As Boolean, SearchDirection As SearchDirection) As List(Of PDFLineItem)
-        Return _ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, LowerTolerance, UpperTolerance, SearchSmooth, Me.PageNo - 1, -1, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, LowerTolerance, UpperTolerance, SearchSmooth, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsRight(Of T)(FirstWord As String, SearchDirection As SearchDirection) As List(Of T)
-        Return _ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, 0.1D, 0.1D, True, Me.PageNo - 1, -1, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, 0.1D, 0.1D, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsRight(Of T)(FirstWord As String) As List(Of T)
-        Return _ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, 0.1D, 0.1D, True, Me.PageNo - 1, -1, SearchDirection.Forward)
+        Return _ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, 0.1D, 0.1D, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection.Forward)
     End Function
     Public Function GetNextPDFLineItemsRight(Of T)(FirstWord As String, LowerTolerance As Decimal, UpperTolerance As Decimal, SearchSmooth As Boolean, SearchDirection As SearchDirection) As List(Of T)
-        Return _ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, LowerTolerance, UpperTolerance, SearchSmooth, Me.PageNo - 1, -1, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, LowerTolerance, UpperTolerance, SearchSmooth, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
     End Function
     Private Class PDFLineComparer
         Implements IComparer(Of PDFLine)

@@ -85,6 +85,19 @@ Public Class AlteTorTests
     End Sub
 
     <Fact>
+    Public Sub SearchesOfAPageFindItsOwnWordsAfterABlankPage()
+        Dim FileName = CreatePdf("blank.pdf", "Anzahl: 3")
+        Using Doc = PdfSharp.Pdf.IO.PdfReader.Open(FileName, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Modify)
+            Doc.Pages.Insert(0)
+            Doc.Save(FileName)
+        End Using
+        Dim Pdf = _Tor.AddPDF(FileName, "")
+        Assert.Equal(2, Pdf.Pages.Single.PageNo)
+        Assert.Equal("Anzahl:", Pdf.Pages(0).SearchFirstWordItem("Anzahl:", True, SearchDirection.Forward).Text)
+        Assert.Equal("3", Pdf.Pages(0).Lines(0).GetNextPDFLineItemsRight("Anzahl:").Single.Text)
+    End Sub
+
+    <Fact>
     Public Sub SplitPdfAndSaveWithPassword()
         Dim Pdf = CreateLongPdf()
         For i = 0 To 2

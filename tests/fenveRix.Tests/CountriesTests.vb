@@ -20,6 +20,7 @@ Public Class CountriesTests
             Assert.Equal("Deutschland", list.FindByCountryCode(" deu ").CountryName)
             Assert.IsType(Of EUCountry)(list.FindByCountryCode("FR"))
             Assert.Null(list.FindByCountryCode("QQ"))
+            Assert.Equal("Amerikanisch Samoa", list.FindByCountryCode("AS").CountryName)
             Assert.Throws(Of ApplicationException)(Function() list.FindByCountryCode(" "))
             Assert.True(list.ExistsEUCountryISO2("at"))
             Assert.False(list.ExistsEUCountryISO2("CH"))
