@@ -170,10 +170,10 @@ Friend Class AccountMapper
                 Dim DummyFileHeaderFields As String() = FileHeader.Split(New String() {";"}, StringSplitOptions.None)
 
                 ' Builds the output header with 31 fields. Field 0 is "EXTF". Fields 1–4, 10, 11,
-                ' 14–17 and 20 come from the checked header, so the corrections made in
-                ' CheckAndMapFileContents are carried over. Field 5 is the current time down to
-                ' milliseconds and field 12 is the fiscal year as yyyyMMdd. Field 13 always holds
-                ' the new impersonal account length, even when account mapping is off. Fields 18
+                ' 13–17 and 20 come from the checked header, so the corrections made in
+                ' CheckAndMapFileContents are carried over (field 13 holds the old impersonal account
+                ' length, or the new one once mapped). Field 5 is the current time down to
+                ' milliseconds and field 12 is the fiscal year as yyyyMMdd. Fields 18
                 ' and 19 are fixed to 1 and 0, and the rest are empty or "". An input header with
                 ' fewer than 21 fields raises an exception that ends in the catch below.
                 Dim ResultFileHeader As String = """EXTF"";" & DummyFileHeaderFields(1) & ";" &
@@ -185,7 +185,7 @@ Friend Class AccountMapper
                                       DummyFileHeaderFields(10) & ";" &
                                       DummyFileHeaderFields(11) & ";" &
                                       Format(_Session.MandateSettings.MandateSettingsRow.FiscalYear, "yyyyMMdd") & ";" &
-                                      _Session.MandateSettings.MandateSettingsRow.NewImpersonalAccountsLength.ToString() & ";" &
+                                      DummyFileHeaderFields(13) & ";" &
                                       DummyFileHeaderFields(14) & ";" &
                                       DummyFileHeaderFields(15) & ";" & DummyFileHeaderFields(16) & ";" &
                                       DummyFileHeaderFields(17) & ";1;0;" & DummyFileHeaderFields(20) & ";""" &
@@ -194,11 +194,10 @@ Friend Class AccountMapper
                 Dim DataCategory As Integer = CType(DummyFileHeaderFields(2), Integer)
                 Dim DatevFileInfo As DataSession.tabDatevFileInfosRow = GetDatevFileInfo(DataCategory)
 
-                ' The export name is "EXTF_", the row's file name ("/" as "_"), a timestamp and ".csv". The
-                ' writer does not append, so a second export of the same category in the same
-                ' second replaces the first.
+                ' The export name is "EXTF_", the input file's name, the row's file name ("/" as "_"),
+                ' a timestamp and ".csv", so each input file gets its own export.
                 ExportFile = Path.Combine(_Session.MandateSettings.MandateSettingsRow.ExportPath,
-                                   String.Format("{0}_{1:yyyyMMdd-HH_mm_ss}{2}", "EXTF_" & DatevFileInfo.DatevFileName.Replace("/", "_"), Now, ".csv"))
+                                   String.Format("{0}_{1:yyyyMMdd-HH_mm_ss}{2}", "EXTF_" & Path.GetFileName(FileName) & "_" & DatevFileInfo.DatevFileName.Replace("/", "_"), Now, ".csv"))
 
                 oSW = New StreamWriter(ExportFile, False, oEnc)
 

@@ -680,7 +680,8 @@ Public Class OBERead
                     Or Zeichen = System.Convert.ToChar(30) _
                     Or Zeichen = System.Convert.ToChar(186) _
                     Or Zeichen = "j" _
-                    Or Zeichen = "o" Then
+                    Or Zeichen = "o" _
+                    Or Zeichen = "y" Then
                     LastPosition = Position
                     DEBuRow.Konto = Text.Trim
                     Exit For

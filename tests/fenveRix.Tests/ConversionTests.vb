@@ -17,7 +17,7 @@ Public Class ConversionTests
         Row.MandateNo = "4711" : Row.DatevAdvisorNo = "12345" : Row.Initials = "AB" : Row.LockingUp = True
         Row.FiscalYear = #1/1/2025#
         Row.DoAccountMapping = Mapping : Row.PersonalAccountMode = If(Mapping, 1, 0)
-        Row.OldImpersonalAccountsLength = 4 : Row.NewImpersonalAccountsLength = If(Mapping, 6, 4)
+        Row.OldImpersonalAccountsLength = 4 : Row.NewImpersonalAccountsLength = If(Mapping, 6, 0)
         Row.ImportPath = Data.SubFolder("Import") : Row.ExportPath = Data.SubFolder("Export") : Row.ArchivePath = Data.SubFolder("Archiv")
     End Sub
 
@@ -62,11 +62,11 @@ Public Class ConversionTests
             Dim Result = New AccountMapper(Data.Session).Convert(Files)
 
             Assert.Equal(2, Result.FilesMapped)
-            Dim Lines As String() = Exported(Data, "EXTF_Buchungsstapel_*.csv")
+            Dim Lines As String() = Exported(Data, "EXTF_Stapel.csv_Buchungsstapel_*.csv")
             Dim Header As String() = Lines(0).Split(";"c)
             Assert.Equal({"12345", "4711", "6", "AB", "1"}, {Header(10), Header(11), Header(13), Header(17), Header(20)})
             Assert.Equal({"119,00;""S"";120000;840100;""9""", "50,00;""H"";1000000;120000;"""""}, Lines.Skip(2))
-            Assert.Equal("1000100;""Müller GmbH""", Exported(Data, "EXTF_Debitoren*.csv")(2))
+            Assert.Equal("1000100;""Müller GmbH""", Exported(Data, "EXTF_Personen.csv_Debitoren*.csv")(2))
             Assert.False(File.Exists(Files(0)))
             Assert.Equal(2, Archived(Data).Length)
         End Using
@@ -87,6 +87,24 @@ Public Class ConversionTests
             Assert.Contains("Sachkontenlängen des Mandanten (4) und der Eingabedatei (5) stimmen nicht überein.", LogText(Data))
             Assert.Equal({4400}, Data.Session.DataSet.tabAccountMappings.Select(Function(r) r.OldAccount))
             Assert.Empty(Directory.GetFiles(Data.Session.MandateSettings.MandateSettingsRow.ExportPath))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExtfCsvWithoutMappingKeepsItsAccountLengthAndEachBatchItsOwnExport()
+        Using Data As New TestMandate()
+            Setup(Data)
+            Dim Files As String() = {"1200", "1300"}.Select(Function(Konto) Put(Data, $"Stapel{Konto}.csv",
+                """EXTF"";510;21;""Buchungsstapel"";7;;;;;;1000;1;20250101;4;;;"""";"""";1;0;0",
+                "Umsatz (ohne Soll/Haben-Kz);Soll/Haben-Kennzeichen;Konto", $"1,00;""S"";{Konto}")).ToArray()
+
+            Assert.Equal(2, New AccountMapper(Data.Session).Convert(Files).FilesMapped)
+
+            For Each Konto In {"1200", "1300"}
+                Dim Lines As String() = Exported(Data, $"EXTF_Stapel{Konto}.csv_Buchungsstapel_*.csv")
+                Assert.Equal("4", Lines(0).Split(";"c)(13))
+                Assert.Equal($"1,00;""S"";{Konto}", Lines(2))
+            Next
         End Using
     End Sub
 
@@ -133,11 +151,13 @@ Public Class ConversionTests
         Using Data As New TestMandate()
             Setup(Data)
             Dim DE As String = Put(Data, "DE00001", Vorlauf("000125", "010125311225001") &
-                "+11900a908400d0101e1200" & TX & "Miete" & FS & "yx11900yz")
+                "+11900a908400d0101e1200" & TX & "Miete" & FS & "y-5000a1200d0602e10001yx6900yz")
 
             Assert.Equal(1, New MailingMapper(Data.Session).Convert({DE}).FilesMapped)
 
-            Assert.StartsWith("119,00;""S"";"""";;;"""";1200;08400;""9"";0101;"""";"""";;""Miete"";", Exported(Data, "EXTF_DE00001_Buchungsstapel_*.csv")(2))
+            Dim Lines As String() = Exported(Data, "EXTF_DE00001_Buchungsstapel_*.csv")
+            Assert.StartsWith("119,00;""S"";"""";;;"""";1200;08400;""9"";0101;"""";"""";;""Miete"";", Lines(2))
+            Assert.StartsWith("50,00;""H"";"""";;;"""";10001;1200;"""";0602;", Lines(3))
         End Using
     End Sub
 
