@@ -220,13 +220,14 @@ Partial Friend Class Converter
 
     ''' <summary>
     ''' Opens the session of the given mandate. The current session stays when it is the same
-    ''' mandate, and also when the new one can't be opened (the exception is passed on).
+    ''' mandate, and also when the new one can't be opened (the exception is passed on); else it
+    ''' is saved and closed, as on Quit.
     ''' </summary>
     Friend Sub CreateNewSession(MandateID As Integer)
         If _Session IsNot Nothing AndAlso _Session.MandateID = MandateID Then Exit Sub
 
         Dim NewSession As New Session(Me, MandateID, True)
-        CloseSession()
+        Save(False, True)
         _Session = NewSession
         AddHandler _Session.MandateSettingsChanged, AddressOf Session_MandateSettingsChanged
     End Sub

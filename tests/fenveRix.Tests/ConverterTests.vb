@@ -54,6 +54,19 @@ Public Class ConverterTests
     End Sub
 
     <Fact>
+    Public Sub SwitchingTheMandateKeepsTheSettingsOfTheOneLeft()
+        Using Data As New TestMandate()
+            Dim First As Integer = Data.Session.MandateID, Second As Integer = Data.Converter.AddMandate()
+            Data.Session.MandateSettings.MandateSettingsRow.DoAccountMapping = True
+            Data.Session.MandateSettings.MandateSettingsRow.MandateName = "Beta KG"
+            Data.Converter.CreateNewSession(Second)
+            Data.Converter.CreateNewSession(First)
+            Assert.True(Data.Session.MandateSettings.MandateSettingsRow.DoAccountMapping)
+            Assert.Equal("Beta KG", Data.Session.MandateSettings.MandateSettingsRow.MandateName)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ASecondProgramOnTheSameMandateIsRefused()
         Using Data As New TestMandate()
             Data.Converter.Save(False, False)
