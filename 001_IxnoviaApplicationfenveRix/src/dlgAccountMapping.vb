@@ -196,6 +196,9 @@ Partial Friend Class dlgAccountMapping
         Me._FormClosing = True
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
+        ' Closing validates the boxes, which writes them to the row again (Mono), so an edited
+        ' mapping is reverted after it.
+        If Me._AccountMappingID > -1 Then Me._CurrentAccountMappingRow.RejectChanges()
 
     End Sub
 
@@ -246,6 +249,7 @@ Partial Friend Class dlgAccountMapping
             Me._FormClosing = True
             Me.DialogResult = DialogResult.Cancel   ' wird abgefangen im zugrundliegenden Code ===> Close!  
             Me.Close()
+            If Me._AccountMappingID > -1 Then Me._CurrentAccountMappingRow.RejectChanges()
 
         End If
 

@@ -493,6 +493,7 @@ Friend Class frmAccountMapping
                 ' Der Dialog wurde ein weteres mal aufgerufen und nun kann noch ein Eintrag erfasst werden
                 NewAccountMapping()
             End If
+            If frm IsNot Nothing Then frm.Dispose()
 
         Catch ex As Exception
             Converter.Messenger.Message(37).Show(ex.Message + vbCrLf + ex.StackTrace)
@@ -578,6 +579,7 @@ Friend Class frmAccountMapping
                     End If
 
                 End If
+                If frm IsNot Nothing Then frm.Dispose()
 
             Catch ex As Exception
                 Converter.Messenger.Message(36).Show(ex.Message + vbCrLf + ex.StackTrace)

@@ -47,12 +47,16 @@ Public Class AccountMappingsTests
         Using Data As New TestMandate()
             Dim Logic As AccountMappings = Mappings(Data)
             Dim Row As DataSession.tabAccountMappingsRow = AddMapping(Logic, 1200, "1300")
-            Using Dialog As New dlgAccountMapping(Logic, Row.AccountMappingID)
-                Assert.Equal(DialogResult.Cancel, Entered(Dialog, "1200", "1400", Dialog.Cancel_Button))
-            End Using
-            Using Dialog As New dlgAccountMapping(Logic, -1)
-                Entered(Dialog, "1500", "", Dialog.Cancel_Button)
-            End Using
+            For Each ID As Integer In {Row.AccountMappingID, -1}
+                Using Dialog As New dlgAccountMapping(Logic, ID)
+                    ' As a user does: typed into the box that has the focus, then Abbrechen.
+                    AddHandler Dialog.Shown, Sub()
+                                                 Dialog.ActiveControl.Text = "777777"
+                                                 Dialog.Cancel_Button.PerformClick()
+                                             End Sub
+                    Assert.Equal(DialogResult.Cancel, Dialog.ShowDialog())
+                End Using
+            Next
             Assert.Equal(1, Logic.AccountMappingsView.Count)
             Assert.Equal("1300", Row.NewAccount)
         End Using
