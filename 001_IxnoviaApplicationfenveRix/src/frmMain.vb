@@ -352,6 +352,24 @@ Public Class frmMain
 
 #Region "Worker procedures "
     ''' <summary>
+    ''' Mono's ContainerControl.Validate does nothing. As .NET's does, this checks the box being edited
+    ''' (the innermost active control, or the box before a control that causes no validation, such as a
+    ''' folder button) and writes its bound value; False when its validation is cancelled.
+    ''' </summary>
+    Friend Shadows Function Validate() As Boolean
+        Dim Box As Control = Me
+        Do While TypeOf Box Is ContainerControl AndAlso DirectCast(Box, ContainerControl).ActiveControl IsNot Nothing
+            Box = DirectCast(Box, ContainerControl).ActiveControl
+        Loop
+        If Box Is Me Then Return True
+        If Not Box.CausesValidation Then Box = Box.Parent.GetNextControl(Box, False)
+        Dim e As New CancelEventArgs()
+        GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Box, {e})
+        If Not e.Cancel Then GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Box, {EventArgs.Empty})
+        Return Not e.Cancel
+    End Function
+
+    ''' <summary>
     ''' checks for valid licence, shows licence information
     ''' </summary>
     Protected Friend Sub CheckLicence()

@@ -36,6 +36,28 @@ Public Class MandateSettingsTests
         End Using
     End Sub
 
+    ''' <summary>frmMain without its start (licence check and messages), which no test can answer.</summary>
+    Private Class MainWithoutStart
+        Inherits frmMain
+        Protected Overrides Sub OnLoad(e As EventArgs)
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub MainValidatesThePathLeftForItsFolderButton()
+        Using Data As New TestMandate(), Main As New MainWithoutStart(), Page As New frmMandateSettings(Data.Session.MandateSettings)
+            Main.SplitContainer1.Panel2.Controls.Add(Page)
+            Main.Show()
+            Page.Show()
+            Application.DoEvents()
+            Page.TextBoxExportPath.Focus()
+            Page.TextBoxExportPath.Text = Data.SubFolder("Export")
+            Page.ButtonSelectExportPath.Focus()
+            Assert.True(Main.Validate())
+            Assert.Equal(Page.TextBoxExportPath.Text, Data.Session.MandateSettings.MandateSettingsRow.ExportPath)
+        End Using
+    End Sub
+
     <Theory>
     <InlineData("TextBoxMandateName", "", "Diese Angabe ist erforderlich.")>
     <InlineData("TextBoxMandateNo", "100000", "Ungültige Eingabe: zulässig sind Werte von 1 bis 99999.")>
