@@ -32,6 +32,15 @@ Public Class PDFPage
         End Get
     End Property
     ''' <summary>
+    ''' The page's index in PDF.Pages, which ItemSearchCore takes; it differs from PageNo - 1 after
+    ''' a blank page, which gets no PDFPage.
+    ''' </summary>
+    Friend ReadOnly Property PageIndex As Integer
+        Get
+            Return _CurrentPDF.Pages.IndexOf(Me)
+        End Get
+    End Property
+    ''' <summary>
     ''' This returns the live list, so changes made by callers affect the page and its ordering.
     ''' </summary>
     Public ReadOnly Property Lines As List(Of PDFLine)
@@ -293,50 +302,50 @@ Public Class PDFPage
         Return Result
     End Function
     Public Function SearchFirstWordItem(FirstWord As String, SearchSmooth As Boolean, SearchDirection As SearchDirection) As PDFLineItem
-        ' ItemSearchCore receives the page's index in Pages in this and every search below.
-        Return _ItemSearchCore.SearchFirstWordItem(FirstWord, SearchSmooth, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
+        ' ItemSearchCore receives PageIndex in this and every search below.
+        Return _ItemSearchCore.SearchFirstWordItem(FirstWord, SearchSmooth, Me.PageIndex, -1, SearchDirection)
     End Function
     Public Function SearchContainingItems(ContainingString As String, SearchSmooth As Boolean, SearchDirection As SearchDirection) As List(Of PDFLineItem)
-        Return _ItemSearchCore.SearchContainingItems(ContainingString, SearchSmooth, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
+        Return _ItemSearchCore.SearchContainingItems(ContainingString, SearchSmooth, Me.PageIndex, -1, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsBelow(FirstWord As String, SearchDirection As SearchDirection) As List(Of PDFLineItem)
         ' The short overloads default to StartsInRange and SearchSmooth True. Overloads
         ' without a direction search forward.
-        Return _ItemSearchCore.GetNextPDFLineItemsBelow(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsBelow(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, Me.PageIndex, -1, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsBelow(FirstWord As String) As List(Of PDFLineItem)
-        Return _ItemSearchCore.GetNextPDFLineItemsBelow(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection.Forward)
+        Return _ItemSearchCore.GetNextPDFLineItemsBelow(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, Me.PageIndex, -1, SearchDirection.Forward)
     End Function
     Public Function GetNextPDFLineItemsBelow(FirstWord As String, SearchOptions As GetNextPDFLineItemsBelowSearchOption, SearchSmooth As Boolean, SearchLineBelowFirstWord As Integer, SearchDirection As SearchDirection) As List(Of PDFLineItem)
-        Return _ItemSearchCore.GetNextPDFLineItemsBelow(FirstWord, SearchOptions, SearchSmooth, _CurrentPDF.Pages.IndexOf(Me), SearchLineBelowFirstWord, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsBelow(FirstWord, SearchOptions, SearchSmooth, Me.PageIndex, SearchLineBelowFirstWord, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsBelow(Of T)(FirstWord As String, SearchDirection As SearchDirection) As List(Of T)
-        Return _ItemSearchCore.GetNextPDFLineItemsBelow(Of T)(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsBelow(Of T)(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, Me.PageIndex, -1, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsBelow(Of T)(FirstWord As String) As List(Of T)
-        Return _ItemSearchCore.GetNextPDFLineItemsBelow(Of T)(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection.Forward)
+        Return _ItemSearchCore.GetNextPDFLineItemsBelow(Of T)(FirstWord, GetNextPDFLineItemsBelowSearchOption.StartsInRange, True, Me.PageIndex, -1, SearchDirection.Forward)
     End Function
     Public Function GetNextPDFLineItemsBelow(Of T)(FirstWord As String, SearchOptions As GetNextPDFLineItemsBelowSearchOption, SearchSmooth As Boolean, SearchLineBelowFirstWord As Integer, SearchDirection As SearchDirection) As List(Of T)
-        Return _ItemSearchCore.GetNextPDFLineItemsBelow(Of T)(FirstWord, SearchOptions, SearchSmooth, _CurrentPDF.Pages.IndexOf(Me), SearchLineBelowFirstWord, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsBelow(Of T)(FirstWord, SearchOptions, SearchSmooth, Me.PageIndex, SearchLineBelowFirstWord, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsRight(FirstWord As String, SearchDirection As SearchDirection) As List(Of PDFLineItem)
         ' The short overloads use 0.1 for both tolerances and SearchSmooth True.
-        Return _ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, 0.1D, 0.1D, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, 0.1D, 0.1D, True, Me.PageIndex, -1, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsRight(FirstWord As String) As List(Of PDFLineItem)
-        Return _ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, 0.1D, 0.1D, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection.Forward)
+        Return _ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, 0.1D, 0.1D, True, Me.PageIndex, -1, SearchDirection.Forward)
     End Function
     Public Function GetNextPDFLineItemsRight(FirstWord As String, LowerTolerance As Decimal, UpperTolerance As Decimal, SearchSmooth As Boolean, SearchDirection As SearchDirection) As List(Of PDFLineItem)
-        Return _ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, LowerTolerance, UpperTolerance, SearchSmooth, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, LowerTolerance, UpperTolerance, SearchSmooth, Me.PageIndex, -1, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsRight(Of T)(FirstWord As String, SearchDirection As SearchDirection) As List(Of T)
-        Return _ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, 0.1D, 0.1D, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, 0.1D, 0.1D, True, Me.PageIndex, -1, SearchDirection)
     End Function
     Public Function GetNextPDFLineItemsRight(Of T)(FirstWord As String) As List(Of T)
-        Return _ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, 0.1D, 0.1D, True, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection.Forward)
+        Return _ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, 0.1D, 0.1D, True, Me.PageIndex, -1, SearchDirection.Forward)
     End Function
     Public Function GetNextPDFLineItemsRight(Of T)(FirstWord As String, LowerTolerance As Decimal, UpperTolerance As Decimal, SearchSmooth As Boolean, SearchDirection As SearchDirection) As List(Of T)
-        Return _ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, LowerTolerance, UpperTolerance, SearchSmooth, _CurrentPDF.Pages.IndexOf(Me), -1, SearchDirection)
+        Return _ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, LowerTolerance, UpperTolerance, SearchSmooth, Me.PageIndex, -1, SearchDirection)
     End Function
     Private Class PDFLineComparer
         Implements IComparer(Of PDFLine)

@@ -523,39 +523,39 @@ Public Class PDFLine
     End Sub
 
     Public Function SearchFirstWordItem(FirstWord As String, SearchSmooth As Boolean, SearchDirection As alteTor.SearchDirection) As PDFLineItem
-        ' Every search gets the page's index in Pages together with this line's Index, which ties the search to
+        ' Every search gets the page's PageIndex together with this line's Index, which ties the search to
         ' this page and line.
-        Return Me._ItemSearchCore.SearchFirstWordItem(FirstWord, SearchSmooth, Me.PDFPage.PDF.Pages.IndexOf(Me.PDFPage), Me.Index, SearchDirection)
+        Return Me._ItemSearchCore.SearchFirstWordItem(FirstWord, SearchSmooth, Me.PDFPage.PageIndex, Me.Index, SearchDirection)
     End Function
 
     Public Function SearchContainingItems(ContainingString As String, SearchSmooth As Boolean, SearchDirection As alteTor.SearchDirection) As List(Of PDFLineItem)
-        Return Me._ItemSearchCore.SearchContainingItems(ContainingString, SearchSmooth, Me.PDFPage.PDF.Pages.IndexOf(Me.PDFPage), Me.Index, SearchDirection)
+        Return Me._ItemSearchCore.SearchContainingItems(ContainingString, SearchSmooth, Me.PDFPage.PageIndex, Me.Index, SearchDirection)
     End Function
 
     Public Function GetNextPDFLineItemsRight(FirstWord As String, SearchDirection As alteTor.SearchDirection) As List(Of PDFLineItem)
         ' These overloads use 0.1 for both tolerances and SearchSmooth True. The overloads without
         ' a direction search Forward.
-        Return Me._ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, 0.1D, 0.1D, True, Me.PDFPage.PDF.Pages.IndexOf(Me.PDFPage), Me.Index, SearchDirection)
+        Return Me._ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, 0.1D, 0.1D, True, Me.PDFPage.PageIndex, Me.Index, SearchDirection)
     End Function
 
     Public Function GetNextPDFLineItemsRight(FirstWord As String) As List(Of PDFLineItem)
-        Return Me._ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, 0.1D, 0.1D, True, Me.PDFPage.PDF.Pages.IndexOf(Me.PDFPage), Me.Index, alteTor.SearchDirection.Forward)
+        Return Me._ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, 0.1D, 0.1D, True, Me.PDFPage.PageIndex, Me.Index, alteTor.SearchDirection.Forward)
     End Function
 
     Public Function GetNextPDFLineItemsRight(FirstWord As String, LowerTolerance As Decimal, UpperTolerance As Decimal, SearchSmooth As Boolean, SearchDirection As alteTor.SearchDirection) As List(Of PDFLineItem)
-        Return Me._ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, LowerTolerance, UpperTolerance, SearchSmooth, Me.PDFPage.PDF.Pages.IndexOf(Me.PDFPage), Me.Index, SearchDirection)
+        Return Me._ItemSearchCore.GetNextPDFLineItemsRight(FirstWord, LowerTolerance, UpperTolerance, SearchSmooth, Me.PDFPage.PageIndex, Me.Index, SearchDirection)
     End Function
 
     Public Function GetNextPDFLineItemsRight(Of T)(FirstWord As String, SearchDirection As alteTor.SearchDirection) As List(Of T)
-        Return Me._ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, 0.1D, 0.1D, True, Me.PDFPage.PDF.Pages.IndexOf(Me.PDFPage), Me.Index, SearchDirection)
+        Return Me._ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, 0.1D, 0.1D, True, Me.PDFPage.PageIndex, Me.Index, SearchDirection)
     End Function
 
     Public Function GetNextPDFLineItemsRight(Of T)(FirstWord As String) As List(Of T)
-        Return Me._ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, 0.1D, 0.1D, True, Me.PDFPage.PDF.Pages.IndexOf(Me.PDFPage), Me.Index, alteTor.SearchDirection.Forward)
+        Return Me._ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, 0.1D, 0.1D, True, Me.PDFPage.PageIndex, Me.Index, alteTor.SearchDirection.Forward)
     End Function
 
     Public Function GetNextPDFLineItemsRight(Of T)(FirstWord As String, LowerTolerance As Decimal, UpperTolerance As Decimal, SearchSmooth As Boolean, SearchDirection As alteTor.SearchDirection) As List(Of T)
-        Return Me._ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, LowerTolerance, UpperTolerance, SearchSmooth, Me.PDFPage.PDF.Pages.IndexOf(Me.PDFPage), Me.Index, SearchDirection)
+        Return Me._ItemSearchCore.GetNextPDFLineItemsRight(Of T)(FirstWord, LowerTolerance, UpperTolerance, SearchSmooth, Me.PDFPage.PageIndex, Me.Index, SearchDirection)
     End Function
 
 End Class
