@@ -246,10 +246,8 @@ Partial Friend Class dlgAccountMapping
 
             e.Handled = True
 
-            Me._FormClosing = True
-            Me.DialogResult = DialogResult.Cancel   ' wird abgefangen im zugrundliegenden Code ===> Close!  
-            Me.Close()
-            If Me._AccountMappingID > -1 Then Me._CurrentAccountMappingRow.RejectChanges()
+            ' wird abgefangen im zugrundliegenden Code ===> Close!
+            Cancel_Button_Click(sender, EventArgs.Empty)
 
         End If
 
