@@ -1392,7 +1392,7 @@ Friend Class DatevCsvWriter
 			New DatevMasterdataFieldMapping(67, "IBAN-Nr. 3", FieldType.Text, 835),
 			New DatevMasterdataFieldMapping(68, "Leerfeld", FieldType.Text),
 			New DatevMasterdataFieldMapping(69, "SWIFT-Code 3", FieldType.Text, 836),
-			New DatevMasterdataFieldMapping(70, "Abw. Kontoinhaber 3", FieldType.Text, 837),
+			New DatevMasterdataFieldMapping(70, "Abw. Kontoinhaber 3", FieldType.Text, 837, 838),
 			New DatevMasterdataFieldMapping(71, "Kennz. Hauptbankverb. 3", FieldType.Text, 0),
 			New DatevMasterdataFieldMapping(72, "Bankverb 3 Gültig von", FieldType.Numeric),
 			New DatevMasterdataFieldMapping(73, "Bankverb 3 Gültig bis", FieldType.Numeric),
@@ -1529,7 +1529,7 @@ Friend Class DatevCsvWriter
 			New DatevMasterdataFieldMapping(204, "SWIFT-Code 9", FieldType.Text),
 			New DatevMasterdataFieldMapping(205, "Abw. Kontoinhaber 9", FieldType.Text),
 			New DatevMasterdataFieldMapping(206, "Kennz. Hauptbankverb. 9", FieldType.Text),
-			New DatevMasterdataFieldMapping(207, "Bankverb 9 Gültig von", FieldType.Text),
+			New DatevMasterdataFieldMapping(207, "Bankverb 9 Gültig von", FieldType.Numeric),
 			New DatevMasterdataFieldMapping(208, "Bankverb 9 Gültig bis", FieldType.Numeric),
 			New DatevMasterdataFieldMapping(209, "Bankleitzahl 10", FieldType.Text),
 			New DatevMasterdataFieldMapping(210, "Bankbezeichnung 10", FieldType.Text),
@@ -1881,7 +1881,7 @@ Friend Class DatevCsvWriter
 			result = Max(result, AppendMasterdataRow(paymentConditionRow, fieldMappings, fieldsToIgnore, sb))
 		End If
 
-		sb.Length -= 1
+		If sb.Length > 0 Then sb.Length -= 1
 		textWriter.WriteLine(sb)
 		Return result
 	End Function

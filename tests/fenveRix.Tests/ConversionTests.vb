@@ -137,12 +137,32 @@ Public Class ConversionTests
             Dim Files As String() = {
                 Put(Data, "ED00002", Vorlauf("009925") & "¶1,4,4,SELFy" & "t4400" & TX & "Erlöse 19%" & FS & "yz"),
                 Put(Data, "ED00003", Vorlauf("018925") & "¶1,4,4,SELFy" &
-                    $"t101{TX}1{FS}yt102{TX}10000{FS}yt103{TX}Müller GmbH{FS}yz")}
+                    $"t101{TX}1{FS}yt102{TX}10000{FS}yt103{TX}Müller GmbH{FS}yt837{TX}Karl{FS}yt838{TX}Kunz{FS}yz")}
 
             Assert.Equal(2, New MailingMapper(Data.Session).Convert(Files).FilesMapped)
 
             Assert.Equal("4400;""Erlöse 19%"";""de-DE""", Exported(Data, "EXTF_ED00002_SKBeschrift_*.csv")(2))
-            Assert.StartsWith("10000;""Müller GmbH"";"""";"""";"""";"""";""2"";", Exported(Data, "EXTF_ED00003_GP_Stamm_*.csv")(2))
+            Dim Person As String = Exported(Data, "EXTF_ED00003_GP_Stamm_*.csv")(2)
+            Assert.StartsWith("10000;""Müller GmbH"";"""";"""";"""";"""";""2"";", Person)
+            ' Bank 3's account holder in both its columns; bank 9's "valid from" a number field like its "valid to".
+            Assert.Equal({"""KarlKunz""", "", ""}, {Person.Split(";"c)(69), Person.Split(";"c)(206), Person.Split(";"c)(207)})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KnePaymentConditionWithAnInvalidDueTypeIsRefusedAndTheRunGoesOn()
+        Using Data As New TestMandate()
+            Setup(Data)
+            Dim Files As String() = {
+                Put(Data, "ED00004", Vorlauf("118125") & "¶1,4,4,SELFy" & $"t101{TX}1{FS}yt800{TX}10{FS}yt802{TX}32{FS}yz"),
+                Put(Data, "ED00002", Vorlauf("009925") & "¶1,4,4,SELFy" & "t4400" & TX & "Erlöse 19%" & FS & "yz")}
+
+            Dim Result = New MailingMapper(Data.Session).Convert(Files)
+
+            Assert.Equal({2, 1}, {Result.FilesRead, Result.FilesMapped})
+
+            Assert.True(File.Exists(Files(0)))
+            Assert.Contains("Ungültiger Wert im Feld ""802 - Rechnungsdatum"": ""32""", LogText(Data))
         End Using
     End Sub
 
