@@ -871,7 +871,7 @@ Public Class KNERead
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
                 ' Abbruch bei Skonto, Buchungstext, EU-Ident-Nr, EU-Steuersatz, Waehrungskennzeichen
-                If char1 = "h" Or char1 = Convert.ToChar(30) Or char1 = Convert.ToChar(186) Or char1 = "j" Or char1 = Convert.ToChar(179) Then
+                If char1 = "h" Or char1 = Convert.ToChar(30) Or char1 = Convert.ToChar(186) Or char1 = "j" Or char1 = Convert.ToChar(179) Or char1 = "y" Then
 
                     Dim Kostmenge As Decimal = 0
                     If Decimal.TryParse(searchString.Trim, Kostmenge) Then
@@ -900,7 +900,7 @@ Public Class KNERead
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
                 ' Abbruch bei Buchungstext, EU-Ident-Nr, EU-Steuersatz, Waehrungskennzeichen
-                If char1 = Convert.ToChar(30) Or char1 = Convert.ToChar(186) Or char1 = "j" Or char1 = Convert.ToChar(179) Then
+                If char1 = Convert.ToChar(30) Or char1 = Convert.ToChar(186) Or char1 = "j" Or char1 = Convert.ToChar(179) Or char1 = "y" Then
                     Position = i
                     Dim Skonto As Decimal = 0
                     If Decimal.TryParse(searchString.Trim, Skonto) Then
@@ -964,7 +964,7 @@ Public Class KNERead
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(179) Then
+                If char1 = Convert.ToChar(179) Or char1 = "y" Then
                     Position = i
 
                     Dim EuSteuerSatz As Decimal = 0

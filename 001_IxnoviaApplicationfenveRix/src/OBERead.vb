@@ -185,7 +185,7 @@ Public Class OBERead
                 DEHdRow.DatumVon = Buffer2.Substring(28, 6).Trim
                 DEHdRow.DatumBis = Buffer2.Substring(34, 6).Trim
                 DEHdRow.PrimanotaSeite = Buffer2.Substring(40, 3)
-                DEHdRow.Passwort = ReplaceDatevAsciiMutation(Buffer2.Substring(43, 3)).Trim
+                DEHdRow.Passwort = ReplaceDatevAsciiMutation(Buffer2.Substring(43, 4)).Trim
                 DEHdRow.Anwendungsinfo = ReplaceDatevAsciiMutation(Buffer2.Substring(47, 16)).Trim
                 DEHdRow.InputInfo = ReplaceDatevAsciiMutation(Buffer2.Substring(63, 16).Trim)
             End If
@@ -702,7 +702,7 @@ Public Class OBERead
                     Or Zeichen = System.Convert.ToChar(System.Convert.ToChar(30)) _
                     Or Zeichen = System.Convert.ToChar(186) _
                     Or Zeichen = "j" _
-                    Or Zeichen = "o" Then
+                    Or Zeichen = "o" Or Zeichen = "y" Then
                     LastPosition = Position
                     DEBuRow.Kost1 = Text.Trim
                     Exit For
@@ -722,7 +722,7 @@ Public Class OBERead
                     Or Zeichen = System.Convert.ToChar(System.Convert.ToChar(30)) _
                     Or Zeichen = System.Convert.ToChar(186) _
                     Or Zeichen = "j" _
-                    Or Zeichen = "o" Then
+                    Or Zeichen = "o" Or Zeichen = "y" Then
                     LastPosition = Position
                     DEBuRow.Kost2 = Text.Trim
                     Exit For
@@ -741,7 +741,7 @@ Public Class OBERead
                 If Zeichen = System.Convert.ToChar(30) _
                     Or Zeichen = System.Convert.ToChar(186) _
                     Or Zeichen = "j" _
-                    Or Zeichen = "o" Then
+                    Or Zeichen = "o" Or Zeichen = "y" Then
                     LastPosition = Position
                     Dim Skonto As Decimal
 
@@ -806,7 +806,7 @@ Public Class OBERead
             LastPosition = LastPosition + 1
             For Position = LastPosition To Satz.Length - 1
                 Zeichen = Satz.Substring(Position, 1)
-                If Zeichen = "o" Then
+                If Zeichen = "o" Or Zeichen = "y" Then
                     LastPosition = Position
                     Try
                         ' "1900" becomes 19 and is formatted with the current culture's decimal
@@ -1019,7 +1019,7 @@ Public Class OBERead
 
     ''' <summary>
     ''' Layout: "t", then the account number up to 30, "u" or "y". Then the name between 30 and 28
-    ''' (or "y"). Then, after "u", VerdichtungKorrektur up to "y". Fields whose label is missing
+    ''' (a "y" in it is text). Then, after "u", VerdichtungKorrektur up to "y". Fields whose label is missing
     ''' stay unset.
     ''' </summary>
     Private Sub GetDEKontenstammRowFromKontenStammSatz(ByVal Satz As String, ByRef DERow As DEKontenStammDatenRow)
@@ -1053,7 +1053,7 @@ Public Class OBERead
             LastPosition = LastPosition + 1
             For Position = LastPosition To Satz.Length - 1
                 Zeichen = Satz.Substring(Position, 1)
-                If Zeichen = System.Convert.ToChar(28) Or Zeichen = System.Convert.ToChar("y") Then
+                If Zeichen = System.Convert.ToChar(28) Then
                     LastPosition = Position
                     DERow.KontoBezeichnung = ReplaceDatevAsciiMutation(Text.Trim)
                     LastPosition = LastPosition + 1
@@ -1295,7 +1295,7 @@ Public Class OBERead
 
     ''' <summary>
     ''' Same layout as the account record: "t", then the code up to 30, "u" or "y". Then the value
-    ''' between 30 and 28 (or "y"). Then, after "u", VerdichtungKorrektur up to "y". All three
+    ''' between 30 and 28 (a "y" in it is text). Then, after "u", VerdichtungKorrektur up to "y". All three
     ''' outputs start empty, so missing parts come back as "".
     ''' </summary>
     Private Sub GetDEPersonenstammRowFromPersonenStammSatz(ByVal satz As String, ByRef Kennziffer As String, ByRef KennzifferWert As String, ByRef VerdichtungKorrektur As String)
@@ -1332,7 +1332,7 @@ Public Class OBERead
             LastPosition = LastPosition + 1
             For Position = LastPosition To satz.Length - 1
                 Zeichen = satz.Substring(Position, 1)
-                If Zeichen = System.Convert.ToChar(28) Or Zeichen = "y" Then
+                If Zeichen = System.Convert.ToChar(28) Then
                     LastPosition = Position
                     KennzifferWert = ReplaceDatevAsciiMutation(Text.Trim)
                     LastPosition = LastPosition + 1

@@ -114,7 +114,8 @@ Public Class ConversionTests
             Setup(Data)
             Dim Infos As String = String.Concat(Enumerable.Range(1, 5).Select(Function(n) $"·Art{n}{FS}¸Inhalt{n}{FS}y"))
             Dim Bookings As String = Vorlauf("000125", "010125311225001") & "µ1,4,4,SELFy" &
-                "+11900l3a8400½RE1" & FS & "d0101e1200" & TX & "Verkauf Müller" & FS & "y" & Infos & "-5000a1200d0201e10000y"
+                "+11900l3a8400½RE1" & FS & "d0101e1200" & TX & "Verkauf Müller" & FS & "y" & Infos & "-5000a1200d0201e10000y" &
+                "+300a8400d0301e1200k500y-300a8400d0301e1200h300y"
             Dim Files As String() = {Put(Data, "ED00001", Bookings & "x6900yz"), Put(Data, "ED00002", Bookings & "x1yz")}
 
             Dim Result = New MailingMapper(Data.Session).Convert(Files)
@@ -125,6 +126,8 @@ Public Class ConversionTests
             Assert.StartsWith("119,00;""S"";"""";;;"""";1200;8400;""3"";0101;""RE1"";"""";;""Verkauf Müller"";", Lines(2))
             Assert.Contains("""Art5"";""Inhalt5"";""Buchungssatznummer"";""1""", Lines(2))
             Assert.StartsWith("50,00;""H"";"""";;;"""";10000;1200;"""";0201;", Lines(3))
+            ' Kost-Menge and Skonto as the last field before the record's end "y".
+            Assert.Equal({"5,00", "3,00"}, {Lines(4).Split(";"c)(38), Lines(5).Split(";"c)(12)})
             Assert.Contains("Die Mandanten-Endsumme (0,01) stimmt nicht mit der Summe der Buchungen (69,00) überein.", LogText(Data))
             Assert.Equal(2, Archived(Data).Length)
         End Using
@@ -171,13 +174,31 @@ Public Class ConversionTests
         Using Data As New TestMandate()
             Setup(Data)
             Dim DE As String = Put(Data, "DE00001", Vorlauf("000125", "010125311225001") &
-                "+11900a908400d0101e1200" & TX & "Miete" & FS & "y-5000a1200d0602e10001yx6900yz")
+                "+11900a908400d0101e1200" & TX & "Miete" & FS & "y-5000a1200d0602e10001y" &
+                "+300a8400d0301e1200f100y-300a8400d0301e1200h300yx6900yz")
 
             Assert.Equal(1, New MailingMapper(Data.Session).Convert({DE}).FilesMapped)
 
             Dim Lines As String() = Exported(Data, "EXTF_DE00001_Buchungsstapel_*.csv")
             Assert.StartsWith("119,00;""S"";"""";;;"""";1200;08400;""9"";0101;"""";"""";;""Miete"";", Lines(2))
             Assert.StartsWith("50,00;""H"";"""";;;"""";10001;1200;"""";0602;", Lines(3))
+            ' Kost1 and Skonto as the last field before the record's end "y".
+            Assert.Equal({"""100""", "3,00"}, {Lines(4).Split(";"c)(36), Lines(5).Split(";"c)(12)})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ObeAccountAndPersonNamesKeepTheirY()
+        Using Data As New TestMandate()
+            Setup(Data)
+            Dim Files As String() = {
+                Put(Data, "DE00002", Vorlauf("009925") & "t4400" & TX & "Hypothekenzinsen" & FS & "yz"),
+                Put(Data, "DE00003", Vorlauf("018925") & $"t101{TX}1{FS}yt102{TX}10000{FS}yt103{TX}Meyer GmbH{FS}yz")}
+
+            Assert.Equal(2, New MailingMapper(Data.Session).Convert(Files).FilesMapped)
+
+            Assert.Equal("4400;""Hypothekenzinsen"";""de-DE""", Exported(Data, "EXTF_DE00002_SKBeschrift_*.csv")(2))
+            Assert.StartsWith("10000;""Meyer GmbH"";", Exported(Data, "EXTF_DE00003_GP_Stamm_*.csv")(2))
         End Using
     End Sub
 
