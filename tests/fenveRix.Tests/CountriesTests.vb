@@ -11,6 +11,9 @@ Public Class CountriesTests
             Assert.Equal(5.0, vats(0).Percentage)
             Assert.Equal(16.0, vats(1).Percentage)
             Assert.Equal(19D, list.FindByCountryCode("DE").GetNormalVATRate(New Date(2021, 1, 1)))
+            Assert.Equal(21D, list.FindByCountryCode("LV").GetNormalVATRate(New Date(2013, 1, 1)))
+            Assert.Equal({15D, 18D}, {list.FindByCountryCode("CY").GetNormalVATRate(New Date(2012, 2, 1)), list.FindByCountryCode("CY").GetNormalVATRate(New Date(2013, 6, 1))})
+            Assert.Equal(36203D, CType(list.FindByCountryCode("LT"), EUCountry).DeliverationLimit(New Date(2015, 6, 1)).LimitAmountEUR)
         End Using
     End Sub
 
@@ -21,6 +24,8 @@ Public Class CountriesTests
             Assert.IsType(Of EUCountry)(list.FindByCountryCode("FR"))
             Assert.Null(list.FindByCountryCode("QQ"))
             Assert.Equal("Amerikanisch Samoa", list.FindByCountryCode("AS").CountryName)
+            Assert.Equal("RW", list.FindByCountryCode("RW").CountryIsoCode3166Alpha2)
+            Assert.Equal({"Argentinien", "Nepal", "Sri Lanka"}, {"RA", "NPL", "LKA"}.Select(Function(c) list.FindByCountryCode(c).CountryName))
             Assert.Throws(Of ApplicationException)(Function() list.FindByCountryCode(" "))
             Assert.True(list.ExistsEUCountryISO2("at"))
             Assert.False(list.ExistsEUCountryISO2("CH"))
