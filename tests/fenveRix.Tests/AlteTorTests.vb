@@ -82,6 +82,13 @@ Public Class AlteTorTests
                                                 Sequence({"Ende"}, TableSequenceLine.TableTerminationSequenceSearchMode.Part), Columns)
         Dim Grid = Pdf.GetTable(Description).ToArray()
         Assert.Equal(New String(,) {{"Pos", "Artikel", "Menge"}, {"1", "Äpfel", "10"}, {"2", "Kirschsaft", "20"}}, Grid)
+
+        ' A footer of two lines whose upper line is the page's first line; the table ends with it.
+        Dim Footer As New TableTerminationSequence(New List(Of TableSequenceLine) From {
+            New TableSequenceLine({"Ende"}.ToList, TableSequenceLine.TableTerminationSequenceSearchMode.Part),
+            New TableSequenceLine({"Summe"}.ToList, TableSequenceLine.TableTerminationSequenceSearchMode.Part)}, True)
+        Dim Sum = _Tor.AddPDF(CreatePdf("sum.pdf", "Summe 30", "Ende"), "").GetTable(New TableDescription("Summe", Nothing, New List(Of TableTerminationSequence) From {Footer}, Columns))
+        Assert.Equal(New String(,) {{"Pos", "Artikel", "Menge"}, {"Summe", "30", Nothing}}, Sum.ToArray())
     End Sub
 
     <Fact>

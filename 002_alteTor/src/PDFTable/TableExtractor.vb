@@ -350,7 +350,7 @@ Namespace PDFTable
 
                     If SequenceLine < SequenceLineCount Then
 
-                        If CurrentPDFLine.Index - 1 > 0 Then
+                        If CurrentPDFLine.Index - 1 >= 0 Then
 
                             SequenceLine += 1
 
