@@ -184,6 +184,7 @@ Friend Class AccountMappings
                     ' the table stays empty and the work file is not deleted.
                     _Session.DataSet.tabAccountMappings.Clear()
                     _Session.DataSet.tabAccountMappings.ReadXml(SourceFilename)
+                    _Session.DataSet.tabAccountMappings.AcceptChanges()
 
                     If IO.File.Exists(SourceFilename) Then
                         IO.File.Delete(SourceFilename)

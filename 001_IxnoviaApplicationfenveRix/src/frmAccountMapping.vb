@@ -368,6 +368,8 @@ Friend Class frmAccountMapping
                 ' Fall abfangen: kein Mandant ausgewählt
                 If frmCopyAccountMappings.MandateID <> -1 Then
                     _AccountMappings.CopyAccountMappings(frmCopyAccountMappings.MandateID)
+                    SetDataSource()
+                    ShowControls()
                 End If
 
             End If

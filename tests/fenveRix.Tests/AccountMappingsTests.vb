@@ -63,18 +63,27 @@ Public Class AccountMappingsTests
     End Sub
 
     <Fact>
-    Public Sub MappingsAreCopiedFromTheMandateChosen()
-        Using Data As New TestMandate()
-            Dim SourceID As Integer = Data.Session.MandateID
+    Public Sub MappingsAreCopiedFromTheMandateChosenAndCanBeEditedThere()
+        Using Data As New TestMandate(), Host As New Form()
             AddMapping(Mappings(Data), 1200, "1300")
             Data.Session.Save(False)
             Data.Converter.CreateNewSession(Data.Converter.AddMandate())
-            Using Dialog As New dlgCopyAccountMappings(Data.Session.AccountMappings)
-                Dialog.Show()
-                Assert.Equal(SourceID, Dialog.MandateID)
-                Data.Session.AccountMappings.CopyAccountMappings(Dialog.MandateID)
+            Dim Logic As AccountMappings = Data.Session.AccountMappings
+            Using Page As New frmAccountMapping(Logic), Clicker As New Timer With {.Interval = 100, .Enabled = True}
+                Host.Controls.Add(Page)
+                Host.Show()
+                Page.Show()
+                ' The copy dialog proposes the other mandate; OK as a user does.
+                AddHandler Clicker.Tick, Sub() Application.OpenForms.OfType(Of dlgCopyAccountMappings).FirstOrDefault()?.OK_Button.PerformClick()
+                Page.ToolStripButtonCopyMappings.PerformClick()
+                Assert.True(Page.ToolStripButtonEditAccountMapping.Enabled)
             End Using
-            Assert.Equal("1300", Data.Session.AccountMappings.AccountMappingsView(0)("NewAccount"))
+            ' Cancelling the edit of a copied mapping keeps it.
+            Using Dialog As New dlgAccountMapping(Logic, CInt(Logic.AccountMappingsView(0)("AccountMappingID")))
+                AddHandler Dialog.Shown, Sub() Dialog.Cancel_Button.PerformClick()
+                Dialog.ShowDialog()
+            End Using
+            Assert.Equal("1300", Logic.AccountMappingsView.Cast(Of DataRowView).Single()("NewAccount"))
         End Using
     End Sub
 
