@@ -250,7 +250,8 @@ Public Class frmMain
                 archivePath = _Session.GetArchivePathWithDate(archivePath)
 
                 localLogFilePath = _Session.Log.LogToFile(archivePath)
-                Diagnostics.Process.Start(localLogFilePath)
+                ' Mono opens no document by its own name, so on Linux the desktop's xdg-open does (its path with slashes).
+                If Environment.OSVersion.Platform = PlatformID.Unix Then Diagnostics.Process.Start("xdg-open", """" & localLogFilePath.Replace("\", "/") & """") Else Diagnostics.Process.Start(localLogFilePath)
 
                 If DoIt = True Then
                     ' auto print?
