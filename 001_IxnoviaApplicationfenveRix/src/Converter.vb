@@ -125,7 +125,7 @@ Partial Friend Class Converter
     End Property
 
     ''' <summary>
-    ''' The mandates for the selection combo, sorted by number; shows "Entry", keeps "MandateID".
+    ''' The mandates for the selection combo, sorted by MandateNo (as text); shows "Entry", keeps "MandateID".
     ''' </summary>
     Friend ReadOnly Property MandateSelectionListView As DataView
         Get
