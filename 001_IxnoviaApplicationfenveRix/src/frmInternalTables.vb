@@ -31,6 +31,8 @@ Friend Class frmInternalTables
 
     Private Sub frmInternalTables_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         _Shown = True
+        ' Shows the table that the list selected in the constructor.
+        ToolStripComboBoxTables_SelectedIndexChanged(Me, EventArgs.Empty)
     End Sub
 
     Private Sub ToolStripComboBoxTables_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ToolStripComboBoxTables.SelectedIndexChanged

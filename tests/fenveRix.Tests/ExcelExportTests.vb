@@ -27,4 +27,22 @@ Public Class ExcelExportTests
         Assert.Equal({"Name|Betrag|Datum|Aktiv", "Meier|1234,5|01.03.2024|x", "Huber|0|31.12.2024|", "|0||"}, lines)
     End Sub
 
+    <Fact>
+    Public Sub InternalTablesShowTheFirstTableAndExportIt()
+        Dim Ds As New DataSet
+        Ds.Tables.Add("Beta").Columns.Add("Wert")
+        Ds.Tables.Add("Alpha").Columns.Add("Name")
+        Ds.Tables("Alpha").Rows.Add("Meier")
+        Dim before = Directory.GetFiles(Path.GetTempPath(), "Excel_*.txt")
+        Using Tables As New Ixnovia.Application.fenveRix.frmInternalTables(Ds)
+            Tables.Show()
+            Application.DoEvents()
+            Assert.Same(Ds.Tables("Alpha"), Tables.DataGridView1.DataSource)
+            Tables.ToolStripButtonExportToExcel.PerformClick()
+        End Using
+        Dim sheet = Directory.GetFiles(Path.GetTempPath(), "Excel_*.txt").Except(before).Single()
+        Assert.Equal({"Name", "Meier", ""}, File.ReadAllLines(sheet))
+        File.Delete(sheet)
+    End Sub
+
 End Class
