@@ -141,7 +141,28 @@ Partial Friend Class dlgAccountMapping
 
                 End If
 
-            Case DialogResult.Cancel
+            ' Abort leaves the row exactly as the bindings left it, neither committed nor
+            ' reverted.
+            Case DialogResult.Abort
+
+                ' Nichts tun 
+
+        End Select
+
+    End Sub
+
+    ''' <summary>
+    ''' Closing validates the boxes and writes them into the row (Mono) after FormClosing, so a
+    ''' mapping closed by Abbrechen, Esc or the window's close box (DialogResult None under Mono)
+    ''' is dropped or reverted once the dialog is hidden.
+    ''' </summary>
+    Private Sub dlgAccountMapping_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
+
+        If Me.Visible Then Return
+
+        Select Case Me.DialogResult
+
+            Case DialogResult.Cancel, DialogResult.None
 
                 Select Case Me._AccountMappingID
 
@@ -161,12 +182,6 @@ Partial Friend Class dlgAccountMapping
 
                 End Select
 
-            ' Abort leaves the row exactly as the bindings left it, neither committed nor
-            ' reverted.
-            Case DialogResult.Abort
-
-                ' Nichts tun 
-
         End Select
 
     End Sub
@@ -175,7 +190,7 @@ Partial Friend Class dlgAccountMapping
 
         Me._FormClosing = True
         Me.DialogResult = DialogResult.Retry
-        Me.Close()
+        If Me.DialogResult <> DialogResult.None Then Me.Close()
 
     End Sub
 
@@ -183,7 +198,9 @@ Partial Friend Class dlgAccountMapping
 
         Me._FormClosing = True
         Me.DialogResult = DialogResult.OK
-        Me.Close()
+        ' Under Mono, setting DialogResult already runs FormClosing; a refused close sets it back to
+        ' None, and Close would then close the dialog all the same.
+        If Me.DialogResult <> DialogResult.None Then Me.Close()
 
     End Sub
 
@@ -196,9 +213,6 @@ Partial Friend Class dlgAccountMapping
         Me._FormClosing = True
         Me.DialogResult = DialogResult.Cancel
         Me.Close()
-        ' Closing validates the boxes, which writes them to the row again (Mono), so an edited
-        ' mapping is reverted after it.
-        If Me._AccountMappingID > -1 Then Me._CurrentAccountMappingRow.RejectChanges()
 
     End Sub
 
@@ -219,7 +233,7 @@ Partial Friend Class dlgAccountMapping
                 Me.Validate()
                 Me._FormClosing = True
                 Me.DialogResult = DialogResult.Retry   ' wird abgefangen im zugrundliegenden Code ===> rekursives Speichern! 
-                Me.Close()
+                If Me.DialogResult <> DialogResult.None Then Me.Close()
 
             End If
 
@@ -234,7 +248,7 @@ Partial Friend Class dlgAccountMapping
                 Me.Validate()
                 Me._FormClosing = True
                 Me.DialogResult = DialogResult.OK   ' wird abgefangen im zugrundliegenden Code ===> Speichern und Close! 
-                Me.Close()
+                If Me.DialogResult <> DialogResult.None Then Me.Close()
 
             End If
 

@@ -44,17 +44,27 @@ Public Class AccountMappingsTests
 
     <Fact>
     Public Sub CancelDropsANewMappingAndRevertsAnEditedOne()
-        Using Data As New TestMandate()
+        Using Data As New TestMandate(), Answerer As New Timer With {.Interval = 100, .Enabled = True}
+            ' The messages are answered with OK, as a user does.
+            AddHandler Answerer.Tick, Sub() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm")?.Close()
             Dim Logic As AccountMappings = Mappings(Data)
             Dim Row As DataSession.tabAccountMappingsRow = AddMapping(Logic, 1200, "1300")
-            For Each ID As Integer In {Row.AccountMappingID, -1}
-                Using Dialog As New dlgAccountMapping(Logic, ID)
-                    ' As a user does: typed into the box that has the focus, then Abbrechen.
+            For Each Edit In {(Row.AccountMappingID, "777777"), (Row.AccountMappingID, "12x"), (-1, "777777")}
+                Using Dialog As New dlgAccountMapping(Logic, Edit.Item1)
+                    Dim OpenAfterRefusedOK As Boolean = True
+                    ' As a user does: typed into the box that has the focus, then Abbrechen. The invalid
+                    ' account is left by Tab and refused by OK first, which keeps the dialog open.
                     AddHandler Dialog.Shown, Sub()
-                                                 Dialog.ActiveControl.Text = "777777"
+                                                 Dialog.ActiveControl.Text = Edit.Item2
+                                                 If Edit.Item2 = "12x" Then
+                                                     Dialog.SelectNextControl(Dialog.ActiveControl, True, True, True, True)
+                                                     Dialog.OK_Button.PerformClick()
+                                                     OpenAfterRefusedOK = Dialog.Visible
+                                                 End If
                                                  Dialog.Cancel_Button.PerformClick()
                                              End Sub
                     Assert.Equal(DialogResult.Cancel, Dialog.ShowDialog())
+                    Assert.True(OpenAfterRefusedOK)
                 End Using
             Next
             Assert.Equal(1, Logic.AccountMappingsView.Count)
