@@ -231,9 +231,8 @@ Partial Friend Class dlgAccountMapping
                 ' Validate runs while _FormClosing is still False, so the focused box is checked
                 ' and its value pushed into the row before closing.
                 Me.Validate()
-                Me._FormClosing = True
-                Me.DialogResult = DialogResult.Retry   ' wird abgefangen im zugrundliegenden Code ===> rekursives Speichern! 
-                If Me.DialogResult <> DialogResult.None Then Me.Close()
+                ' wird abgefangen im zugrundliegenden Code ===> rekursives Speichern!
+                ButtonNextAccountMapping_Click(sender, EventArgs.Empty)
 
             End If
 
@@ -246,9 +245,8 @@ Partial Friend Class dlgAccountMapping
                 e.Handled = True
 
                 Me.Validate()
-                Me._FormClosing = True
-                Me.DialogResult = DialogResult.OK   ' wird abgefangen im zugrundliegenden Code ===> Speichern und Close! 
-                If Me.DialogResult <> DialogResult.None Then Me.Close()
+                ' wird abgefangen im zugrundliegenden Code ===> Speichern und Close!
+                OK_Button_Click(sender, EventArgs.Empty)
 
             End If
 
