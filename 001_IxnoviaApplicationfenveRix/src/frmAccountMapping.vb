@@ -33,7 +33,7 @@ Friend Class frmAccountMapping
         _AccountMappings = LogicObject
 
         _ErrorProvider = New ErrorProvider()
-        ' 0 keeps the error icon from blinking.
+        ' NeverBlink keeps the error icon from blinking.
         _ErrorProvider.BlinkStyle = ErrorBlinkStyle.NeverBlink
 
         ' apply toolstrip design

@@ -25,7 +25,7 @@ Friend Class frmMandateSettings
         _MandateSettings = LogicObject
 
         _ErrorProvider = New ErrorProvider
-        ' A rate of 0 keeps the error icon from blinking.
+        ' NeverBlink keeps the error icon from blinking.
         _ErrorProvider.BlinkStyle = ErrorBlinkStyle.NeverBlink
 
         SetDataBindings()
