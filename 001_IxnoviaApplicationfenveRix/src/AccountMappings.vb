@@ -292,6 +292,10 @@ Friend Class AccountMappings
         Dim tColumnName As String = ""
         tColumnName = Universal.GetControlDataProperty(c)
 
+        ' A new account is range-checked by its own row's old account, found by the ID passed.
+        Dim MappingRow As DataSession.tabAccountMappingsRow = _Session.DataSet.tabAccountMappings.FindByAccountMappingID(MandateID)
+        If tColumnName = "NewAccount" AndAlso MappingRow IsNot Nothing Then Validate(MappingRow.OldAccount.ToString, "OldAccount")
+
         Result = Validate(tValue, tColumnName)
 
         Return Result
@@ -329,7 +333,7 @@ Friend Class AccountMappings
                 End If
                 ' NewAccount validation reads this flag, so OldAccount must be validated before
                 ' NewAccount on the same instance. In Validate(row) that depends on the table's
-                ' column order. A single-field check uses whatever account was validated last.
+                ' column order; Validate(control) first validates the old account of its row.
                 ' Example: with a corrected length of 4, "1200" counts as impersonal and "12000"
                 ' as personal.
                 _isImpersonalAccount = (Value.Length <= SettingsRow.OldImpersonalAccountsLengthCorrected)

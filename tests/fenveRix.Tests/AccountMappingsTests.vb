@@ -131,6 +131,11 @@ Public Class AccountMappingsTests
             Assert.Empty(Texts(AddMapping(Logic, 1201, "")))
             Assert.Empty(Texts(AddMapping(Logic, 12000, "-1")))
             Assert.Single(Texts(AddMapping(Logic, 12001, "")))
+            ' The dialog checks a new account by its own row's old account, not by the one validated last.
+            Using Dialog As New dlgAccountMapping(Logic, AddMapping(Logic, 1202, "").AccountMappingID)
+                Dialog.TextBoxNewAccountNo.Text = "1400"
+                Assert.True(Logic.Validate(Dialog.TextBoxNewAccountNo, Dialog.AccountMappingID).IsValid)
+            End Using
         End Using
     End Sub
 
