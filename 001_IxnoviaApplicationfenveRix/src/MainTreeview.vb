@@ -73,6 +73,8 @@ Class MainTreeview
             _Session = Session
 
             RemoveForms()
+            ' The account mappings node is not in Nodes while it is hidden.
+            RemoveForm(_AccountMappingsNode)
 
             If _Session Is Nothing Then
                 BuildTree = False
@@ -216,6 +218,7 @@ Class MainTreeview
 
             If Not n.Nodes Is Nothing Then
                 ReturnNode = InnerGetNode(n.Nodes, FormName)
+                If ReturnNode IsNot Nothing Then Exit For
             End If
         Next
 

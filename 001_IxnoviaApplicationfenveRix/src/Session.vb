@@ -92,6 +92,8 @@ Friend Class Session
             Throw ex
 
         Catch ex As Exception
+            ' The data loaded before the failure is unlocked again.
+            _XMLDBManager?.Close()
             Throw New SessionInitFailedException(
                 Converter.Messenger.Message(8).Text(MandateName, MandateNo, ex.Message & ControlChars.NewLine & ex.StackTrace))
         End Try

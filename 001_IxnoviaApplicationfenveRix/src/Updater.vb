@@ -45,7 +45,7 @@ Friend Class Updater
         Dim fNames As String() = IO.Directory.GetFiles(DataPath)
         If Not fNames Is Nothing AndAlso fNames.Length > 0 Then
             For Each fName As String In fNames
-                If fName.ToUpper.Contains("_SIC") Then
+                If IO.Path.GetFileName(fName).ToUpper.Contains("_SIC") Then
                     IO.File.Delete(fName)
                 End If
             Next
@@ -89,7 +89,13 @@ Friend Class Updater
                 If originalVersion.Length = 0 Then
                     originalVersion = CurrentDataBaseVersion
                 End If
-                Update_To_18_1_1(ds)
+                Try
+                    Update_To_18_1_1(ds)
+                Catch
+                    ' Mandate files already updated get their backup back.
+                    RestoreBackupData(backupDirectory)
+                    Throw
+                End Try
                 CurrentDataBaseVersion = "18.1.1"
                 success = True
             End If
@@ -97,8 +103,8 @@ Friend Class Updater
 
         ' Prüfen, ob erwünschte Versionsnummer erreicht wurde
         If updated AndAlso Not CurrentDataBaseVersion = RequiredDataBaseVersion Then
-            ' Throwing here leaves the backup directory in place and the main file unwritten.
-            ' Mandate files may already carry the new version.
+            ' The backup is restored and removed; the main file stays unwritten.
+            RestoreBackupData(backupDirectory)
             Throw New ApplicationException("Die Datenbank konnte nicht von Version " &
                                            CurrentDataBaseVersion & " auf die Version " & RequiredDataBaseVersion &
                                            " aktualisiert werden!")

@@ -23,13 +23,22 @@ Public Class ConverterTests
     <Fact>
     Public Sub StartBringsOlderDataUpToTheCurrentVersion()
         Using Data As New TestMandate()
-            Dim ID As String = Data.Session.MandateID.ToString
+            Dim ID As String = Data.Session.MandateID.ToString, Missing As String = Data.Converter.AddMandate().ToString
             Data.Converter.Save(False, True)
             Data.Converter.Dispose()
+            ' A data folder whose own name holds "_SIC" keeps its files.
+            Dim DataPath As String = Data.DataPath & "_SIC"
+            IO.Directory.Move(Data.DataPath, DataPath)
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\ixnovia\fenveRix\Settings").SetValue("DataPath", DataPath)
             For Each FileName As String In {"fenveRix.XML", ID & ".XML"}
-                Dim Xml As String = IO.File.ReadAllText(IO.Path.Combine(Data.DataPath, FileName))
-                IO.File.WriteAllText(IO.Path.Combine(Data.DataPath, FileName), Xml.Replace("<Version>18.1.1</Version>", "<Version>17.12.1</Version>"))
+                Dim Xml As String = IO.File.ReadAllText(IO.Path.Combine(DataPath, FileName))
+                IO.File.WriteAllText(IO.Path.Combine(DataPath, FileName), Xml.Replace("<Version>18.1.1</Version>", "<Version>17.12.1</Version>"))
             Next
+            ' A missing mandate file stops the update, and the files updated before get their backup back.
+            Assert.Throws(Of ConverterInitFailedException)(Sub() Call New Converter().Init())
+            Assert.Contains("<Version>17.12.1</Version>", IO.File.ReadAllText(IO.Path.Combine(DataPath, ID & ".XML")))
+            Assert.Empty(IO.Directory.GetDirectories(DataPath))
+            IO.File.Copy(IO.Path.Combine(DataPath, ID & ".XML"), IO.Path.Combine(DataPath, Missing & ".XML"))
 
             Dim Again As New Converter()
             Again.Init()
@@ -78,6 +87,21 @@ Public Class ConverterTests
     End Sub
 
     <Fact>
+    Public Sub AMandateOfAnotherVersionIsRefusedEachTime()
+        Using Data As New TestMandate()
+            Dim First As Integer = Data.Session.MandateID, Other As Integer = Data.Converter.AddMandate()
+            Data.Converter.CreateNewSession(Other)
+            Data.Converter.CreateNewSession(First)
+            Dim FileName As String = IO.Path.Combine(Data.DataPath, Other & ".XML")
+            IO.File.WriteAllText(FileName, IO.File.ReadAllText(FileName).Replace("<Version>18.1.1</Version>", "<Version>17.12.1</Version>"))
+            ' The refusal unlocks the mandate again, so the next try is not refused as locked.
+            For Each Attempt As Integer In {1, 2}
+                Assert.Throws(Of SessionInitFailedException)(Sub() Data.Converter.CreateNewSession(Other))
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DeleteMandateRemovesItsFileAndEntry()
         Using Data As New TestMandate()
             Dim ID As Integer = Data.Session.MandateID
@@ -95,6 +119,11 @@ Public Class ConverterTests
             Assert.Equal({"  Neuer Mandant (1)", "Einstellungen"}, Tree.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
             Tree.SetAccountMappingNodeVisibility(True)
             Assert.Equal("Kontenüberleitungen", Tree.Nodes(2).Text)
+            ' A rebuild closes the mapping page also while its node is hidden.
+            Dim Page As Form = DirectCast(Tree.Nodes(2).Tag, NodeTagInfo).Form
+            Tree.SetAccountMappingNodeVisibility(False)
+            Tree.Build(Data.Session)
+            Assert.True(Page.IsDisposed)
         End Using
     End Sub
 
