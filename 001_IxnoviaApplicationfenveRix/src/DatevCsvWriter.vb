@@ -173,10 +173,10 @@ Friend Class DatevCsvWriter
 				Select Case info.InfoType
 					Case "D_L+L-Art"
 						' Only the first underscore splits, so "12_3%" gives Sachverhalt "12"
-						' and Funktionsergänzung "3%". The contents must contain an
-						' underscore, because index 1 is read unconditionally.
+						' and Funktionsergänzung "3%"; without an underscore the
+						' Funktionsergänzung is empty.
 						Dim sachverhalt As String = info.InfoContents.Split(New String() {"_"}, 2, StringSplitOptions.None)(0)
-						Dim funktionsergaenzung As String = info.InfoContents.Split(New String() {"_"}, 2, StringSplitOptions.None)(1)
+						Dim funktionsergaenzung As String = String.Concat(info.InfoContents.Split(New String() {"_"}, 2, StringSplitOptions.None).Skip(1))
 						' Every percent sign becomes a zero, so "3%" turns into "30".
 						funktionsergaenzung = funktionsergaenzung.Replace("%", "0")
 						' Dictionary.Add throws on a duplicate key, so each of these info
@@ -1166,9 +1166,9 @@ Friend Class DatevCsvWriter
 			strWriter.Flush()
 			strWriter.Close()
 			fileWriter.Close()
-			_CountAccountDescriptionsOK += 1
+			_CountMasterdataOK += 1
 		Else
-			_CountAccountDescriptionsError += 1
+			_CountMasterdataError += 1
 		End If
 		Return result
 	End Function

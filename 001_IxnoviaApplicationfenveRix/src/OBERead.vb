@@ -257,6 +257,7 @@ Public Class OBERead
                 mes = ex.InnerException.Message
             End If
             _log.AddLogEntry(LogTypes.Failure, "ReadDEHeader Filename =" + Path.GetFileName(FileName) + " " + ex.Message + " " + mes)
+            ReadDEHeader = ReadReturnValue.ReadError
         End Try
 
     End Function
@@ -287,6 +288,7 @@ Public Class OBERead
         Dim ErsterBlock As Boolean = True
 
         Dim NextReadingOk As Boolean = True
+        Dim sr As System.IO.StreamReader = Nothing
         Dim BewegungssatzBuffer As String = ""
         Dim BewegungssatzAnfangGefunden As Boolean = False
         Dim BewegungssatzEndeGefunden As Boolean = False
@@ -316,7 +318,7 @@ Public Class OBERead
 
             GetDatevFileMaximumBlockSize(FileName, 1500000, BlockSize, MaxBlocCount, LastBlockPosition1)
 
-            Dim sr As New System.IO.StreamReader(FileName, myEncoding)
+            sr = New System.IO.StreamReader(FileName, myEncoding)
             While sr.EndOfStream = False And NextReadingOk
                 ' Declared inside the loop, so each chunk starts all NUL. The array has BlockSize
                 ' + 1 elements, but only BlockSize are read and scanned.
@@ -365,7 +367,7 @@ Public Class OBERead
                     End If
 
                     If MandantenSummeAnfangGefunden = False And MandantenSummeEndeGefunden = False And BewegungssatzEingelesen = False Then
-                        If Zeichen = "x" Or Zeichen = "w" And IsSatzAnfang(puffer, Position) Then
+                        If (Zeichen = "x" Or Zeichen = "w") And IsSatzAnfang(puffer, Position) Then
                             MandantenSummeAnfangGefunden = True
                             MandantenSummeEndeGefunden = False
                             MandantenSummeBuffer = ""
@@ -509,6 +511,8 @@ Public Class OBERead
 
 
         Catch ex As Exception
+            ' The file is closed on a failure too.
+            If sr IsNot Nothing Then sr.Close()
             Dim mes As String = ""
             If ex.InnerException IsNot Nothing Then
                 mes = ex.InnerException.Message
@@ -904,6 +908,7 @@ Public Class OBERead
         Dim StartPosition As Integer = 0
         Dim Position As Integer = 0
         Dim NextReadingOk As Boolean = True
+        Dim sr As System.IO.StreamReader = Nothing
         Const StartPositionFirstBlock As Integer = 65
 
         ReadDEKontenstamm = ReadReturnValue.ReadOK
@@ -920,7 +925,7 @@ Public Class OBERead
             ' Chunk lengths come from GetDatevFileMaximumBlockSize, as in ReadDEBuchungen.
             GetDatevFileMaximumBlockSize(FileName, 1500000, BlockSize, MaxBlocCount, LastBlockPosition1)
 
-            Dim sr As New System.IO.StreamReader(FileName, myEncoding)
+            sr = New System.IO.StreamReader(FileName, myEncoding)
 
             While sr.EndOfStream = False And NextReadingOk
                 Dim puffer(BlockSize) As Char
@@ -1004,6 +1009,8 @@ Public Class OBERead
 
 
         Catch ex As Exception
+            ' The file is closed on a failure too.
+            If sr IsNot Nothing Then sr.Close()
             Dim mes As String = ""
             If ex.InnerException IsNot Nothing Then
                 mes = ex.InnerException.Message
@@ -1110,6 +1117,7 @@ Public Class OBERead
         Dim StartPosition As Integer = 0
         Dim Position As Integer = 0
         Dim NextReadingOk As Boolean = True
+        Dim sr As System.IO.StreamReader = Nothing
         Dim HeaderSatzeingelesen As Boolean = False
         Dim MyTime As New Stopwatch
         Dim ReadingEnd As Boolean = False
@@ -1128,7 +1136,7 @@ Public Class OBERead
 
             GetDatevFileMaximumBlockSize(FileName, 1500000, BlockSize, MaxBlocCount, LastBlockPosition1)
 
-            Dim sr As New System.IO.StreamReader(FileName, myEncoding)
+            sr = New System.IO.StreamReader(FileName, myEncoding)
             While sr.EndOfStream = False And NextReadingOk
                 Dim puffer(BlockSize) As Char
 
@@ -1282,6 +1290,8 @@ Public Class OBERead
             LastBlocPosition = buchungsartCounter
 
         Catch ex As Exception
+            ' The file is closed on a failure too.
+            If sr IsNot Nothing Then sr.Close()
             Dim mes As String = ""
             If ex.InnerException IsNot Nothing Then
                 mes = ex.InnerException.Message

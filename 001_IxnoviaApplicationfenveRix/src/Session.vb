@@ -305,7 +305,7 @@ Friend Class Session
 
         pdfManager = New alteTor.alteTor()
         ' The log is read as Windows-1252, the code page it is assumed to be written in.
-        logFileContent = New StreamReader(logFileName, Text.Encoding.GetEncoding(1252)).ReadToEnd()
+        logFileContent = File.ReadAllText(logFileName, Text.Encoding.GetEncoding(1252))
         ' Replace is case-sensitive and replaces every occurrence, e.g. "C:\log\run.txt" gives
         ' "C:\log\run.pdf". A name without ".txt" stays unchanged.
         pdfFileName = logFileName.Replace(".txt", ".pdf")

@@ -114,7 +114,7 @@ Public Class ConversionTests
             Setup(Data)
             Dim Infos As String = String.Concat(Enumerable.Range(1, 5).Select(Function(n) $"·Art{n}{FS}¸Inhalt{n}{FS}y"))
             Dim Bookings As String = Vorlauf("000125", "010125311225001") & "µ1,4,4,SELFy" &
-                "+11900l3a8400½RE1" & FS & "d0101e1200" & TX & "Verkauf Müller" & FS & "y" & Infos & "-5000a1200d0201e10000y" &
+                "+11900l3a8400½RE1" & FS & "d0101e1200" & TX & "Verkauf Müller" & FS & "y" & Infos & $"-5000a1200d0201e10000y·D_L+L-Art{FS}¸12{FS}y" &
                 "+300a8400d0301e1200k500y-300a8400d0301e1200h300y"
             Dim Files As String() = {Put(Data, "ED00001", Bookings & "x6900yz"), Put(Data, "ED00002", Bookings & "x1yz")}
 
@@ -126,6 +126,8 @@ Public Class ConversionTests
             Assert.StartsWith("119,00;""S"";"""";;;"""";1200;8400;""3"";0101;""RE1"";"""";;""Verkauf Müller"";", Lines(2))
             Assert.Contains("""Art5"";""Inhalt5"";""Buchungssatznummer"";""1""", Lines(2))
             Assert.StartsWith("50,00;""H"";"""";;;"""";10000;1200;"""";0201;", Lines(3))
+            ' An L+L type without "_" is the Sachverhalt alone.
+            Assert.Equal("12", Lines(3).Split(";"c)(Array.IndexOf(Lines(1).Split(";"c), "Sachverhalt L+L")))
             ' Kost-Menge and Skonto as the last field before the record's end "y".
             Assert.Equal({"5,00", "3,00"}, {Lines(4).Split(";"c)(38), Lines(5).Split(";"c)(12)})
             Assert.Contains("Die Mandanten-Endsumme (0,01) stimmt nicht mit der Summe der Buchungen (69,00) überein.", LogText(Data))
@@ -175,9 +177,11 @@ Public Class ConversionTests
             Setup(Data)
             Dim DE As String = Put(Data, "DE00001", Vorlauf("000125", "010125311225001") &
                 "+11900a908400d0101e1200" & TX & "Miete" & FS & "y-5000a1200d0602e10001y" &
-                "+300a8400d0301e1200f100y-300a8400d0301e1200h300yx6900yz")
+                "+300a8400d0301e1200f100y-300a8400d0301e1200h300yx6900yz x5y")
 
-            Assert.Equal(1, New MailingMapper(Data.Session).Convert({DE}).FilesMapped)
+            ' The "x" after the end "z" starts no client total.
+            Dim Result = New MailingMapper(Data.Session).Convert({DE})
+            Assert.Equal({1, 0}, {Result.FilesMapped, Result.FilesWithWarning})
 
             Dim Lines As String() = Exported(Data, "EXTF_DE00001_Buchungsstapel_*.csv")
             Assert.StartsWith("119,00;""S"";"""";;;"""";1200;08400;""9"";0101;"""";"""";;""Miete"";", Lines(2))
@@ -203,6 +207,19 @@ Public Class ConversionTests
     End Sub
 
     <Fact>
+    Public Sub ObeHeaderThatFailsToReadIsRefusedOnce()
+        Using Data As New TestMandate()
+            Setup(Data)
+            Dim DE As String = Put(Data, "DE00005", ChrW(29) & ChrW(24) & Space(70))
+
+            Assert.Equal(0, New MailingMapper(Data.Session).Convert({DE}).FilesMapped)
+
+            ' The header that failed is not looked up afterwards.
+            Assert.DoesNotContain("ReadEDFile", LogText(Data))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UnknownFileIsArchivedWithAWarningAndTheLogIsPrintedAsPdf()
         Using Data As New TestMandate()
             Setup(Data)
@@ -211,6 +228,8 @@ Public Class ConversionTests
             Dim Result = New MailingMapper(Data.Session).Convert({Unknown})
             Dim LogFile As String = Data.Session.Log.LogToFile(Data.Session.GetArchivePathWithDate(Data.Session.MandateSettings.MandateSettingsRow.ArchivePath))
             Data.Session.PrintLogFileAsPdf(LogFile)
+            ' Printing does not keep the log open.
+            File.AppendAllText(LogFile, "")
 
             Assert.Equal({1, 1}, {Result.FilesMapped, Result.FilesWithWarning})
             Assert.False(File.Exists(Unknown))
