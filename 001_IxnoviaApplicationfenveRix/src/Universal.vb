@@ -309,12 +309,15 @@ Friend Class Universal
             GC.Collect()
         Catch ex As Exception
             Cursor.Current = Cursors.Default
+            ' The hidden Excel is closed without saving, so it does not keep running.
+            If xlWb IsNot Nothing Then xlWb.Close(False)
+            If xlApp IsNot Nothing Then xlApp.Quit()
             xlWs = Nothing
             xlWb = Nothing
             xlApp = Nothing
             GC.Collect()
-            ' On failure the Excel instance is never made visible, and the exception is rethrown
-            ' to the caller.
+            ' On failure the Excel instance is quit before it was made visible, and the exception
+            ' is rethrown to the caller.
             Throw (ex)
         End Try
     End Sub

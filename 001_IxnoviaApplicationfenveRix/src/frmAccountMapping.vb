@@ -373,6 +373,7 @@ Friend Class frmAccountMapping
                 End If
 
             End If
+            frmCopyAccountMappings.Dispose()
 
         Catch ex As Exception
             Converter.Messenger.Message(48).Show(ex.Message + vbCrLf + ex.StackTrace)

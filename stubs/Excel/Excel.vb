@@ -21,6 +21,10 @@ Public Class Application
             End If
         End Set
     End Property
+
+    Public Sub Quit()
+        Workbooks.Clear()
+    End Sub
 End Class
 
 Public Class Workbooks
@@ -42,6 +46,10 @@ Public Class Workbook
     End Property
 
     Public Sub Activate()
+    End Sub
+
+    Public Sub Close(Optional SaveChanges As Object = Nothing)
+        Sheets.Clear()
     End Sub
 End Class
 
