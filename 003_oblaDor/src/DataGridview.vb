@@ -258,10 +258,10 @@ Public Class DataGridview
                 If Not Expected Then
                     Throw ex
                 End If
+            Finally
+                AllowUserToAddRows = OldAllowUserToAddRows
+                Me.ResumeLayout()
             End Try
-
-            AllowUserToAddRows = OldAllowUserToAddRows
-            Me.ResumeLayout()
         End If
 
         Return Result

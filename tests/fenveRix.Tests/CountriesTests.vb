@@ -4,7 +4,15 @@ Public Class CountriesTests
 
     <Fact>
     Public Sub GetVATsKeepsTheLatestRateOfEachType()
-        Using list As New Countries()
+        ' The list's dates are read alike where the month comes first.
+        Dim Former As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture, list As Countries
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            list = New Countries()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Former
+        End Try
+        Using list
             Dim vats = list.FindByCountryCode("DE").VATs.GetVATs(New Date(2020, 9, 15))
             Assert.Equal(2, vats.Count)
             Assert.Equal(VAT.VATTypes.Reduced1, vats(0).VATType)
