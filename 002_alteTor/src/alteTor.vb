@@ -327,8 +327,7 @@ Public Class alteTor
         ' An empty list returns False without attempting removal.
         If Me._PDFs IsNot Nothing AndAlso Me._PDFs.Count > 0 Then
             Try
-                Me._PDFs.Remove(PDF)
-                result = True
+                result = Me._PDFs.Remove(PDF)
             Catch ex As Exception
             End Try
 
@@ -348,6 +347,10 @@ Public Class alteTor
             End If
             Me._PDFs.Clear()
             Me._PDFs = Nothing
+            ' The GdPicture objects the properties created are released too.
+            Me._PDFViewer?.Dispose()
+            Me._PDFConverter?.Dispose()
+            Me._PDFPictureImaging?.Dispose()
         End If
         Me._DisposedValue = True
     End Sub

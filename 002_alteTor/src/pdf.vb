@@ -64,6 +64,7 @@ Public Class PDF
         ' Clearing keeps the same list instance, so a list obtained earlier from Pages sees the
         ' new content.
         If _Pages IsNot Nothing Then
+            _Pages.ForEach(Sub(Page) Page.Dispose())
             _Pages.Clear()
         Else
             _Pages = New List(Of PDFPage)
@@ -280,6 +281,7 @@ Public Class PDF
             ' An empty or Nothing password fails here for an encrypted file, before any status
             ' check.
             If Password = "" Then
+                Document.Dispose()
                 Throw New PDFException("Das PDF ist verschlüsselt und es wurde kein Passwort angegeben.")
             End If
 
@@ -289,11 +291,13 @@ Public Class PDF
 
         Status = Document.GetStat
         If Status <> GdPictureStatus.OK Then
+            Document.Dispose()
             Throw New PDFException("Einlesen des PDF-Dokuments ist fehlgeschlagen. Fehlercode: " & GetPDFStatusName(Status))
         End If
 
         ' Zero pages counts as a failure, so every caller gets a document with at least one page.
         If Document.GetPageCount = 0 Then
+            Document.Dispose()
             Throw New PDFException("Das Einlesen des PDF-Dokuments ist fehlgeschlagen. Das PDF-Dokument ist leer (Seitenanzahl = 0)")
         End If
         Return Document

@@ -44,11 +44,18 @@ Public Class GdViewer
     Public Property ContinuousViewMode As Boolean
 End Class
 
+' The converter and imaging stand-ins hold nothing to release.
 Public Class PDFConverter
+    Implements IDisposable
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
 End Class
 
 Public Class PDFAddOns
 End Class
 
 Public Class GdPictureImaging
+    Implements IDisposable
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
 End Class
