@@ -51,7 +51,7 @@ Friend Class frmSplash
         LabelProductName.Text = _renbeZoobject.ProductName
         LabelSerialNo.Text = _renbeZoobject.SerialNo
         LabelProgramVersion.Text = "Programm - Version: " & _renbeZoobject.ProgramVersion
-        If _renbeZoobject.DataBaseVersion Is "" Then
+        If _renbeZoobject.DataBaseVersion = "" Then
             LabelDataBaseVersion.Visible = False
         Else
             LabelDataBaseVersion.Visible = True
@@ -109,16 +109,19 @@ Friend Class frmSplash
         _Timer.Enabled = True
         _CloseWaitCondition.Signal()
 
-        ' The UI thread blocks in Wait below and cannot paint, so the labels are drawn now.
+        ' The labels are drawn before the wait starts.
         LabelProductName.Refresh()
         LabelProgramVersion.Refresh()
         LabelSerialNo.Refresh()
         LabelDataBaseVersion.Refresh()
         LabelAdress.Refresh()
 
-        ' Blocks the UI thread inside the Shown handler until Elapsed signals from a thread pool
-        ' thread.
-        _CloseWaitCondition.Wait()
+        ' Waits inside the Shown handler until Elapsed signals from a thread pool thread, or a key
+        ' or click has closed the form, whose FormClosing stops the timer; meanwhile input and
+        ' painting are handled.
+        Do Until _CloseWaitCondition.Wait(50) OrElse Not _Timer.Enabled
+            Application.DoEvents()
+        Loop
         Close()
     End Sub
 

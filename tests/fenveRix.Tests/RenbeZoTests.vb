@@ -56,6 +56,13 @@ Public Class RenbeZoTests
         Dim splash As New renbeZo.renbeZo(New SplashSource(), 1)
         Assert.Equal("24.3.5 - Beta", splash.ProgramVersion)
         Assert.Equal("", splash.DataBaseVersion)
+        ' While it waits for its timer, input is handled: closing it by hand ends the wait.
+        Dim Watch As Stopwatch = Stopwatch.StartNew()
+        Using Closer As New Timer With {.Interval = 300, .Enabled = True}
+            AddHandler Closer.Tick, Sub() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "frmSplash")?.Close()
+            splash = New renbeZo.renbeZo(New SplashSource(), 5)
+        End Using
+        Assert.InRange(Watch.Elapsed.TotalSeconds, 0, 3)
     End Sub
 
     <Fact>
