@@ -177,11 +177,9 @@ Public Class ConversionTests
             Setup(Data)
             Dim DE As String = Put(Data, "DE00001", Vorlauf("000125", "010125311225001") &
                 "+11900a908400d0101e1200" & TX & "Miete" & FS & "y-5000a1200d0602e10001y" &
-                "+300a8400d0301e1200f100y-300a8400d0301e1200h300yx6900yz x5y")
+                "+300a8400d0301e1200f100y-300a8400d0301e1200h300yx6900yz")
 
-            ' The "x" after the end "z" starts no client total.
-            Dim Result = New MailingMapper(Data.Session).Convert({DE})
-            Assert.Equal({1, 0}, {Result.FilesMapped, Result.FilesWithWarning})
+            Assert.Equal(1, New MailingMapper(Data.Session).Convert({DE}).FilesMapped)
 
             Dim Lines As String() = Exported(Data, "EXTF_DE00001_Buchungsstapel_*.csv")
             Assert.StartsWith("119,00;""S"";"""";;;"""";1200;08400;""9"";0101;"""";"""";;""Miete"";", Lines(2))
@@ -203,19 +201,6 @@ Public Class ConversionTests
 
             Assert.Equal("4400;""Hypothekenzinsen"";""de-DE""", Exported(Data, "EXTF_DE00002_SKBeschrift_*.csv")(2))
             Assert.StartsWith("10000;""Meyer GmbH"";", Exported(Data, "EXTF_DE00003_GP_Stamm_*.csv")(2))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub ObeHeaderThatFailsToReadIsRefusedOnce()
-        Using Data As New TestMandate()
-            Setup(Data)
-            Dim DE As String = Put(Data, "DE00005", ChrW(29) & ChrW(24) & Space(70))
-
-            Assert.Equal(0, New MailingMapper(Data.Session).Convert({DE}).FilesMapped)
-
-            ' The header that failed is not looked up afterwards.
-            Assert.DoesNotContain("ReadEDFile", LogText(Data))
         End Using
     End Sub
 

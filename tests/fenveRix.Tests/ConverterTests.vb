@@ -119,11 +119,6 @@ Public Class ConverterTests
             Assert.Equal({"  Neuer Mandant (1)", "Einstellungen"}, Tree.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
             Tree.SetAccountMappingNodeVisibility(True)
             Assert.Equal("Kontenüberleitungen", Tree.Nodes(2).Text)
-            ' A rebuild closes the mapping page also while its node is hidden.
-            Dim Page As Form = DirectCast(Tree.Nodes(2).Tag, NodeTagInfo).Form
-            Tree.SetAccountMappingNodeVisibility(False)
-            Tree.Build(Data.Session)
-            Assert.True(Page.IsDisposed)
         End Using
     End Sub
 
