@@ -293,8 +293,10 @@ Friend Class AccountMappings
         tColumnName = Universal.GetControlDataProperty(c)
 
         ' A new account is range-checked by its own row's old account, found by the ID passed.
-        Dim MappingRow As DataSession.tabAccountMappingsRow = _Session.DataSet.tabAccountMappings.FindByAccountMappingID(MandateID)
-        If tColumnName = "NewAccount" AndAlso MappingRow IsNot Nothing Then Validate(MappingRow.OldAccount.ToString, "OldAccount")
+        If tColumnName = "NewAccount" Then
+            Dim MappingRow As DataSession.tabAccountMappingsRow = _Session.DataSet.tabAccountMappings.FindByAccountMappingID(MandateID)
+            If MappingRow IsNot Nothing Then Validate(MappingRow.OldAccount.ToString, "OldAccount")
+        End If
 
         Result = Validate(tValue, tColumnName)
 
