@@ -109,13 +109,6 @@ Friend Class frmSplash
         _Timer.Enabled = True
         _CloseWaitCondition.Signal()
 
-        ' The labels are drawn before the wait starts.
-        LabelProductName.Refresh()
-        LabelProgramVersion.Refresh()
-        LabelSerialNo.Refresh()
-        LabelDataBaseVersion.Refresh()
-        LabelAdress.Refresh()
-
         ' Waits inside the Shown handler until Elapsed signals from a thread pool thread, or a key
         ' or click has closed the form, whose FormClosing stops the timer; meanwhile input and
         ' painting are handled.
