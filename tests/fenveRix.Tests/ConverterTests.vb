@@ -29,7 +29,7 @@ Public Class ConverterTests
             ' A data folder whose own name holds "_SIC" keeps its files.
             Dim DataPath As String = Data.DataPath & "_SIC"
             IO.Directory.Move(Data.DataPath, DataPath)
-            Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\ixnovia\fenveRix\Settings").SetValue("DataPath", DataPath)
+            Microsoft.Win32.Registry.CurrentUser.CreateSubKey(TestMandate.KEYPATH).SetValue("DataPath", DataPath)
             For Each FileName As String In {"fenveRix.XML", ID & ".XML"}
                 Dim Xml As String = IO.File.ReadAllText(IO.Path.Combine(DataPath, FileName))
                 IO.File.WriteAllText(IO.Path.Combine(DataPath, FileName), Xml.Replace("<Version>18.1.1</Version>", "<Version>17.12.1</Version>"))

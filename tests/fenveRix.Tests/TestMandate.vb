@@ -8,7 +8,7 @@ Imports Microsoft.Win32
 Friend Class TestMandate
     Implements IDisposable
 
-    Private Const KEYPATH As String = "Software\ixnovia\fenveRix\Settings"
+    Friend Const KEYPATH As String = "Software\ixnovia\fenveRix\Settings"
     Private ReadOnly _FormerDataPath As Object
     Friend ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "fenveRix.Tests." & Guid.NewGuid.ToString("N"))
     Friend ReadOnly Converter As Converter
