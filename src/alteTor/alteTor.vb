@@ -7,7 +7,7 @@ Public Class PDFLineItem
     Private _PDFLine As PDFLine = Nothing
     Private _Top As Decimal = Nothing
     Private _Left As Decimal = Nothing
-    Private _Heigth As Decimal = Nothing
+    Private _Height As Decimal = Nothing
     Private _Width As Decimal = Nothing
     Private _Text As String = ""
     Private _FontName As String = ""
@@ -21,7 +21,7 @@ Public Class PDFLineItem
     Private _LowerBound As Decimal = Nothing
 
     Private _LeftBound As Decimal = Nothing
-    Private _RigthBound As Decimal = Nothing
+    Private _RightBound As Decimal = Nothing
 
     Protected Friend Sub New(PDFLine As PDFLine, Text As String, Left As Decimal, Width As Decimal, Height As Decimal, FontName As String, FontSize As Integer, TextMode As Integer, TextSize As Integer)
         ' Top comes from the owning line, not from the word itself, so every item on a line shares
@@ -29,7 +29,7 @@ Public Class PDFLineItem
         Me._PDFLine = PDFLine
         Me._Top = PDFLine.Top
         Me._Left = Left
-        Me._Heigth = Height
+        Me._Height = Height
         Me._Width = Width
         Me._Text = Text
         Me._TextMode = TextMode
@@ -42,7 +42,7 @@ Public Class PDFLineItem
         Me._UpperBound = Me.Top
         Me._LowerBound = Me.Top + Height
         Me._LeftBound = Me.Left
-        Me._RigthBound = Me.Left + Width
+        Me._RightBound = Me.Left + Width
     End Sub
 
     Public ReadOnly Property PDFLine As PDFLine
@@ -65,7 +65,7 @@ Public Class PDFLineItem
 
     Public ReadOnly Property Height As Decimal
         Get
-            Return Me._Heigth
+            Return Me._Height
         End Get
     End Property
 
@@ -77,7 +77,7 @@ Public Class PDFLineItem
             Me._Width = value
             ' Width is the only settable dimension, so RightBound is recomputed here to stay equal
             ' to Left + Width.
-            Me._RigthBound = Me._Left + Me.Width
+            Me._RightBound = Me._Left + Me.Width
         End Set
     End Property
     Public Property Text As String
@@ -146,7 +146,7 @@ Public Class PDFLineItem
 
     Public ReadOnly Property RightBound As Decimal
         Get
-            Return Me._RigthBound
+            Return Me._RightBound
         End Get
     End Property
 
