@@ -232,7 +232,7 @@ Public Class PDFPage
 
 
         'Bounds
-        Dim PDFLinesTest As List(Of PDFLine) = Nothing
+        Dim LinesInBounds As List(Of PDFLine) = Nothing
         Dim doWork As Boolean = True
 
         ' A zero LowerBound or RightBound means no limit. A zero UpperBound or LeftBound
@@ -259,20 +259,20 @@ Public Class PDFPage
         If doWork Then
             ' Only lines lying wholly inside the vertical bounds are tried, from the top of
             ' the page down.
-            PDFLinesTest = (From CurrentPDFLine As PDFLine In _Lines
+            LinesInBounds = (From CurrentPDFLine As PDFLine In _Lines
                  Where CurrentPDFLine.UpperBound >= UpperBound And CurrentPDFLine.LowerBound <= LowerBound Order By CurrentPDFLine.Top).ToList
-            If PDFLinesTest Is Nothing OrElse PDFLinesTest.Count <= 0 Then
+            If LinesInBounds Is Nothing OrElse LinesInBounds.Count <= 0 Then
                 doWork = False
             End If
         End If
 
         If doWork Then
-            For Each CurrentPDFLine As PDFLine In PDFLinesTest
-                Dim PDFLineItemsTest = (From CurrentItem As PDFLineItem In CurrentPDFLine.Items
+            For Each CurrentPDFLine As PDFLine In LinesInBounds
+                Dim ItemsInBounds = (From CurrentItem As PDFLineItem In CurrentPDFLine.Items
                      Where CurrentItem.LeftBound >= LeftBound And CurrentItem.RightBound <= RightBound Order By CurrentItem.LeftBound).ToList
-                If Not PDFLineItemsTest Is Nothing AndAlso PDFLineItemsTest.Count > 0 Then
+                If Not ItemsInBounds Is Nothing AndAlso ItemsInBounds.Count > 0 Then
                     Dim ItemsText As String = ""
-                    For Each CurrentPDFLineItem As PDFLineItem In PDFLineItemsTest
+                    For Each CurrentPDFLineItem As PDFLineItem In ItemsInBounds
                         ItemsText += CurrentPDFLineItem.Text.ToLower.Replace(" ", "")
                     Next
 
@@ -281,7 +281,7 @@ Public Class PDFPage
                     ' items "INVOICE" and "No", but not "Invoice", "No" and "12". The first
                     ' matching line wins. With no match, the result is an empty list.
                     If Text = ItemsText Then
-                        Result = PDFLineItemsTest
+                        Result = ItemsInBounds
                         Exit For
                     End If
                 End If
