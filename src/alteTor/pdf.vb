@@ -146,8 +146,8 @@ Public Class PDF
                                             ' that a later entry then matches. Entries must be
                                             ' neither empty nor Nothing, because String.Replace
                                             ' throws for those and the read aborts.
-                                            For Each textumkehrung As String In TextItemsToExclude
-                                                Text = Text.Replace(textumkehrung, "")
+                                            For Each ExcludedText As String In TextItemsToExclude
+                                                Text = Text.Replace(ExcludedText, "")
                                             Next
                                         End If
 
