@@ -275,8 +275,6 @@ Public Class alteTor
     End Sub
 
     Public Sub CreatePDFFromString(Text As String, PDFFile As String, useLandscapeFormat As Boolean, useFontBox As Boolean)
-        Dim mypdf As String = Text
-
         ' Page A4 length.
         Dim pageWidth As Single = 595
         Dim pageHeight As Single = 842
@@ -290,7 +288,7 @@ Public Class alteTor
 
         Dim pdf As New GdPicturePDF
         Dim status As GdPictureStatus
-        status = pdf.CreateFromText(PdfConformance.PDF_A_1b, pageWidth, pageHeight, 20, 20, 20, 40, TextAlignment.TextAlignmentNear, mypdf, 12, "Courier New", False, False, True, useFontBox)
+        status = pdf.CreateFromText(PdfConformance.PDF_A_1b, pageWidth, pageHeight, 20, 20, 20, 40, TextAlignment.TextAlignmentNear, Text, 12, "Courier New", False, False, True, useFontBox)
         If (status = GdPictureStatus.OK) Then
             status = pdf.SaveToFile(PDFFile, False)
             If (status <> GdPictureStatus.OK) Then
