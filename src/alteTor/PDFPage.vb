@@ -92,7 +92,6 @@ Public Class PDFPage
 
 
         If Not TempPDFLines Is Nothing And TempPDFLines.Count > 0 Then
-            Dim SmallestDifference As Decimal = -99999999
             Dim ClosestPDFLine As PDFLine = Nothing
 
             ' When several lines match, the word joins the last match in _Lines order. Because
