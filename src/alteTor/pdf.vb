@@ -131,9 +131,9 @@ Public Class PDF
                             Dim Fields As String()
                             Dim Text As String
                             For Each record In Items
-                                'Die jeweiligen Werte für die Koordinaten, Text und Farbe extrahieren
+                                'Die jeweiligen Werte für die Koordinaten, Text und Schrift extrahieren
                                 Fields = record.Split(New String() {FieldSep}, StringSplitOptions.None)
-                                'Koordinaten bei 0 bis 7, Text bei 8, Farbe bei 9 bis 12
+                                'Koordinaten bei 0 bis 7, Text bei 8, Schrift bei 9 bis 12
                                 If Fields IsNot Nothing AndAlso Fields.Length = 13 Then
 
                                     Text = Fields(8).Trim
@@ -228,16 +228,16 @@ Public Class PDF
                                                     Throw New UnknownPageRotationException("Im Dokument: " & PDFFileName & " wurde eine Drehung um " & PageRotation.ToString & "° festgestellt" & vbNewLine & "Diese Rotation ist nicht vorgesehen " & vbNewLine & "Bitte setzen Sie sich mit der ixnovia-Kundenbetreuung in Verbindung.")
 
                                             End Select
-                                            Dim Color As String = Fields(9)
-                                            ' The colour components must be numeric text. CType
+                                            Dim FontName As String = Fields(9)
+                                            ' The three size and mode fields must be numeric text. CType
                                             ' throws otherwise, and that exception ends the whole
                                             ' read, not just this item.
-                                            Dim Red As Integer = CType(Fields(10), Integer)
-                                            Dim Green As Integer = CType(Fields(11), Integer)
-                                            Dim Blue As Integer = CType(Fields(12), Integer)
+                                            Dim FontSize As Integer = CType(Fields(10), Integer)
+                                            Dim TextMode As Integer = CType(Fields(11), Integer)
+                                            Dim TextSize As Integer = CType(Fields(12), Integer)
 
 
-                                            currentPage.AddItem(Text, Left, Top, Width, Height, LineTopTolerance, Color, Red, Green, Blue)
+                                            currentPage.AddItem(Text, Left, Top, Width, Height, LineTopTolerance, FontName, FontSize, TextMode, TextSize)
                                             ' HasText on the page and on the document turns True
                                             ' only once an item has actually been added.
                                             currentPage.SetHasText = True
