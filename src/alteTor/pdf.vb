@@ -176,24 +176,24 @@ Public Class PDF
                                                     ' converts them with the current culture, as CDec
                                                     ' does. The coordinate text must parse in that
                                                     ' culture or the whole read throws.
-                                                    Top = Fields(0)
-                                                    Left = Fields(1)
+                                                    Left = Fields(0)
+                                                    Top = Fields(1)
                                                     Corner2A = Fields(2)
                                                     Corner2B = Fields(3)
                                                     Corner3A = Fields(4)
                                                     Corner3B = Fields(5)
                                                     Right = Fields(6)
                                                     ' Example for rotation 0: Fields(1) = 100 and
-                                                    ' Fields(7) = 112 give Left = 100 and Height = 12.
+                                                    ' Fields(7) = 112 give Top = 100 and Height = 12.
                                                     ' Fields(4) = 250 and Fields(6) = 200 give Width =
                                                     ' 50.
-                                                    Height = CDec(Fields(7)) - Left
+                                                    Height = CDec(Fields(7)) - Top
                                                     Width = Corner3A - Right
                                                 Case 90
                                                     'Links und Rechts an der Y-Achse (unten / oben) spiegeln
                                                     'y-Koordinaten nach unten hin immer negativ
-                                                    Top = CDec(Fields(1)) * -1
-                                                    Left = Fields(0)
+                                                    Left = CDec(Fields(1)) * -1
+                                                    Top = Fields(0)
                                                     Corner2A = CDec(Fields(3)) * -1
                                                     Corner2B = Fields(2)
                                                     Corner3A = CDec(Fields(5)) * -1
@@ -203,8 +203,8 @@ Public Class PDF
                                                     Width = System.Math.Abs(CDec(Fields(7)) - CDec(Fields(3)))
                                                     Height = System.Math.Abs(CDec(Fields(4)) - CDec(Fields(0)))
                                                 Case 180
-                                                    Top = Fields(4)
-                                                    Left = Fields(5)
+                                                    Left = Fields(4)
+                                                    Top = Fields(5)
                                                     Corner2A = Fields(6)
                                                     Corner2B = Fields(7)
                                                     Corner3A = Fields(0)
@@ -214,8 +214,8 @@ Public Class PDF
                                                     Width = System.Math.Abs(CDec(Fields(0)) - CDec(Fields(2)))
                                                     Height = System.Math.Abs(CDec(Fields(1)) - CDec(Fields(7)))
                                                 Case 270
-                                                    Top = Fields(1)
-                                                    Left = CDec(Fields(0)) * -1
+                                                    Left = Fields(1)
+                                                    Top = CDec(Fields(0)) * -1
                                                     Corner2A = Fields(3)
                                                     Corner2B = CDec(Fields(2)) * -1
                                                     Corner3A = Fields(5)
@@ -237,7 +237,7 @@ Public Class PDF
                                             Dim TextSize As Integer = CType(Fields(12), Integer)
 
 
-                                            currentPage.AddItem(Text, Left, Top, Width, Height, LineTopTolerance, FontName, FontSize, TextMode, TextSize)
+                                            currentPage.AddItem(Text, Top, Left, Width, Height, LineTopTolerance, FontName, FontSize, TextMode, TextSize)
                                             ' HasText on the page and on the document turns True
                                             ' only once an item has actually been added.
                                             currentPage.SetHasText = True
