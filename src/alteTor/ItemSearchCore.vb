@@ -269,8 +269,7 @@ Friend Class ItemSearchCore
                 Try
                     currentVal = CurrentLineItem.Text
                     Try
-                        Dim TargetType As T = CType(currentVal, T)
-                        ReturnItems.Add(TargetType)
+                        ReturnItems.Add(CType(currentVal, T))
                     Catch ex As Exception
                     End Try
                 Catch ex As Exception
