@@ -81,8 +81,8 @@ Public Class PDF
             Dim currentPage As PDFPage = Nothing
             Dim PDFTextWithCoordinates As String
             If PageCount > 0 Then
-                Dim RecordSep As String = vbNewLine.ToString
-                Dim FieldSep As String = vbTab.ToString
+                Dim RecordSep As String = vbNewLine
+                Dim FieldSep As String = vbTab
                 'Textextraktion
                 For i As Integer = 1 To PageCount
                     ' Raised with the 1-based number before the page is selected, including for
