@@ -38,7 +38,7 @@ Public Class renbeZo
     ''' Initialisiert ein Objekt der Klasse renbeZo
     ''' </summary>
     ''' <param name="IdekodiSplashObject">Übergabeobjekt, welches die notwendigen Informationen zur Verfügung stellt.</param>
-    ''' <param name="AutoCloseSeconds">Gibt die Periode in Sekunden an, nach der sich der ObviVel selbstständig schließen soll.</param>
+    ''' <param name="AutoCloseSeconds">Gibt die Periode in Sekunden an, nach der sich der Splash Screen selbstständig schließen soll.</param>
     Public Sub New(ByVal IdekodiSplashObject As IrenbeZo, ByVal AutoCloseSeconds As Integer)
         ' Zero is reserved for the constructor without a timeout, so an explicit period must be
         ' positive.
