@@ -580,15 +580,15 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.VeryReduced, Convert.ToDateTime("01.01.2014", GermanDates), 5)
         ' Croatia's limits are collected in a separate list and added in one step with AddRange
         ' after the country is built. The result is the same as adding them one by one.
-        Dim CroatillDeliverationLimits As New List(Of EUDeliverationLimit)
+        Dim CroatiaDeliverationLimits As New List(Of EUDeliverationLimit)
         ' 270000 HRK appears as 36060 from 01.07.2013 and as 35293 from 11.12.2014. Croatia also
         ' keeps HRK as its currency.
         CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(36060, Decimal), Convert.ToDateTime("01.07.2013", GermanDates), CType(270000, Decimal), "HRK")
-        CroatillDeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
+        CroatiaDeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35293, Decimal), Convert.ToDateTime("11.12.2014", GermanDates), CType(270000, Decimal), "HRK")
-        CroatillDeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
+        CroatiaDeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         CurrentEUCountryAdd = New EUCountry("Kroatien", "HR", "HRV", "CRO", "HR", "NDH", "", "HR", "HRK", CurrentEUCountryVATs, Nothing)
-        CurrentEUCountryAdd.DeliverationLimits.AddRange(CroatillDeliverationLimits)
+        CurrentEUCountryAdd.DeliverationLimits.AddRange(CroatiaDeliverationLimits)
         Add(CurrentEUCountryAdd)
 
         CurrentEUCountryVATs = New VATs("LV")
