@@ -367,9 +367,9 @@ Namespace Countries
 
                     Dim LastVatType As VAT = Nothing
 
-                    For SByteCounter As Integer = 0 To FoundVATS.Count - 1
+                    For Index As Integer = 0 To FoundVATS.Count - 1
 
-                        Dim CurrentVat As VAT = FoundVATS(SByteCounter)
+                        Dim CurrentVat As VAT = FoundVATS(Index)
 
                         If LastVatType Is Nothing OrElse CurrentVat.VATType <> LastVatType.VATType Then
 
