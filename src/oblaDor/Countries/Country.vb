@@ -396,10 +396,10 @@ Namespace Countries
         ''' does. If two types share a rate, the lower enum value wins because GetVATs is ordered by
         ''' type.
         ''' </summary>
-        Public Function GetVATType(CurrenDate As Date, VATPercentage As Decimal) As VAT.VATTypes
+        Public Function GetVATType(CurrentDate As Date, VATPercentage As Decimal) As VAT.VATTypes
             Dim Result As VAT.VATTypes = Nothing
 
-            Dim CurrentVATs = GetVATs(CurrenDate)
+            Dim CurrentVATs = GetVATs(CurrentDate)
 
             If CurrentVATs IsNot Nothing Then
 
