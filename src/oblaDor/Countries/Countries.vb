@@ -410,7 +410,7 @@ Public Class Countries
         ' The limit takes a threshold amount, the date from which it applies, an amount in a
         ' national currency, and that currency's code. Countries whose threshold is set directly
         ' pass 0 and an empty code for the last two.
-        Dim CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        Dim CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -421,7 +421,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced1, Convert.ToDateTime("01.04.2011", GermanDates), 9)
         CurrentEUCountryAdd = New EUCountry("Bulgarien", "BG", "BGR", "BUL", "BG", "BG", "", "BG", "EUR", CurrentEUCountryVATs, Nothing)
         'Bulgarien
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35791, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(70000, Decimal), "BGN")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35791, Convert.ToDateTime("01.01.2011", GermanDates), 70000, "BGN")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -429,12 +429,12 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Normal, Convert.ToDateTime("01.01.1992", GermanDates), 25)
         CurrentEUCountryAdd = New EUCountry("Dänemark", "DK", "DNK", "DEN", "DK", "DK", "", "DK", "EUR", CurrentEUCountryVATs, Nothing)
         'Dänemark
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(37557, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(280000, Decimal), "DKK")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(37557, Convert.ToDateTime("01.01.2011", GermanDates), 280000, "DKK")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         ' A second dated entry keeps the national amount at 280000 DKK but changes the first
         ' amount from 37557 to 37508 from 11.12.2014. A country can therefore hold several limits,
         ' each with its own start date.
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(37508, Decimal), Convert.ToDateTime("11.12.2014", GermanDates), CType(280000, Decimal), "DKK")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(37508, Convert.ToDateTime("11.12.2014", GermanDates), 280000, "DKK")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -467,7 +467,7 @@ Public Class Countries
         Bundeslaender.Add("Schleswig-Holstein")
         Bundeslaender.Add("Thüringen")
         CurrentEUCountryAdd = New EUCountry("Deutschland", "DE", "DEU", "GER", "D", "D", "", "DE", "EUR", CurrentEUCountryVATs, Bundeslaender)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(100000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(100000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -477,9 +477,9 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced2, Convert.ToDateTime("01.01.2016", GermanDates), 14)
         CurrentEUCountryAdd = New EUCountry("Estland", "EE", "EST", "ERI", "EST", "EST", "", "EE", "EUR", CurrentEUCountryVATs, Nothing)
         'Estland
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35151, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35151, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("11.11.2014", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("11.11.2014", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -492,7 +492,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.VeryReduced, Convert.ToDateTime("01.01.2013", GermanDates), 10)
         CurrentEUCountryAdd = New EUCountry("Finnland", "FI", "FIN", "FIN", "FIN", "FIN", "SF", "FI", "EUR", CurrentEUCountryVATs, Nothing) 'CarSign SF;
         'Finnland
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -517,9 +517,9 @@ Public Class Countries
         ' point would give a different country's rates.
         Dim FranceVATs As VATs = CurrentEUCountryVATs
         'Frankreich
-        Dim FranceDeliverationLimit1 As New EUDeliverationLimit(CType(100000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        Dim FranceDeliverationLimit1 As New EUDeliverationLimit(100000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(FranceDeliverationLimit1)
-        Dim FranceDeliverationLimit2 As New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2016", GermanDates), CType(0, Decimal), "")
+        Dim FranceDeliverationLimit2 As New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2016", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(FranceDeliverationLimit2)
         Add(CurrentEUCountryAdd)
 
@@ -532,7 +532,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.VeryReduced, Convert.ToDateTime("20.07.2015", GermanDates), 6.0)
         CurrentEUCountryAdd = New EUCountry("Griechenland", "GR", "GRC", "GRE", "EL", "GR", "", "EL", "EUR", CurrentEUCountryVATs, Nothing)
         'Griechenland
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -547,7 +547,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced2, Convert.ToDateTime("01.01.2012", GermanDates), 4.8)
         CurrentEUCountryAdd = New EUCountry("Irland", "IE", "IRL", "IRL", "IRL", "IRL", "", "IE", "EUR", CurrentEUCountryVATs, Nothing)
         'Irland
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -563,9 +563,9 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.VeryReduced, Convert.ToDateTime("01.10.2013", GermanDates), 4)
         CurrentEUCountryAdd = New EUCountry("Italien", "IT", "ITA", "ITA", "I", "I", "", "IT", "EUR", CurrentEUCountryVATs, Nothing)
         'Italien
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(100000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(100000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2012", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2012", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -583,9 +583,9 @@ Public Class Countries
         Dim CroatiaDeliverationLimits As New List(Of EUDeliverationLimit)
         ' 270000 HRK appears as 36060 from 01.07.2013 and as 35293 from 11.12.2014. Croatia also
         ' keeps HRK as its currency.
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(36060, Decimal), Convert.ToDateTime("01.07.2013", GermanDates), CType(270000, Decimal), "HRK")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(36060, Convert.ToDateTime("01.07.2013", GermanDates), 270000, "HRK")
         CroatiaDeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35293, Decimal), Convert.ToDateTime("11.12.2014", GermanDates), CType(270000, Decimal), "HRK")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35293, Convert.ToDateTime("11.12.2014", GermanDates), 270000, "HRK")
         CroatiaDeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         CurrentEUCountryAdd = New EUCountry("Kroatien", "HR", "HRV", "CRO", "HR", "NDH", "", "HR", "HRK", CurrentEUCountryVATs, Nothing)
         CurrentEUCountryAdd.DeliverationLimits.AddRange(CroatiaDeliverationLimits)
@@ -598,9 +598,9 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced1, Convert.ToDateTime("01.07.2012", GermanDates), 12)
         CurrentEUCountryAdd = New EUCountry("Lettland", "LV", "LVA", "LAT", "LV", "LV", "", "LV", "EUR", CurrentEUCountryVATs, Nothing)
         'Lettland
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(34052, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(24000, Decimal), "LVL")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(34052, Convert.ToDateTime("01.01.2011", GermanDates), 24000, "LVL")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("11.12.2014", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("11.12.2014", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -610,11 +610,11 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.VeryReduced, Convert.ToDateTime("01.09.2009", GermanDates), 5)
         CurrentEUCountryAdd = New EUCountry("Litauen", "LT", "LTU", "LTU", "LT", "LT", "", "LT", "EUR", CurrentEUCountryVATs, Nothing)
         'Litauen
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(36203, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(125000, Decimal), "LTL")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(36203, Convert.ToDateTime("01.01.2011", GermanDates), 125000, "LTL")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(36203, Decimal), Convert.ToDateTime("11.12.2014", GermanDates), CType(125000, Decimal), "LTL")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(36203, Convert.ToDateTime("11.12.2014", GermanDates), 125000, "LTL")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("11.10.2016", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("11.10.2016", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -629,7 +629,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.VeryReduced, Convert.ToDateTime("01.01.2015", GermanDates), 3)
         CurrentEUCountryAdd = New EUCountry("Luxemburg", "LU", "LUX", "LUX", "L", "L", "", "LU", "EUR", CurrentEUCountryVATs, Nothing)
         'Luxemburg
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(100000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(100000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -639,7 +639,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced2, Convert.ToDateTime("01.01.2011", GermanDates), 5)
         CurrentEUCountryAdd = New EUCountry("Malta", "MT", "MLT", "MLT", "M", "M", "", "MT", "EUR", CurrentEUCountryVATs, Nothing)
         'Malta
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -659,7 +659,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced1, Convert.ToDateTime("01.10.2012", GermanDates), 6)
         CurrentEUCountryAdd = New EUCountry("Niederlande", "NL", "NLD", "NED", "NL", "NL", "", "NL", "EUR", CurrentEUCountryVATs, Nothing)
         'Niederlande
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(100000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(100000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -670,7 +670,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Intermediate, Convert.ToDateTime("01.05.2016", GermanDates), 13)
         CurrentEUCountryAdd = New EUCountry("Österreich", "AT", "AUT", "AUT", "A", "A", "", "AT", "EUR", CurrentEUCountryVATs, Nothing)
         'Oesterreich
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -681,9 +681,9 @@ Public Class Countries
         CurrentEUCountryAdd = New EUCountry("Polen", "PL", "POL", "POL", "PL", "PL", "", "PL", "PLN", CurrentEUCountryVATs, Nothing)
 
         'Polen
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(40923, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(160000, Decimal), "PLN")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(40923, Convert.ToDateTime("01.01.2011", GermanDates), 160000, "PLN")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(38307, Decimal), Convert.ToDateTime("11.12.2014", GermanDates), CType(160000, Decimal), "PLN")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(38307, Convert.ToDateTime("11.12.2014", GermanDates), 160000, "PLN")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -693,7 +693,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced1, Convert.ToDateTime("01.01.2011", GermanDates), 6)
         CurrentEUCountryAdd = New EUCountry("Portugal", "PT", "PRT", "POR", "P", "P", "", "PT", "EUR", CurrentEUCountryVATs, Nothing)
         'Portugal
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -705,9 +705,9 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Normal, Convert.ToDateTime("01.01.2017", GermanDates), 19)
         CurrentEUCountryAdd = New EUCountry("Rumänien", "RO", "ROU", "ROU", "RO", "RO", "ROM", "RO", "EUR", CurrentEUCountryVATs, Nothing) 'Absatz 18.000 Restaurants: VF
         'Rumänien
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(28012, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(118000, Decimal), "RON")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(28012, Convert.ToDateTime("01.01.2011", GermanDates), 118000, "RON")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(26419, Decimal), Convert.ToDateTime("11.12.2014", GermanDates), CType(118000, Decimal), "RON")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(26419, Convert.ToDateTime("11.12.2014", GermanDates), 118000, "RON")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -717,9 +717,9 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.VeryReduced, Convert.ToDateTime("01.01.1996", GermanDates), 6)
         CurrentEUCountryAdd = New EUCountry("Schweden", "SE", "SWE", "SWE", "S", "S", "", "SE", "SEK", CurrentEUCountryVATs, Nothing)
         'Schweden
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(36232, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(320000, Decimal), "SEK")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(36232, Convert.ToDateTime("01.01.2011", GermanDates), 320000, "SEK")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35935, Decimal), Convert.ToDateTime("11.12.2014", GermanDates), CType(320000, Decimal), "SEK")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35935, Convert.ToDateTime("11.12.2014", GermanDates), 320000, "SEK")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -728,7 +728,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced1, Convert.ToDateTime("01.01.2011", GermanDates), 10)
         CurrentEUCountryAdd = New EUCountry("Slowakei", "SK", "SVK", "SVK", "SK", "SK", "", "SK", "EUR", CurrentEUCountryVATs, Nothing)
         'Slowakei
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -739,7 +739,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced1, Convert.ToDateTime("01.07.2013", GermanDates), 9.5)
         CurrentEUCountryAdd = New EUCountry("Slowenien", "SI", "SVN", "SLO", "SLO", "SLO", "", "SI", "EUR", CurrentEUCountryVATs, Nothing)
         'Slowenien
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -754,7 +754,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.VeryReduced, Convert.ToDateTime("01.09.2012", GermanDates), 4)
         CurrentEUCountryAdd = New EUCountry("Spanien", "ES", "ESP", "ESP", "E", "ER", "", "ES", "EUR", CurrentEUCountryVATs, Nothing)
         'Spanien
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -769,9 +769,9 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced2, Convert.ToDateTime("01.01.2015", GermanDates), 10)
         CurrentEUCountryAdd = New EUCountry("Tschechien", "CZ", "CZE", "CZE", "CZ", "CZ", "", "CZ", "CZK", CurrentEUCountryVATs, Nothing)
         'Tschechien
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(46570, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(1140000, Decimal), "CZK")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(46570, Convert.ToDateTime("01.01.2011", GermanDates), 1140000, "CZK")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(41510, Decimal), Convert.ToDateTime("11.12.2014", GermanDates), CType(1140000, Decimal), "CZK")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(41510, Convert.ToDateTime("11.12.2014", GermanDates), 1140000, "CZK")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -784,9 +784,9 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced1, Convert.ToDateTime("01.01.2012", GermanDates), 5)
         CurrentEUCountryAdd = New EUCountry("Ungarn", "HU", "HUN", "HUN", "H", "H", "", "HU", "HUF", CurrentEUCountryVATs, Nothing)
         'Ungarn
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(32257, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(8800000, Decimal), "HUF")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(32257, Convert.ToDateTime("01.01.2011", GermanDates), 8800000, "HUF")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("11.12.2014", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("11.12.2014", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -805,9 +805,9 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced1, Convert.ToDateTime("04.01.2011", GermanDates), 5)
         CurrentEUCountryAdd = New EUCountry("Großbritannien", "GB", "GBR", "GBR", "GB", "GB", "UK", "GB", "GBP", CurrentEUCountryVATs, Nothing)
         'Grossbritannien
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(81843, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(70000, Decimal), "GBP")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(81843, Convert.ToDateTime("01.01.2011", GermanDates), 70000, "GBP")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(84541, Decimal), Convert.ToDateTime("11.12.2014", GermanDates), CType(70000, Decimal), "GBP")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(84541, Convert.ToDateTime("11.12.2014", GermanDates), 70000, "GBP")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
 
@@ -826,7 +826,7 @@ Public Class Countries
         CurrentEUCountryVATs.Add(VAT.VATTypes.Reduced2, Convert.ToDateTime("13.01.2014", GermanDates), 5)
         CurrentEUCountryAdd = New EUCountry("Zypern", "CY", "CYP", "CYP", "CY", "CY", "", "CY", "EUR", CurrentEUCountryVATs, Nothing)
         'Republik Zypern
-        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(CType(35000, Decimal), Convert.ToDateTime("01.01.2011", GermanDates), CType(0, Decimal), "")
+        CurrentAddedEUCountryDeliverationLimit = New EUDeliverationLimit(35000, Convert.ToDateTime("01.01.2011", GermanDates), 0, "")
         CurrentEUCountryAdd.DeliverationLimits.Add(CurrentAddedEUCountryDeliverationLimit)
         Add(CurrentEUCountryAdd)
     End Sub
