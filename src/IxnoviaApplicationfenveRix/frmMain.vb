@@ -2,7 +2,6 @@ Imports System.Windows.Forms
 Imports System.ComponentModel
 Imports oblaDor
 Imports renbeZo
-Imports BBG = Ixnovia.Application.fenveRix
 Imports Ixnovia.Application.fenveRix.Converter
 Imports System.Data
 
