@@ -163,10 +163,10 @@ Public Class frmMain
                 Dim GivenCodeOK As Boolean = False
                 While GivenCodeOK = False
                     GivenCodeOK = True
-                    Dim EnterdCode As String = InputBox("Bitte Bestätigungscode eingeben: " & GivenString.ToString(), "Mandantenlöschung bestätigen", "")
-                    If EnterdCode.Trim.Length > 0 Then
+                    Dim EnteredCode As String = InputBox("Bitte Bestätigungscode eingeben: " & GivenString.ToString(), "Mandantenlöschung bestätigen", "")
+                    If EnteredCode.Trim.Length > 0 Then
 
-                        If EnterdCode = GivenString Then
+                        If EnteredCode = GivenString Then
                             DoIt = True
                         Else
                             Messenger.Message(20).Show(GivenString.ToString)
