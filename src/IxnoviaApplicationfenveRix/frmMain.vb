@@ -163,13 +163,13 @@ Public Class frmMain
                 Dim GivenCodeOK As Boolean = False
                 While GivenCodeOK = False
                     GivenCodeOK = True
-                    Dim EnteredCode As String = InputBox("Bitte Bestätigungscode eingeben: " & GivenString.ToString(), "Mandantenlöschung bestätigen", "")
+                    Dim EnteredCode As String = InputBox("Bitte Bestätigungscode eingeben: " & GivenString, "Mandantenlöschung bestätigen", "")
                     If EnteredCode.Trim.Length > 0 Then
 
                         If EnteredCode = GivenString Then
                             DoIt = True
                         Else
-                            Messenger.Message(20).Show(GivenString.ToString)
+                            Messenger.Message(20).Show(GivenString)
                             GivenCodeOK = False
                         End If
                     End If
