@@ -721,9 +721,8 @@ Public Class frmMain
     Private Sub UnloadPanel()
         For Each ctr As Control In SplitContainer1.Panel2.Controls
             If TypeOf ctr Is Form Then
-                Dim newForm As Form = DirectCast(ctr, Form)
-                newForm.Hide()
-                SplitContainer1.Panel2.Controls.Remove(newForm)
+                ctr.Hide()
+                SplitContainer1.Panel2.Controls.Remove(ctr)
             End If
         Next
     End Sub
