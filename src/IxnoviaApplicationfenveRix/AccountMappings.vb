@@ -330,7 +330,7 @@ Friend Class AccountMappings
             Case "OldAccount"
                 If Not _OldAccountsLengthValidator.Validate(Value) Then
                     ValidateResult.IsValid = False
-                    ValidateResult.MessageID = CType(_OldAccountsLengthValidator.GeneralMessage, MessageID)
+                    ValidateResult.MessageID = _OldAccountsLengthValidator.GeneralMessage
                     ValidateResult.MsgParams = {_OldAccountsLengthValidator.LowerBound.ToString, _OldAccountsLengthValidator.UpperBound.ToString, "zu ersetzende"}
                 End If
                 ' NewAccount validation reads this flag, so OldAccount must be validated before
@@ -348,7 +348,7 @@ Friend Class AccountMappings
                     Not _BookingKeyValidator.Validate(Value) _
                 Then
                     ValidateResult.IsValid = False
-                    ValidateResult.MessageID = CType(_BookingKeyValidator.GeneralMessage, MessageID)
+                    ValidateResult.MessageID = _BookingKeyValidator.GeneralMessage
                     ValidateResult.MsgParams = {_BookingKeyValidator.LowerBound.ToString("#,0"), _BookingKeyValidator.UpperBound.ToString("#,0"), "zu ersetzender"}
                 End If
 
@@ -367,7 +367,7 @@ Friend Class AccountMappings
 
                 If Not (ExcludeValues.Contains(Value.Trim)) AndAlso Not useValidator.Validate(Value) Then
                     ValidateResult.IsValid = False
-                    ValidateResult.MessageID = CType(useValidator.GeneralMessage, MessageID)
+                    ValidateResult.MessageID = useValidator.GeneralMessage
                     ValidateResult.MsgParams = {useValidator.LowerBound.ToString("#,0"), useValidator.UpperBound.ToString("#,0"), "zu verwendende"}
                 End If
 
@@ -378,7 +378,7 @@ Friend Class AccountMappings
                     Not _BookingKeyValidator.Validate(Value) _
                 Then
                     ValidateResult.IsValid = False
-                    ValidateResult.MessageID = CType(_BookingKeyValidator.GeneralMessage, MessageID)
+                    ValidateResult.MessageID = _BookingKeyValidator.GeneralMessage
                     ValidateResult.MsgParams = {_BookingKeyValidator.LowerBound.ToString, _BookingKeyValidator.UpperBound.ToString, "zu verwendender"}
                 End If
 
@@ -411,7 +411,7 @@ Friend Class AccountMappings
                     _AddValueForPersonalAccountValidator.UpperBound = CInt(10 ^ (SettingsRow.NewImpersonalAccountsLength + 1) - 10 ^ (SettingsRow.OldImpersonalAccountsLengthCorrected + 1))
                     If Not _AddValueForPersonalAccountValidator.Validate(Value) Then
                         ValidateResult.IsValid = False
-                        ValidateResult.MessageID = CType(_AddValueForPersonalAccountValidator.GeneralMessage, MessageID)
+                        ValidateResult.MessageID = _AddValueForPersonalAccountValidator.GeneralMessage
                         ValidateResult.MsgParams = {_AddValueForPersonalAccountValidator.LowerBound.ToString("#,0"), _AddValueForPersonalAccountValidator.UpperBound.ToString("#,0"), "zu verwendende"}
                     End If
                 End If
