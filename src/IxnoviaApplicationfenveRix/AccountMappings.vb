@@ -388,13 +388,13 @@ Friend Class AccountMappings
                     ' lengths, only "1" or "2" is accepted. The check runs only when
                     ' DoAccountMapping is set.
                     If SettingsRow.OldImpersonalAccountsLengthCorrected = SettingsRow.NewImpersonalAccountsLength Then
-                        If Value <> 0.ToString Then
+                        If Value <> CInt(PersonalAccountMappingMode.NoMapping).ToString Then
                             ValidateResult.IsValid = False
                             ValidateResult.MessageID = MessageID.Anzeige_GlobalText
                             ValidateResult.MsgParams = {"Nicht automatisch überleiten"}
                         End If
                     Else
-                        If Value <> 2.ToString AndAlso Value <> Int(1).ToString Then
+                        If Value <> CInt(PersonalAccountMappingMode.AddConstantValue).ToString AndAlso Value <> CInt(PersonalAccountMappingMode.PadWithZeros).ToString Then
                             ValidateResult.IsValid = False
                             ValidateResult.MessageID = MessageID.Anzeige_GlobalText
                             ValidateResult.MsgParams = {"Mit Nullen ergänzen, Wert aufaddieren"}
@@ -402,7 +402,7 @@ Friend Class AccountMappings
                     End If
                 End If
             Case "AddValueForPersonalAccount"
-                If SettingsRow.DoAccountMapping AndAlso SettingsRow.PersonalAccountMode = 2 Then
+                If SettingsRow.DoAccountMapping AndAlso SettingsRow.PersonalAccountMode = PersonalAccountMappingMode.AddConstantValue Then
                     ' Maps the old personal range onto the new one. Example: old length 4, new
                     ' length 6 gives 990,000..9,900,000, so 10,000 + 990,000 = 1,000,000 and
                     ' 99,999 + 9,900,000 = 9,999,999. Bounds are only set in mode 2; in other
