@@ -265,7 +265,7 @@ Friend Class AccountMappings
     End Function
 
     ' Führt eine Detailvalidierung auf einem speziellen Control aus
-    Friend Function Validate(ByVal c As Control, ByVal MandateID As Integer) As ValidateResult
+    Friend Function Validate(ByVal c As Control, ByVal AccountMappingID As Integer) As ValidateResult
         Dim Result As ValidateResult
         Result.IsValid = True
         Result.MessageID = -1
@@ -294,7 +294,7 @@ Friend Class AccountMappings
 
         ' A new account is range-checked by its own row's old account, found by the ID passed.
         If tColumnName = "NewAccount" Then
-            Dim MappingRow As DataSession.tabAccountMappingsRow = _Session.DataSet.tabAccountMappings.FindByAccountMappingID(MandateID)
+            Dim MappingRow As DataSession.tabAccountMappingsRow = _Session.DataSet.tabAccountMappings.FindByAccountMappingID(AccountMappingID)
             If MappingRow IsNot Nothing Then Validate(MappingRow.OldAccount.ToString, "OldAccount")
         End If
 
