@@ -203,21 +203,21 @@ Friend Class AccountMappings
         Select Case ValidationLevel
             ' Only these two levels check anything; any other level returns an empty dictionary.
             Case fenveRix.ValidationLevel.Handler, fenveRix.ValidationLevel.Convert
-                For Each T In _Session.DataSet.tabAccountMappings
+                For Each MappingRow In _Session.DataSet.tabAccountMappings
                     ' RowError is reset here and only set again for duplicate combinations; column
                     ' errors are set in Validate(row).
-                    T.RowError = ""
-                    If T.RowState <> DataRowState.Deleted AndAlso T.RowState <> DataRowState.Detached Then
-                        Dim RowResult As List(Of ValidateResult) = Validate(T)
+                    MappingRow.RowError = ""
+                    If MappingRow.RowState <> DataRowState.Deleted AndAlso MappingRow.RowState <> DataRowState.Detached Then
+                        Dim RowResult As List(Of ValidateResult) = Validate(MappingRow)
 
                         ' Prüfe eindeutigkeit von Konto/BU-Schlüssel Kombination 
                         Dim FoundRowList As List(Of DataSession.tabAccountMappingsRow) _
                             = (From CurrentRow As DataSession.tabAccountMappingsRow In _Session.DataSet.tabAccountMappings
                                     Where (CurrentRow.RowState <> DataRowState.Deleted AndAlso
                                         CurrentRow.RowState <> DataRowState.Detached) AndAlso
-                                        (CurrentRow.AccountMappingID <> T.AccountMappingID AndAlso
-                                        CurrentRow.OldAccount = T.OldAccount AndAlso
-                                        CurrentRow.OldBookingKey = T.OldBookingKey)
+                                        (CurrentRow.AccountMappingID <> MappingRow.AccountMappingID AndAlso
+                                        CurrentRow.OldAccount = MappingRow.OldAccount AndAlso
+                                        CurrentRow.OldBookingKey = MappingRow.OldBookingKey)
                                ).ToList
                         ' Every row of a duplicated combination gets this error, not just the
                         ' second one.
@@ -227,13 +227,13 @@ Friend Class AccountMappings
                             Item.IsValid = False
                             Item.MessageID = MessageID.Konto_BU_Kombination_mehrfach_vorhanden
                             RowResult.Add(Item)
-                            T.RowError = Messenger.Message(MessageID.Konto_BU_Kombination_mehrfach_vorhanden).Text
+                            MappingRow.RowError = Messenger.Message(MessageID.Konto_BU_Kombination_mehrfach_vorhanden).Text
                         End If
 
                         If Not RowResult Is Nothing AndAlso RowResult.Count > 0 Then
                             ' Rows with the same account and key produce the same entry name, so
                             ' their results are merged under one entry.
-                            Dim TableReference As String = "Überleitung für Konto: " & T.OldAccount.ToString & ", Bu-Schlüssel.: " & T.OldBookingKey.ToString
+                            Dim TableReference As String = "Überleitung für Konto: " & MappingRow.OldAccount.ToString & ", Bu-Schlüssel.: " & MappingRow.OldBookingKey.ToString
                             If ValidationList.ContainsKey(TableReference) Then
                                 RowResult.AddRange(ValidationList.Item(TableReference))
                             End If
