@@ -151,7 +151,7 @@ Friend Class MandateSettings
       _EnableTabEvents = False
       ' Only a value that differs from the current value of row 0 notifies the session, so
       ' writing the same value again sends nothing.
-      If Not DirectCast(_tabMandateSettings.Rows(0), DataSession.tabMandateSettingsRow)(e.Column, DataRowVersion.Current).Equals(e.ProposedValue) Then
+      If Not _tabMandateSettings.Rows(0)(e.Column, DataRowVersion.Current).Equals(e.ProposedValue) Then
         Select Case e.Column.ColumnName
           Case _tabMandateSettings.MandateNoColumn.ColumnName,
                _tabMandateSettings.MandateNameColumn.ColumnName,
