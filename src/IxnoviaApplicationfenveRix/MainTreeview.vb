@@ -33,7 +33,7 @@ Class MainTreeview
     ''' gets the full brush and white text. A selected node in an unfocused tree gets the light
     ''' brush.
     ''' </summary>
-    Private Sub clsMandatesTreeview_DrawNode(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawTreeNodeEventArgs) _
+    Private Sub MainTreeview_DrawNode(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawTreeNodeEventArgs) _
         Handles Me.DrawNode
         Dim ForeColor As Drawing.Color = Drawing.Color.Black
 
