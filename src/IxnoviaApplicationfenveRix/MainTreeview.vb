@@ -293,9 +293,9 @@ Class MainTreeview
 
         If TypeOf Control Is Windows.Forms.Form Then
             Dim FormLogicObject As Object = Nothing
-            Dim CI As PropertyInfo = Control.GetType().GetProperty("LogicObject")
-            If CI IsNot Nothing Then
-                FormLogicObject = CI.GetValue(Control, Nothing)
+            Dim LogicObjectProperty As PropertyInfo = Control.GetType().GetProperty("LogicObject")
+            If LogicObjectProperty IsNot Nothing Then
+                FormLogicObject = LogicObjectProperty.GetValue(Control, Nothing)
             End If
             If FormLogicObject IsNot Nothing Then
                 If FormLogicObject Is LogicObject Then
