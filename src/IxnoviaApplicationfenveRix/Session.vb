@@ -191,7 +191,7 @@ Friend Class Session
     ''' listing and the conversion run only if all checks pass.
     ''' </summary>
     Friend Function Convert() As ConvertResult
-        Dim FilesForAccountMapping As IEnumerable(Of String)
+        Dim FilesForMailingMapper As IEnumerable(Of String)
         Dim CanConvert As Boolean = True
         Dim ValidationResult As Dictionary(Of String, List(Of ValidateResult)) = Nothing
 
@@ -265,7 +265,7 @@ Friend Class Session
                     (From f As String In FilesToRead Where Path.GetFileName(f).ToLower Like "*.csv").ToList
             ' Every non-CSV file goes here. The query is lazy and is evaluated again at Any
             ' and at Convert.
-            FilesForAccountMapping = From f In FilesToRead Where Not FilesToConvert.Contains(f)
+            FilesForMailingMapper = From f In FilesToRead Where Not FilesToConvert.Contains(f)
             If FilesToConvert.Any Then
                 ' The CSV files go to AccountMapper and the rest to MailingMapper. Only
                 ' MailingMapper adds to FilesWithWarning.
@@ -275,8 +275,8 @@ Friend Class Session
                 End With
             End If
 
-            If FilesForAccountMapping.Any Then
-                With New MailingMapper(Me).Convert(FilesForAccountMapping)
+            If FilesForMailingMapper.Any Then
+                With New MailingMapper(Me).Convert(FilesForMailingMapper)
                     Convert.FilesRead += .FilesRead
                     Convert.FilesMapped += .FilesMapped
                     Convert.FilesWithWarning += .FilesWithWarning
