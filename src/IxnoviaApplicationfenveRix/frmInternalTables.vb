@@ -12,10 +12,8 @@ Friend Class frmInternalTables
         _DataSet = DataSet
 
         Dim sortlist As ArrayList = New ArrayList
-        Dim idx As Integer = -1
 
         For Each dTable As DataTable In DataSet.Tables
-            idx += 1
             sortlist.Add(dTable.TableName)
         Next
 
