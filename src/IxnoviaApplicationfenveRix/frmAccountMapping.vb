@@ -609,8 +609,6 @@ Friend Class frmAccountMapping
 
             ' Fall abfangen: Kontenüberleitungen werden gelöscht
 
-            Dim Counter As Integer = DataGridViewAccountMappings.SelectedRows.Count
-
 
             ' Löschen der Zeilen durchführen
             ' The rows are taken from the selection first: deleting them from the table, not from the
