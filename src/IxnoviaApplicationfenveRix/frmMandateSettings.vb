@@ -179,8 +179,7 @@ Friend Class frmMandateSettings
         SelectPath("Archivpfad auswählen", Me.TextBoxArchivePath)
     End Sub
     Private Sub CheckBoxDoAccountMapping_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxDoAccountMapping.CheckedChanged
-        Dim _doMapping As Boolean = Me.CheckBoxDoAccountMapping.Checked
-        SetVisibilityMappingControls(_doMapping)
+        SetVisibilityMappingControls(Me.CheckBoxDoAccountMapping.Checked)
     End Sub
 #End Region
 
