@@ -319,7 +319,7 @@ Public Class KNERead
         Dim bMandantenSummenSatzEndFound As Boolean = False
         Dim MandantenEndSumme As String = ""
         Dim bPNSeitenWechselSatzFound As Boolean = False
-        Dim bPNSeitenWechsekSatzEndFound As Boolean = False
+        Dim bPNSeitenWechselSatzEndFound As Boolean = False
         Dim PNSeitenWechselSatz As String = ""
         ' ZusatzinfoVariablen
         Dim bZusatzinfoSatzFound As Boolean = False
@@ -443,10 +443,10 @@ Public Class KNERead
 
 
                         ' PrimanotaSeitewechselsatz Satzanfang suchen
-                        If Not bPNSeitenWechselSatzFound And Not bPNSeitenWechsekSatzEndFound And Not bSatzAnfangFound Then
+                        If Not bPNSeitenWechselSatzFound And Not bPNSeitenWechselSatzEndFound And Not bSatzAnfangFound Then
                             If (char1 = "v") Then
                                 bPNSeitenWechselSatzFound = True
-                                bPNSeitenWechsekSatzEndFound = False
+                                bPNSeitenWechselSatzEndFound = False
                                 PNSeitenWechselSatz = ""
                                 bSatzAnfangFound = True
                                 BuchungsdatenRow = Nothing
@@ -506,10 +506,10 @@ Public Class KNERead
                             End If
 
                             ' PrimaNoteseitenWechselsatz einsammeln.
-                            If bPNSeitenWechselSatzFound = True And bPNSeitenWechsekSatzEndFound = False Then
+                            If bPNSeitenWechselSatzFound = True And bPNSeitenWechselSatzEndFound = False Then
                                 PNSeitenWechselSatz = PNSeitenWechselSatz + char1
                                 If char1 = "y" Or char1 = "z" Then
-                                    bPNSeitenWechsekSatzEndFound = True
+                                    bPNSeitenWechselSatzEndFound = True
                                     bSatzAnfangFound = False
                                 End If
                             End If
@@ -591,7 +591,7 @@ Public Class KNERead
                         End If
 
                         ' Primanoteseitenwechselsatz schreiben
-                        If (bPNSeitenWechselSatzFound = True And bPNSeitenWechsekSatzEndFound = True) Then
+                        If (bPNSeitenWechselSatzFound = True And bPNSeitenWechselSatzEndFound = True) Then
                             BuchungsdatenRow = Nothing
                             BuchungsdatenRow = EDTable.NewEDBuchungsdatenRow
 
@@ -613,7 +613,7 @@ Public Class KNERead
                                 bContinueRead = False
                             End Try
                             bPNSeitenWechselSatzFound = False
-                            bPNSeitenWechsekSatzEndFound = False
+                            bPNSeitenWechselSatzEndFound = False
                             PNSeitenWechselSatz = ""
 
                         End If
@@ -1091,7 +1091,7 @@ Public Class KNERead
         Dim ZusatzinfoText As String = ""
         Dim ZusatzinfoBesitzer As String = ""
         Dim bZusatzInfoTextFound As Boolean = False
-        Dim bZuszatzInfoBesitzerFound As Boolean = False
+        Dim bZusatzInfoBesitzerFound As Boolean = False
         Dim bZusatzinfoBegriffeFound As Boolean = False
         Dim char1 As String = ""
 
@@ -1105,7 +1105,7 @@ Public Class KNERead
 
             End If
             If char1 = Convert.ToChar(184) And bZusatzinfoBegriffeFound = False Then
-                bZuszatzInfoBesitzerFound = True
+                bZusatzInfoBesitzerFound = True
                 bZusatzinfoBegriffeFound = True
             End If
 
@@ -1124,12 +1124,12 @@ Public Class KNERead
                 End If
             End If
 
-            If bZuszatzInfoBesitzerFound And bZusatzinfoBegriffeFound = True Then
+            If bZusatzInfoBesitzerFound And bZusatzinfoBegriffeFound = True Then
                 If char1 <> Convert.ToChar(28) Then
                     ZusatzinfoBesitzer = ZusatzinfoBesitzer + char1
 
                 Else
-                    bZuszatzInfoBesitzerFound = False
+                    bZusatzInfoBesitzerFound = False
                     bZusatzinfoBegriffeFound = False
                 End If
             End If
@@ -1160,26 +1160,26 @@ Public Class KNERead
     End Sub
 
     Private Sub GetEDBuchungsdatenRowFromMandantenSummenSatz(ByVal MandantenSummeSatz As String, ByRef EDBuRow As DataBaseKNE.EDBuchungsdatenRow)
-        Dim EndSUmme As String = ""
+        Dim EndSumme As String = ""
         If MandantenSummeSatz.Substring(0, 1) = "w" Then
             ' The leading letter gives the sign ("w" negative, "x" positive) and the trailing "y"
             ' or "z" is dropped. Example: "w12345y" becomes "-12345", then -123.45, formatted in
             ' the current culture.
-            EndSUmme = "-" + MandantenSummeSatz.Substring(1, MandantenSummeSatz.Length - 2)
+            EndSumme = "-" + MandantenSummeSatz.Substring(1, MandantenSummeSatz.Length - 2)
         Else
-            EndSUmme = "+" + MandantenSummeSatz.Substring(1, MandantenSummeSatz.Length - 2)
+            EndSumme = "+" + MandantenSummeSatz.Substring(1, MandantenSummeSatz.Length - 2)
 
         End If
 
         Try
-            ' On a conversion failure EndSUmme keeps the raw signed text, and ReadEDBuchungen then
+            ' On a conversion failure EndSumme keeps the raw signed text, and ReadEDBuchungen then
             ' rejects it.
-            EndSUmme = Format(Convert.ToDouble(EndSUmme) / 100, "###,###,###,##0.00")
+            EndSumme = Format(Convert.ToDouble(EndSumme) / 100, "###,###,###,##0.00")
         Catch ex As Exception
 
         End Try
         EDBuRow.SatzTyp = 2
-        EDBuRow.MandantenEndSumme = EndSUmme
+        EDBuRow.MandantenEndSumme = EndSumme
 
     End Sub
     Private Sub GetEDBuchungsdatenRowFromPNSeitenWechselSatz(ByVal PNSeitenSatz As String, ByRef EDBuRow As DataBaseKNE.EDBuchungsdatenRow)
@@ -1445,7 +1445,7 @@ Public Class KNERead
         Dim bContinueRead As Boolean = True
 
         Dim swPersonenStammSatz As New Stopwatch
-        Dim bKND_170_FOUND As Boolean = False
+        Dim bKennziffer101Found As Boolean = False
 
         LastBlocNo = 0
 
@@ -1543,7 +1543,7 @@ Public Class KNERead
                             ' collected so far is added to the table first, and a fresh row takes
                             ' the following Kennziffern.
                             If Kennziffer = "101" Then
-                                bKND_170_FOUND = True
+                                bKennziffer101Found = True
 
                                 If Not PersonenstammRow Is Nothing Then
                                     ' 101 ist gefunden ein neuer beginnt, alter Satz muß rein
@@ -1653,7 +1653,7 @@ Public Class KNERead
 
             ' Without at least one Kennziffer 101 no person row is ever created, so the file is
             ' reported as TypeMissMatch. This applies even if rows were parsed.
-            If bKND_170_FOUND = False Then
+            If bKennziffer101Found = False Then
                 returnValue = ReadReturnValue.TypeMissMatch
             End If
             LastBlocNo = AktBlocNr
