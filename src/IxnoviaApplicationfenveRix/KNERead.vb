@@ -299,7 +299,7 @@ Public Class KNERead
 
         Dim returnValue As ReadReturnValue = ReadReturnValue.ReadOK
         Dim buffersize As Integer = 0
-        Dim blockCountIFF As Integer = 0
+        Dim standardBlockCount As Integer = 0
         Dim BlocCounter As Integer = 0
         Dim PrimanotaPage As Integer = 1
         Dim AktBlocNr As Integer = 1
@@ -335,10 +335,10 @@ Public Class KNERead
         ' CInt throws OverflowException for files longer than Int32.MaxValue. This line is outside
         ' the Try, so the exception reaches ReadEDFile's handler and becomes ReadError.
         Dim Filesize As Integer = CInt(fi.Length)
-        Dim blockSizeMax As Integer
+        Dim lastBlockSize As Integer
         Try
             ' aktuelle Blockgröße ermittlen
-            Call Universal.GetDatevFileMaximumBlockSize(FileName, 1500000, buffersize, blockCountIFF, blockSizeMax)
+            Call Universal.GetDatevFileMaximumBlockSize(FileName, 1500000, buffersize, standardBlockCount, lastBlockSize)
             Using EDBDatei As New System.IO.StreamReader(FileName, myEncoding)
 
                 While Not EDBDatei.EndOfStream And bContinueRead
@@ -621,11 +621,11 @@ Public Class KNERead
 
                     Next i
                     ' GetDatevFileMaximumBlockSize sets the first buffer size and how many buffers
-                    ' use it. After blockCountIFF buffers, every later read uses blockSizeMax.
+                    ' use it. After standardBlockCount buffers, every later read uses lastBlockSize.
                     BlocCounter = BlocCounter + 1
-                    If BlocCounter = blockCountIFF Then
+                    If BlocCounter = standardBlockCount Then
 
-                        buffersize = blockSizeMax
+                        buffersize = lastBlockSize
 
                     End If
                 End While
@@ -1198,7 +1198,7 @@ Public Class KNERead
         Dim returnValue As ReadReturnValue = ReadReturnValue.ReadOK
 
         Dim buffersize As Integer = 0
-        Dim blockCountIFF As Integer = 0
+        Dim standardBlockCount As Integer = 0
         Dim BlocCounter As Integer = 0
         Dim AktBlocNr As Integer = 1
         Dim StartSatz As Boolean = False
@@ -1226,9 +1226,9 @@ Public Class KNERead
 
         Dim fi As New System.IO.FileInfo(FileName)
         Dim Filesize As Integer = CInt(fi.Length)
-        Dim blockSizeMax As Integer
+        Dim lastBlockSize As Integer
         Try
-            Call Universal.GetDatevFileMaximumBlockSize(FileName, 1500000, buffersize, blockCountIFF, blockSizeMax)
+            Call Universal.GetDatevFileMaximumBlockSize(FileName, 1500000, buffersize, standardBlockCount, lastBlockSize)
             Using EDBDatei As New System.IO.StreamReader(FileName, myEncoding)
 
                 While Not EDBDatei.EndOfStream And bContinueRead
@@ -1295,16 +1295,16 @@ Public Class KNERead
 
                         If bSatzTypFound = True And bWriteEDKontenstammRow = True Then
                             ' Analysieren des Kontenstammsatzes und schreiben in Tabelle
-                            Dim BewegungsdatenRow As DataBaseKNE.EDKontenStammDatenRow = EDTable.NewEDKontenStammDatenRow()
+                            Dim KontenstammRow As DataBaseKNE.EDKontenStammDatenRow = EDTable.NewEDKontenStammDatenRow()
                             bSatzTypFound = False
                             bWriteEDKontenstammRow = False
                             ' Each record becomes one row. Rows stay in the Added state, since
                             ' this method does not call AcceptChanges.
-                            GetEDKontenstammRowFromKontenStammSatz(KontenstammSatz, BewegungsdatenRow)
-                            BewegungsdatenRow.EDHeaderID = HeaderID
+                            GetEDKontenstammRowFromKontenStammSatz(KontenstammSatz, KontenstammRow)
+                            KontenstammRow.EDHeaderID = HeaderID
 
                             ' Finale Tablle schreiben
-                            EDTable.Rows.Add(BewegungsdatenRow)
+                            EDTable.Rows.Add(KontenstammRow)
                             RowCount = RowCount + 1
 
 
@@ -1312,9 +1312,9 @@ Public Class KNERead
 
                     Next i
                     BlocCounter = BlocCounter + 1
-                    If BlocCounter = blockCountIFF Then
+                    If BlocCounter = standardBlockCount Then
 
-                        buffersize = blockSizeMax
+                        buffersize = lastBlockSize
 
                     End If
                 End While
@@ -1420,7 +1420,7 @@ Public Class KNERead
         Dim returnValue As ReadReturnValue = ReadReturnValue.ReadOK
 
         Dim buffersize As Integer = 0
-        Dim blockCountIFF As Integer = 0
+        Dim standardBlockCount As Integer = 0
         Dim BlocCounter As Integer = 0
         Dim AktBlocNr As Integer = 1
         Dim StartSatz As Boolean = False
@@ -1451,9 +1451,9 @@ Public Class KNERead
 
         Dim fi As New System.IO.FileInfo(FileName)
         Dim Filesize As Integer = CInt(fi.Length)
-        Dim blockSizeMax As Integer
+        Dim lastBlockSize As Integer
         Try
-            Call Universal.GetDatevFileMaximumBlockSize(FileName, 1500000, buffersize, blockCountIFF, blockSizeMax)
+            Call Universal.GetDatevFileMaximumBlockSize(FileName, 1500000, buffersize, standardBlockCount, lastBlockSize)
             Using EDBDatei As New System.IO.StreamReader(FileName, myEncoding)
 
                 While Not EDBDatei.EndOfStream And bContinueRead
@@ -1641,9 +1641,9 @@ Public Class KNERead
 
                     Next i
                     BlocCounter = BlocCounter + 1
-                    If BlocCounter = blockCountIFF Then
+                    If BlocCounter = standardBlockCount Then
 
-                        buffersize = blockSizeMax
+                        buffersize = lastBlockSize
 
                     End If
                 End While

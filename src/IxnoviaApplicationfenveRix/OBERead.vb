@@ -273,7 +273,7 @@ Public Class OBERead
 
         Dim BlockSize As Integer = 0
         Dim MaxBlocCount As Integer = 0
-        Dim LastBlockPosition1 As Integer = 0
+        Dim LastBlockSize As Integer = 0
         Dim BlocCount As Integer = 0
         Dim BlockCounter As Integer = 1
         Dim buchungsartCounter As Integer = 0
@@ -316,7 +316,7 @@ Public Class OBERead
             Dim length As Integer
             length = CInt(fl.Length)
 
-            GetDatevFileMaximumBlockSize(FileName, 1500000, BlockSize, MaxBlocCount, LastBlockPosition1)
+            GetDatevFileMaximumBlockSize(FileName, 1500000, BlockSize, MaxBlocCount, LastBlockSize)
 
             sr = New System.IO.StreamReader(FileName, myEncoding)
             While sr.EndOfStream = False And NextReadingOk
@@ -498,11 +498,11 @@ Public Class OBERead
                 Next
 
                 ' Once MaxBlocCount chunks have been read, every further read uses
-                ' LastBlockPosition1 as its length instead of BlockSize. The three values come
+                ' LastBlockSize as its length instead of BlockSize. The three values come
                 ' from GetDatevFileMaximumBlockSize.
                 BlocCount = BlocCount + 1
                 If BlocCount = MaxBlocCount Then
-                    BlockSize = LastBlockPosition1
+                    BlockSize = LastBlockSize
                 End If
                 DETable.AcceptChanges()
             End While
@@ -894,7 +894,7 @@ Public Class OBERead
     Private Function ReadDEKontenstamm(ByVal FileName As String, ByVal HeaderID As Integer, ByRef LastBlocNo As Integer, ByRef LastBlocPosition As Integer, ByVal DETable As DEKontenStammDatenDataTable) As ReadReturnValue
         Dim BlockSize As Integer = 0
         Dim MaxBlocCount As Integer = 0
-        Dim LastBlockPosition1 As Integer = 0
+        Dim LastBlockSize As Integer = 0
         Dim BlocCount As Integer = 0
         Dim BlockCounter As Integer = 1
         Dim buchungsartCounter As Integer = 0
@@ -923,7 +923,7 @@ Public Class OBERead
             length = CInt(fl.Length)
 
             ' Chunk lengths come from GetDatevFileMaximumBlockSize, as in ReadDEBuchungen.
-            GetDatevFileMaximumBlockSize(FileName, 1500000, BlockSize, MaxBlocCount, LastBlockPosition1)
+            GetDatevFileMaximumBlockSize(FileName, 1500000, BlockSize, MaxBlocCount, LastBlockSize)
 
             sr = New System.IO.StreamReader(FileName, myEncoding)
 
@@ -1001,7 +1001,7 @@ Public Class OBERead
 
                 BlocCount = BlocCount + 1
                 If BlocCount = MaxBlocCount Then
-                    BlockSize = LastBlockPosition1
+                    BlockSize = LastBlockSize
                 End If
             End While
 
@@ -1102,7 +1102,7 @@ Public Class OBERead
     Private Function ReadDEPersonenstamm(ByVal FileName As String, ByVal HeaderID As Integer, ByRef LastBlocNo As Integer, ByRef LastBlocPosition As Integer, ByVal DETable As DEPersonenstammdatenDataTable) As ReadReturnValue
         Dim BlockSize As Integer = 0
         Dim MaxBlocCount As Integer = 0
-        Dim LastBlockPosition1 As Integer = 0
+        Dim LastBlockSize As Integer = 0
         Dim BlocCount As Integer = 0
         Dim BlockCounter As Integer = 1
         Dim buchungsartCounter As Integer = 0
@@ -1134,7 +1134,7 @@ Public Class OBERead
 
             length = CInt(fl.Length)
 
-            GetDatevFileMaximumBlockSize(FileName, 1500000, BlockSize, MaxBlocCount, LastBlockPosition1)
+            GetDatevFileMaximumBlockSize(FileName, 1500000, BlockSize, MaxBlocCount, LastBlockSize)
 
             sr = New System.IO.StreamReader(FileName, myEncoding)
             While sr.EndOfStream = False And NextReadingOk
@@ -1218,12 +1218,12 @@ Public Class OBERead
                             Try
                                 If Kennziffer = "101" Then
                                     Try
-                                        Dim WorkString As Integer
-                                        WorkString = System.Convert.ToInt32(KennzifferWert)
+                                        Dim PersonenStammArt As Integer
+                                        PersonenStammArt = System.Convert.ToInt32(KennzifferWert)
                                         ' The value of code 101 must be 1 or 2. Anything else, or
                                         ' a non-number, stops reading at once, and the row just
                                         ' started is never added.
-                                        If WorkString <> 1 And WorkString <> 2 Then
+                                        If PersonenStammArt <> 1 And PersonenStammArt <> 2 Then
                                             NextReadingOk = False
                                             Exit For
                                         End If
@@ -1276,7 +1276,7 @@ Public Class OBERead
                 Next
                 BlocCount = BlocCount + 1
                 If BlocCount = MaxBlocCount Then
-                    BlockSize = LastBlockPosition1
+                    BlockSize = LastBlockSize
                 End If
             End While
 
