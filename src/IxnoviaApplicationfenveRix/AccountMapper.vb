@@ -167,7 +167,7 @@ Friend Class AccountMapper
             ' Datei prüfen und Überleitung durchführen.
             If CheckAndMapFileContents(FileHeader, ColumnHeader, DataLines) Then ' Check OK
                 ' Neuen Dateikopf aufbauen und Ausgabedatei im Exportpfad erzeugen
-                Dim DummyFileHeaderFields As String() = FileHeader.Split(New String() {";"}, StringSplitOptions.None)
+                Dim FileHeaderFields As String() = FileHeader.Split(New String() {";"}, StringSplitOptions.None)
 
                 ' Builds the output header with 31 fields. Field 0 is "EXTF". Fields 1–4, 10, 11,
                 ' 13–17 and 20 come from the checked header, so the corrections made in
@@ -176,22 +176,22 @@ Friend Class AccountMapper
                 ' milliseconds and field 12 is the fiscal year as yyyyMMdd. Fields 18
                 ' and 19 are fixed to 1 and 0, and the rest are empty or "". An input header with
                 ' fewer than 21 fields raises an exception that ends in the catch below.
-                Dim ResultFileHeader As String = """EXTF"";" & DummyFileHeaderFields(1) & ";" &
-                                      DummyFileHeaderFields(2) & ";" &
-                                      DummyFileHeaderFields(3) & ";" &
-                                      DummyFileHeaderFields(4) & ";" &
+                Dim ResultFileHeader As String = """EXTF"";" & FileHeaderFields(1) & ";" &
+                                      FileHeaderFields(2) & ";" &
+                                      FileHeaderFields(3) & ";" &
+                                      FileHeaderFields(4) & ";" &
                                       Format(Now, "yyyyMMddHHmmssfff") & ";;""" &
                                       """;;;" &
-                                      DummyFileHeaderFields(10) & ";" &
-                                      DummyFileHeaderFields(11) & ";" &
+                                      FileHeaderFields(10) & ";" &
+                                      FileHeaderFields(11) & ";" &
                                       Format(_Session.MandateSettings.MandateSettingsRow.FiscalYear, "yyyyMMdd") & ";" &
-                                      DummyFileHeaderFields(13) & ";" &
-                                      DummyFileHeaderFields(14) & ";" &
-                                      DummyFileHeaderFields(15) & ";" & DummyFileHeaderFields(16) & ";" &
-                                      DummyFileHeaderFields(17) & ";1;0;" & DummyFileHeaderFields(20) & ";""" &
+                                      FileHeaderFields(13) & ";" &
+                                      FileHeaderFields(14) & ";" &
+                                      FileHeaderFields(15) & ";" & FileHeaderFields(16) & ";" &
+                                      FileHeaderFields(17) & ";1;0;" & FileHeaderFields(20) & ";""" &
                                       """;;""" & """;;;""" & """;;;""" & """;""" & """"
 
-                Dim DataCategory As Integer = CType(DummyFileHeaderFields(2), Integer)
+                Dim DataCategory As Integer = CType(FileHeaderFields(2), Integer)
                 Dim DatevFileInfo As DataSession.tabDatevFileInfosRow = GetDatevFileInfo(DataCategory)
 
                 ' The export name is "EXTF_", the input file's name, the row's file name ("/" as "_"),
@@ -652,11 +652,11 @@ Friend Class AccountMapper
                             ' with zeros. Example: a corrected old length of 4 and a new length of
                             ' 6 turn "1200" into "120000". A new length below the corrected old
                             ' length is an error.
-                            Dim DummyCount As Integer = NewImpersonalAccountsLength - OldImpersonalAccountsLengthCorrected
+                            Dim ZerosToAdd As Integer = NewImpersonalAccountsLength - OldImpersonalAccountsLengthCorrected
 
-                            If DummyCount > 0 Then
-                                Result.AccountMapping &= New String("0"c, DummyCount)
-                            ElseIf DummyCount < 0 Then
+                            If ZerosToAdd > 0 Then
+                                Result.AccountMapping &= New String("0"c, ZerosToAdd)
+                            ElseIf ZerosToAdd < 0 Then
                                 Result.HasError = True
                                 _Session.Log.AddLogEntry(LogTypes.Failure,
                                                          String.Format(My.Resources.Resources.errNewImpersonalAccountLengthSmallerThanOlder,
@@ -698,11 +698,10 @@ Friend Class AccountMapper
     End Function
 
     Private Function GetMappingRow(ByVal accountToMap As String, ByVal bookingKey As String) As DataSession.tabAccountMappingsRow
-        Dim DummyBookingKey As String = bookingKey
-        Dim DummyAccountToMap As String = accountToMap
+        Dim LookupBookingKey As String = bookingKey
 
-        If DummyBookingKey = "" Then
-            DummyBookingKey = "0"
+        If LookupBookingKey = "" Then
+            LookupBookingKey = "0"
         End If
 
         Dim MappingRows As EnumerableRowCollection(Of DataSession.tabAccountMappingsRow) =
@@ -712,8 +711,8 @@ Friend Class AccountMapper
                 ' zeros are ignored. Its old booking key must be either blank, which matches any
                 ' key, or equal to the given key. An empty key is looked up as "0".
                 Return Not {DataRowState.Deleted, DataRowState.Detached}.Contains(CurrentRow.RowState) AndAlso
-                       {"", DummyBookingKey.Trim}.Contains(CurrentRow.OldBookingKey.Trim()) AndAlso
-                       CurrentRow.OldAccount = CType(DummyAccountToMap, Integer)
+                       {"", LookupBookingKey.Trim}.Contains(CurrentRow.OldBookingKey.Trim()) AndAlso
+                       CurrentRow.OldAccount = CType(accountToMap, Integer)
             End Function)
 
         ' Aus den Zeilen das mit dem spezifischsten BU-Schlüssel heraussuchen
@@ -728,12 +727,12 @@ Friend Class AccountMapper
                     Return accountToMap
                 Case 1 ' Auffüllen mit 0
                     Dim Result As String = accountToMap
-                    Dim DummyLength As Integer = .NewImpersonalAccountsLength - .OldImpersonalAccountsLengthCorrected()
+                    Dim ZerosToAdd As Integer = .NewImpersonalAccountsLength - .OldImpersonalAccountsLengthCorrected()
 
                     ' Pads on the right, e.g. "10001" with a difference of 2 becomes "1000100".
                     ' Nothing is added when the difference is zero or negative.
-                    If DummyLength > 0 Then
-                        Result = Result & New String("0"c, DummyLength)
+                    If ZerosToAdd > 0 Then
+                        Result = Result & New String("0"c, ZerosToAdd)
                     End If
 
                     Return Result

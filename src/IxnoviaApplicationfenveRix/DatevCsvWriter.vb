@@ -1647,12 +1647,12 @@ Friend Class DatevCsvWriter
 			Case 20 ' Länderkürzel
 				Dim countryCode As String = GetColumnValue(masterdataRow, "702")
 				If Not String.IsNullOrEmpty(countryCode) Then
-					Dim o As New oblaDor.Countries.Countries
+					Dim countries As New oblaDor.Countries.Countries
 					Dim country As oblaDor.Countries.Country = Nothing
 					Try
 						' Lookup exceptions are swallowed and handled like an unknown code,
 						' which makes the row an error.
-						country = o.FindByCountryCode(countryCode)
+						country = countries.FindByCountryCode(countryCode)
 					Catch
 					End Try
 					If country IsNot Nothing Then
