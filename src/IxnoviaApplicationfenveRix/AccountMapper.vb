@@ -610,7 +610,7 @@ Friend Class AccountMapper
             End If
 
             ' Opel CDK
-            If _Session.MandateSettings.MandateSettingsRow.SpecialAccountHandling = 1 Then
+            If _Session.MandateSettings.MandateSettingsRow.SpecialAccountHandling = SpecialAccountHandling.OpelCDK Then
                 Result = GetAccountForOpelCDK(Result, isImpersonalAccount)
                 If Result.HasError Then
                     ProcessSucceeded = False
@@ -723,9 +723,9 @@ Friend Class AccountMapper
     Private Function GetPersonalAccountMapping(ByVal accountToMap As String) As String
         With _Session.MandateSettings.MandateSettingsRow
             Select Case .PersonalAccountMode
-                Case 0 ' 1:1
+                Case PersonalAccountMappingMode.NoMapping ' 1:1
                     Return accountToMap
-                Case 1 ' Auffüllen mit 0
+                Case PersonalAccountMappingMode.PadWithZeros ' Auffüllen mit 0
                     Dim Result As String = accountToMap
                     Dim ZerosToAdd As Integer = .NewImpersonalAccountsLength - .OldImpersonalAccountsLengthCorrected()
 
@@ -736,7 +736,7 @@ Friend Class AccountMapper
                     End If
 
                     Return Result
-                Case 2 ' Aufaddieren
+                Case PersonalAccountMappingMode.AddConstantValue ' Aufaddieren
                     ' Adds arithmetically, e.g. "10001" plus 100000 gives "110001". Leading zeros
                     ' of the input are lost, and an Integer overflow throws.
                     Dim Result As Integer = CType(accountToMap, Integer) + .AddValueForPersonalAccount

@@ -391,18 +391,18 @@ Friend Class DatevCsvWriter
 
 		' Only the first header row is read, so an empty EDHeader throws here.
 		Select Case CType(edHeader.Rows(0), DataBaseKNE.EDHeaderRow).DateiTyp
-			Case 30 ' Kontenbeschriftungen
+			Case DateiTyp.EDK ' Kontenbeschriftungen
 				Dim edAccountDescription As DataBaseKNE.EDKontenStammDatenDataTable = kneDataset.EDKontenStammDaten
 				result = ExportAccountDescriptionsToCsv(edHeader, edAccountDescription, sourceFilename, targetFolder, fiscalYearStart)
-			Case 31 ' Personenstammdaten (Debitoren / Kreditoren)
+			Case DateiTyp.EDB ' Personenstammdaten (Debitoren / Kreditoren)
 				Dim edMasterdata As DataBaseKNE.EDPersonenstammdatenDataTable = kneDataset.EDPersonenstammdaten
 				result = ExportMasterDataToCsv(edHeader, edMasterdata, sourceFilename, targetFolder, fiscalYearStart)
-			Case 32 ' Zahlungsbedingungen
+			Case DateiTyp.EDS ' Zahlungsbedingungen
 				' Payment conditions are read from EDPersonenstammdaten, the same table that
 				' holds master data.
 				Dim edPaycond As DataBaseKNE.EDPersonenstammdatenDataTable = kneDataset.EDPersonenstammdaten
 				result = ExportPaymentConditionsToCsv(edHeader, edPaycond, sourceFilename, targetFolder, fiscalYearStart)
-			Case 60 ' Buchungsdaten
+			Case DateiTyp.EDE ' Buchungsdaten
 				Dim edAccountingRecords As DataBaseKNE.EDBuchungsdatenDataTable = kneDataset.EDBuchungsdaten
 				result = ExportAccountingRecordsToCsv(edHeader, edAccountingRecords, sourceFilename, targetFolder, fiscalYearStart)
 			Case Else
@@ -718,16 +718,16 @@ Friend Class DatevCsvWriter
 				Select Case accountingRow.SatzTyp
 					' rowNumber counts only SatzTyp 1 rows, starting at 1, and becomes the
 					' Buchungssatznummer info.
-					Case 1 : rowNumber += 1
+					Case Declarations.EDDEBuchungsDatenSatzTypen.Buchungssatz : rowNumber += 1
 						' Max keeps the worse level while the loop goes on, so every faulty
 						' row is logged before the file is dropped.
 						result = Max(result, CreateAccountingRecordRow(fileWriter, accountingRow, rowNumber))
 						' Zwischensummen für gebuchte Datensätze bilden.
 						amountSumFromLastSummaryRecordDebit += accountingRow.Umsatz
-					Case 2 ' Mandanten-Endsumme
+					Case Declarations.EDDEBuchungsDatenSatzTypen.MandantenSumme ' Mandanten-Endsumme
 						amountSumFromLastSummaryRecordCredit += Convert.ToDecimal(accountingRow.MandantenEndSumme)
 						countAmountSumFromLastSummaryRecord += 1
-					Case 3 ' Summensatz ignorieren
+					Case Declarations.EDDEBuchungsDatenSatzTypen.PNSeitenWechsel ' Summensatz ignorieren
 					Case Else
 						result = ResultLevel.Error
 						_log.AddLogEntry(LogTypes.Failure, "Unbekannter Satztyp: " & accountingRow.SatzTyp.ToString)

@@ -12,7 +12,7 @@ Public Module Extensions
         Dim specialAccountHandlingLength As Integer = mandateSettingsRow.OldImpersonalAccountsLength
         ' Only SpecialAccountHandling 1 shortens the length: OldImpersonalAccountsLength 5 gives
         ' 4, other values return it unchanged. There is no lower bound, so 0 gives -1.
-        If mandateSettingsRow.SpecialAccountHandling = 1 Then
+        If mandateSettingsRow.SpecialAccountHandling = SpecialAccountHandling.OpelCDK Then
             specialAccountHandlingLength -= 1
         End If
         Return specialAccountHandlingLength

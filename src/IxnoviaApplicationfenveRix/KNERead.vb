@@ -75,7 +75,7 @@ Public Class KNERead
                     If myReturnValue1 = ReadReturnValue.ReadOK Then
                         EDHeaderRow.LetzteBlockNr = LastBlocNo.ToString
                         EDHeaderRow.LetztePrimanotaSeite = LastPageNo.ToString
-                        EDHeaderRow.DateiTyp = 60
+                        EDHeaderRow.DateiTyp = DateiTyp.EDE
                     End If
 
 
@@ -90,24 +90,24 @@ Public Class KNERead
                     ' read. 0189 gives DateiTyp 31, 1181 gives 32 and 0099 gives 30. Posting files
                     ' are recognised by the full header instead and get DateiTyp 60.
                     Select Case AbrechnungsNoPart1
-                        Case Is = "0189" ' Personenstamm-Debitoren
+                        Case Is = DatevAbrNrPersStamm ' Personenstamm-Debitoren
                             myReturnValue1 = ReadEDPersonenstamm(FileName, EDHeaderID, LastBlocNo, dsKne.EDPersonenstammdaten)
                             If myReturnValue1 = ReadReturnValue.ReadOK Then
                                 EDHeaderRow.LetzteBlockNr = LastBlocNo.ToString
-                                EDHeaderRow.DateiTyp = 31
+                                EDHeaderRow.DateiTyp = DateiTyp.EDB
                             End If
-                        Case Is = "1181" ' Personenstamm-Kreditoren
+                        Case Is = DatevAbrNrZahlungsbedingungen ' Personenstamm-Kreditoren
                             myReturnValue1 = ReadEDPersonenstamm(FileName, EDHeaderID, LastBlocNo, dsKne.EDPersonenstammdaten)
                             If myReturnValue1 = ReadReturnValue.ReadOK Then
                                 EDHeaderRow.LetzteBlockNr = LastBlocNo.ToString
-                                EDHeaderRow.DateiTyp = 32
+                                EDHeaderRow.DateiTyp = DateiTyp.EDS
                             End If
-                        Case Is = "0099"
+                        Case Is = DatevAbrNrKontenStamm
                             ' Kontenstamm
                             myReturnValue1 = ReadEDKontenstamm(FileName, EDHeaderID, LastBlocNo, dsKne.EDKontenStammDaten)
                             If myReturnValue1 = ReadReturnValue.ReadOK Then
                                 EDHeaderRow.LetzteBlockNr = LastBlocNo.ToString
-                                EDHeaderRow.DateiTyp = 30
+                                EDHeaderRow.DateiTyp = DateiTyp.EDK
                             End If
 
                         Case Else
@@ -217,7 +217,7 @@ Public Class KNERead
                 ' TypeMissMatch.
                 If returnValue = ReadReturnValue.ReadOK Then
                     ' Überprüfung Satzbeginn
-                    If Not (Asc(Vorlauf.Substring(0, 1)) = 29 And Asc(Vorlauf.Substring(1, 1)) = 24) Then returnValue = ReadReturnValue.TypeMissMatch
+                    If Not (Asc(Vorlauf.Substring(0, 1)) = EDDEVorlaufBeginn And Asc(Vorlauf.Substring(1, 1)) = EDDEKennungNeuerVorlauf) Then returnValue = ReadReturnValue.TypeMissMatch
 
                     If HeaderRow.Vollvorlauf Then
                         If returnValue = ReadReturnValue.ReadOK Then
@@ -338,7 +338,7 @@ Public Class KNERead
         Dim lastBlockSize As Integer
         Try
             ' aktuelle Blockgröße ermittlen
-            Call Universal.GetDatevFileMaximumBlockSize(FileName, 1500000, buffersize, standardBlockCount, lastBlockSize)
+            Call Universal.GetDatevFileMaximumBlockSize(FileName, maxBlockReadLen, buffersize, standardBlockCount, lastBlockSize)
             Using EDBDatei As New System.IO.StreamReader(FileName, myEncoding)
 
                 While Not EDBDatei.EndOfStream And bContinueRead
@@ -366,7 +366,7 @@ Public Class KNERead
                         ' first buffer i starts at 87, so the count first rises at i = 256, to 2.
                         ' In later buffers i starts at 0, so it rises as soon as the buffer
                         ' begins.
-                        If i Mod 256 = 0 Then
+                        If i Mod EDBlocSize = 0 Then
                             ' Zähler für den Block neu. Jeder Block hat 256 Bytes
                             AktBlocNr = AktBlocNr + 1
 
@@ -669,7 +669,7 @@ Public Class KNERead
 
         char1 = Bewegungssatz.Substring(Position, 1)
 
-        EDBuRow.SatzTyp = 1
+        EDBuRow.SatzTyp = EDDEBuchungsDatenSatzTypen.Buchungssatz
 
         ' Satz hat den richtigen Anfang. Satzende wird per Abbruchbedingung ermittelt
 
@@ -1178,13 +1178,13 @@ Public Class KNERead
         Catch ex As Exception
 
         End Try
-        EDBuRow.SatzTyp = 2
+        EDBuRow.SatzTyp = EDDEBuchungsDatenSatzTypen.MandantenSumme
         EDBuRow.MandantenEndSumme = EndSumme
 
     End Sub
     Private Sub GetEDBuchungsdatenRowFromPNSeitenWechselSatz(ByVal PNSeitenSatz As String, ByRef EDBuRow As DataBaseKNE.EDBuchungsdatenRow)
 
-        EDBuRow.SatzTyp = 3
+        EDBuRow.SatzTyp = EDDEBuchungsDatenSatzTypen.PNSeitenWechsel
         ' Drops the leading "v" and the trailing "y" or "z". Example: "v12y" gives "12".
         EDBuRow.FolgeblattNr = PNSeitenSatz.Substring(1, PNSeitenSatz.Length - 2)
 
@@ -1228,7 +1228,7 @@ Public Class KNERead
         Dim Filesize As Integer = CInt(fi.Length)
         Dim lastBlockSize As Integer
         Try
-            Call Universal.GetDatevFileMaximumBlockSize(FileName, 1500000, buffersize, standardBlockCount, lastBlockSize)
+            Call Universal.GetDatevFileMaximumBlockSize(FileName, maxBlockReadLen, buffersize, standardBlockCount, lastBlockSize)
             Using EDBDatei As New System.IO.StreamReader(FileName, myEncoding)
 
                 While Not EDBDatei.EndOfStream And bContinueRead
@@ -1245,7 +1245,7 @@ Public Class KNERead
                     End If
 
                     For i = PositionStart To buffersize - 1
-                        If i Mod 256 = 0 Then
+                        If i Mod EDBlocSize = 0 Then
                             AktBlocNr = AktBlocNr + 1
 
                         End If
@@ -1453,7 +1453,7 @@ Public Class KNERead
         Dim Filesize As Integer = CInt(fi.Length)
         Dim lastBlockSize As Integer
         Try
-            Call Universal.GetDatevFileMaximumBlockSize(FileName, 1500000, buffersize, standardBlockCount, lastBlockSize)
+            Call Universal.GetDatevFileMaximumBlockSize(FileName, maxBlockReadLen, buffersize, standardBlockCount, lastBlockSize)
             Using EDBDatei As New System.IO.StreamReader(FileName, myEncoding)
 
                 While Not EDBDatei.EndOfStream And bContinueRead
@@ -1472,7 +1472,7 @@ Public Class KNERead
                     For i = PositionStart To buffersize - 1
 
                         char1 = Buffer(i)
-                        If i Mod 256 = 0 Then
+                        If i Mod EDBlocSize = 0 Then
                             AktBlocNr = AktBlocNr + 1
 
                         End If
@@ -1542,7 +1542,7 @@ Public Class KNERead
                             ' and its value. Kennziffer 101 opens a new person, so the row
                             ' collected so far is added to the table first, and a fresh row takes
                             ' the following Kennziffern.
-                            If Kennziffer = "101" Then
+                            If Kennziffer = EDStammKz101 Then
                                 bKennziffer101Found = True
 
                                 If Not PersonenstammRow Is Nothing Then
@@ -1567,7 +1567,7 @@ Public Class KNERead
                                     ' Wenn Kennziffer 101 mit Inhalt 03 ist Kontenstamm erreicht.
                                     ' wenn Kennziffer 101 mit Inhalt 00 ist, kann nicht in Kreditor differenziert werden
 
-                                    If Kennziffer = "101" Then
+                                    If Kennziffer = EDStammKz101 Then
                                         Try
                                             Dim PersonenStammArt As Integer = Convert.ToInt32(KennzifferWert)
                                             ' Only Personenstamm type 1 or 2 is read on. Any other

@@ -77,7 +77,7 @@ Public Class OBERead
                         DEHdRow.LetzteBlockNr = BlockNr.ToString
                         DEHdRow.LetzteBlockPosition = LetzterBlock.ToString
                         DEHdRow.LetztePrimanotaSeite = LastPrimanotaSeite.ToString
-                        DEHdRow.Dateityp = 20
+                        DEHdRow.Dateityp = DateiTyp.BNC
                     End If
                 Else
                     BlockNr = 0
@@ -87,26 +87,26 @@ Public Class OBERead
 
                     Call GetAbrechnungsNr(DEHdRow.AbrechnungsNr, BERNummer, mandantnummer)
                     Select Case BERNummer
-                        Case "0189"
+                        Case DatevAbrNrPersStamm
                             BlockErr = ReadDEPersonenstamm(FileName, DEHeaderID, BlockNr, LetzterBlock, dsOBE.DEPersonenstammdaten)
                             If BlockErr = ReadReturnValue.ReadOK Then
                                 DEHdRow.LetzteBlockNr = BlockNr.ToString
                                 DEHdRow.LetzteBlockPosition = LetzterBlock.ToString
-                                DEHdRow.Dateityp = 41
+                                DEHdRow.Dateityp = DateiTyp.DEB
                             End If
-                        Case "1181"
+                        Case DatevAbrNrZahlungsbedingungen
                             BlockErr = ReadDEPersonenstamm(FileName, DEHeaderID, BlockNr, LetzterBlock, dsOBE.DEPersonenstammdaten)
                             If BlockErr = ReadReturnValue.ReadOK Then
                                 DEHdRow.LetzteBlockNr = BlockNr.ToString
                                 DEHdRow.LetzteBlockPosition = LetzterBlock.ToString
-                                DEHdRow.Dateityp = 42
+                                DEHdRow.Dateityp = DateiTyp.DES
                             End If
-                        Case "0099"
+                        Case DatevAbrNrKontenStamm
                             BlockErr = ReadDEKontenstamm(FileName, DEHeaderID, BlockNr, LetzterBlock, dsOBE.DEKontenStammDaten)
                             If BlockErr = ReadReturnValue.ReadOK Then
                                 DEHdRow.LetzteBlockNr = BlockNr.ToString
                                 DEHdRow.LetzteBlockPosition = LetzterBlock.ToString
-                                DEHdRow.Dateityp = 40
+                                DEHdRow.Dateityp = DateiTyp.DEK
                             End If
 
                         Case Else
@@ -193,7 +193,7 @@ Public Class OBERead
             If ReadDEHeader = ReadReturnValue.ReadOK Then
                 ' The first two characters must have codes 29 and 24, or the file is reported as a
                 ' type mismatch.
-                If Asc(Buffer2.Substring(0, 1)) = 0 + 29 And Asc(Buffer2.Substring(1, 1)) = 0 + 24 Then
+                If Asc(Buffer2.Substring(0, 1)) = EDDEVorlaufBeginn And Asc(Buffer2.Substring(1, 1)) = EDDEKennungNeuerVorlauf Then
                 Else
                     ReadDEHeader = ReadReturnValue.TypeMissMatch
                 End If
@@ -316,7 +316,7 @@ Public Class OBERead
             Dim length As Integer
             length = CInt(fl.Length)
 
-            GetDatevFileMaximumBlockSize(FileName, 1500000, BlockSize, MaxBlocCount, LastBlockSize)
+            GetDatevFileMaximumBlockSize(FileName, maxBlockReadLen, BlockSize, MaxBlocCount, LastBlockSize)
 
             sr = New System.IO.StreamReader(FileName, myEncoding)
             While sr.EndOfStream = False And NextReadingOk
@@ -338,7 +338,7 @@ Public Class OBERead
                     ' offset within the current one. Positions are chunk-relative, so the count
                     ' matches file blocks only while every chunk length is a multiple of 256. The
                     ' first chunk starts at 79 and so never hits position 0.
-                    If Position Mod 256 = 0 Then
+                    If Position Mod DEBlocSize = 0 Then
                         BlockCounter = BlockCounter + 1
                         buchungsartCounter = -1
                     End If
@@ -546,7 +546,7 @@ Public Class OBERead
         GetDEBuchungsdatenRowFromBewegungssatz = True
         Dim LastPosition As Integer = 0
 
-        DEBuRow.SatzTyp = 1
+        DEBuRow.SatzTyp = EDDEBuchungsDatenSatzTypen.Buchungssatz
         Zeichen = Satz.Substring(0, 1)
         If Zeichen = "+" Or Zeichen = "-" Then
             Text = ""
@@ -864,7 +864,7 @@ Public Class OBERead
             Text = Format(System.Convert.ToDouble(Text) / 100, "###,###,###,##0.00")
         Catch ex As Exception
         End Try
-        DEBuRow.SatzTyp = 2
+        DEBuRow.SatzTyp = EDDEBuchungsDatenSatzTypen.MandantenSumme
         DEBuRow.MandantenEndSumme = Text
     End Sub
 
@@ -875,7 +875,7 @@ Public Class OBERead
     ''' </summary>
     Private Sub GetDEBuchungsdatenRowFromPNSeitenWechselSatz(ByVal PNSeitenSatz As String, ByRef DEBuRow As DEBuchungsdatenRow)
 
-        DEBuRow.SatzTyp = 3
+        DEBuRow.SatzTyp = EDDEBuchungsDatenSatzTypen.PNSeitenWechsel
         DEBuRow.FolgeblattNr = PNSeitenSatz.Substring(1, 3)
     End Sub
 
@@ -923,7 +923,7 @@ Public Class OBERead
             length = CInt(fl.Length)
 
             ' Chunk lengths come from GetDatevFileMaximumBlockSize, as in ReadDEBuchungen.
-            GetDatevFileMaximumBlockSize(FileName, 1500000, BlockSize, MaxBlocCount, LastBlockSize)
+            GetDatevFileMaximumBlockSize(FileName, maxBlockReadLen, BlockSize, MaxBlocCount, LastBlockSize)
 
             sr = New System.IO.StreamReader(FileName, myEncoding)
 
@@ -939,7 +939,7 @@ Public Class OBERead
                 End If
                 For Position = StartPosition To BlockSize - 1
                     Zeichen = CType(puffer(Position), String)
-                    If Position Mod 256 = 0 Then
+                    If Position Mod DEBlocSize = 0 Then
                         BlockCounter = BlockCounter + 1
                         buchungsartCounter = -1
                     End If
@@ -1134,7 +1134,7 @@ Public Class OBERead
 
             length = CInt(fl.Length)
 
-            GetDatevFileMaximumBlockSize(FileName, 1500000, BlockSize, MaxBlocCount, LastBlockSize)
+            GetDatevFileMaximumBlockSize(FileName, maxBlockReadLen, BlockSize, MaxBlocCount, LastBlockSize)
 
             sr = New System.IO.StreamReader(FileName, myEncoding)
             While sr.EndOfStream = False And NextReadingOk
@@ -1149,7 +1149,7 @@ Public Class OBERead
                 End If
                 For Position = StartPosition To BlockSize - 1
                     Zeichen = CType(puffer(Position), String)
-                    If Position Mod 256 = 0 Then
+                    If Position Mod DEBlocSize = 0 Then
                         BlockCounter = BlockCounter + 1
                         buchungsartCounter = -1
                     End If
@@ -1205,7 +1205,7 @@ Public Class OBERead
 
                         GetDEPersonenstammRowFromPersonenStammSatz(PersonenStammsBuffer, Kennziffer, KennzifferWert, VerdichtungKorrektur)
                         ' Records before the first "101" have no row to go into and are dropped.
-                        If Kennziffer = "101" Then
+                        If Kennziffer = DEStammKz101 Then
                             HeaderSatzeingelesen = True
                             If DEPersonenRow IsNot Nothing Then
                                 DETable.Rows.Add(DEPersonenRow)
@@ -1216,7 +1216,7 @@ Public Class OBERead
                         End If
                         If DEPersonenRow IsNot Nothing Then
                             Try
-                                If Kennziffer = "101" Then
+                                If Kennziffer = DEStammKz101 Then
                                     Try
                                         Dim PersonenStammArt As Integer
                                         PersonenStammArt = System.Convert.ToInt32(KennzifferWert)
