@@ -23,8 +23,8 @@ Public Class KNERead
     Private Function IsSatzAnfang(ByRef buffer() As Char, ByVal Position As Integer) As Boolean
         Dim returnValue As Boolean = True
         For i As Integer = Position - 1 To 0 Step -1
-            If buffer(i) <> " " And buffer(i) <> Convert.ToChar(0) Then
-                If Convert.ToChar(buffer(i)) = "y" Then
+            If buffer(i) <> " " And buffer(i) <> Convert.ToChar(DatevFuellZeichen) Then
+                If buffer(i) = "y" Then
                     ' Endzeichen gefunden
                     returnValue = True
                     Exit For
@@ -160,10 +160,10 @@ Public Class KNERead
                 ' Char 181 marks a full header (Vollvorlauf) and char 182 a short one. If both
                 ' occur in the 93 chars, the 182 block runs second and its values overwrite the
                 ' first block's, with Vollvorlauf False.
-                If Vorlauf.Contains(Convert.ToChar(182)) Or Vorlauf.Contains(Convert.ToChar(181)) Then
+                If Vorlauf.Contains(Convert.ToChar(EDStammVorlaufVersionsKennung)) Or Vorlauf.Contains(Convert.ToChar(EDFibuVorlaufVersionsKennung)) Then
 
                     ' Vollvorlauf
-                    If Vorlauf.Contains(Convert.ToChar(181)) Then
+                    If Vorlauf.Contains(Convert.ToChar(EDFibuVorlaufVersionsKennung)) Then
 
                         HeaderRow.Vollvorlauf = True
                         HeaderRow.DateinameImport = FileName
@@ -184,7 +184,7 @@ Public Class KNERead
                         HeaderRow.Produktkuerzel = Universal.ReplaceDatevAsciiMutation(Vorlauf.Substring(87, 4).Trim)
 
                     End If
-                    If Vorlauf.Contains(Convert.ToChar(182)) Then
+                    If Vorlauf.Contains(Convert.ToChar(EDStammVorlaufVersionsKennung)) Then
 
                         HeaderRow.Vollvorlauf = False
                         HeaderRow.DateinameImport = FileName
@@ -399,7 +399,7 @@ Public Class KNERead
                             ' 176 = ° Waehrungscode Umsatz
                             ' 177 = ± Waehrungscode Basiswaehrung
                             ' 178 = ² Basis-Sachkonto
-                            If char1 = Convert.ToChar(189) Or char1 = Convert.ToChar(190) Or char1 = Convert.ToChar(187) Or char1 = Convert.ToChar(188) Or char1 = Convert.ToChar(30) Or char1 = Convert.ToChar(186) Or char1 = Convert.ToChar(179) Or char1 = Convert.ToChar(180) Or char1 = Convert.ToChar(176) Or char1 = Convert.ToChar(177) Or char1 = Convert.ToChar(178) Then
+                            If char1 = Convert.ToChar(EDFibuBeleg1) Or char1 = Convert.ToChar(EDFibuBeleg2) Or char1 = Convert.ToChar(EDFibuKost1) Or char1 = Convert.ToChar(EDFibuKost2) Or char1 = Convert.ToChar(EDFibuBuchungsText) Or char1 = Convert.ToChar(EDFibuEUID) Or char1 = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or char1 = Convert.ToChar(EDFibuWaehrungskennzeichenBasisWaehrung) Or char1 = Convert.ToChar(EDFibuReserviert2) Or char1 = Convert.ToChar(EDFibuReserviert3) Or char1 = Convert.ToChar(EDFibuReserviert4) Then
                                 ' Every optional field in a posting starts with one of these
                                 ' markers and ends with char 28. Setting bSatzEndeFound here keeps
                                 ' the collection step from ending the record on a "y" or "z" in
@@ -421,7 +421,7 @@ Public Class KNERead
 
                         ' Zusatzinfosatz Satzanfang suchen
                         If Not bZusatzinfoSatzFound And Not bZusatzinfoSatzEndFound And Not bSatzAnfangFound Then
-                            If (char1 = Convert.ToChar(183)) And IsSatzAnfang(Buffer, i) Then
+                            If (char1 = Convert.ToChar(EDFibuZusatzInfoArt)) And IsSatzAnfang(Buffer, i) Then
                                 bZusatzinfoSatzFound = True
                                 bZusatzinfoSatzEndFound = False
                                 ZusatzInfoSatz = ""
@@ -435,7 +435,7 @@ Public Class KNERead
                             ' Abbruchbedingungen 
                             ' 183
                             ' 184
-                            If char1 = Convert.ToChar(183) Or char1 = Convert.ToChar(184) Then
+                            If char1 = Convert.ToChar(EDFibuZusatzInfoArt) Or char1 = Convert.ToChar(EDFibuZusatzInfoInhalt) Then
                                 bSatzEndeFound = True
                             End If
 
@@ -459,7 +459,7 @@ Public Class KNERead
                         ' collection step below, so the 28 itself is collected with the field
                         ' already closed.
                         If bSatzEndeFound = True Then
-                            If char1 = Convert.ToChar(28) Then
+                            If char1 = Convert.ToChar(EDFibuFeldEnde) Then
                                 bSatzEndeFound = False
 
                             End If
@@ -467,7 +467,7 @@ Public Class KNERead
                         End If
 
                         ' Sammeln aller Zeichen ausser Nullzeichen
-                        If char1 <> Convert.ToChar(0) Then
+                        If char1 <> Convert.ToChar(DatevFuellZeichen) Then
                             ' Bewegungssatz sammeln.
                             If bBewegungsSatzFound = True And bBewegungsSatzEndFound = False Then
                                 ' NUL chars are never collected. A "y" or "z" ends the posting
@@ -735,7 +735,7 @@ Public Class KNERead
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(189) Or char1 = Convert.ToChar(190) Or char1 = "d" Then
+                If char1 = Convert.ToChar(EDFibuBeleg1) Or char1 = Convert.ToChar(EDFibuBeleg2) Or char1 = "d" Then
                     Position = i
                     EDBuRow.GegenKonto = searchString.Trim
 
@@ -748,12 +748,12 @@ Public Class KNERead
         End If
 
         ' Belegfeld1 (Kennung ½)
-        If char1 = Convert.ToChar(189) Then
+        If char1 = Convert.ToChar(EDFibuBeleg1) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(28) Then
+                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.Belegfeld1 = Universal.ReplaceDatevAsciiMutation(searchString.Trim)
                     Position = Position + 1
@@ -769,12 +769,12 @@ Public Class KNERead
         End If
 
         ' Belegfeld2 (Kennung ¾)
-        If char1 = Convert.ToChar(190) Then
+        If char1 = Convert.ToChar(EDFibuBeleg2) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(28) Then
+                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.Belegfeld2 = Universal.ReplaceDatevAsciiMutation(searchString.Trim)
                     Position = Position + 1
@@ -816,7 +816,7 @@ Public Class KNERead
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(187) Or char1 = Convert.ToChar(188) Or char1 = "k" Or char1 = "h" Or char1 = Convert.ToChar(30) Or char1 = Convert.ToChar(186) Or char1 = "j" Or char1 = Convert.ToChar(179) Or char1 = "y" Then
+                If char1 = Convert.ToChar(EDFibuKost1) Or char1 = Convert.ToChar(EDFibuKost2) Or char1 = "k" Or char1 = "h" Or char1 = Convert.ToChar(EDFibuBuchungsText) Or char1 = Convert.ToChar(EDFibuEUID) Or char1 = "j" Or char1 = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or char1 = "y" Then
                     Position = i
                     EDBuRow.Konto = searchString.Trim
                     Exit For
@@ -828,12 +828,12 @@ Public Class KNERead
         End If
 
         'Beginn Verarbeitung Kost1 (12 Stellen)
-        If char1 = Convert.ToChar(187) Then
+        If char1 = Convert.ToChar(EDFibuKost1) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(28) Then
+                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.Kost1 = Universal.ReplaceDatevAsciiMutation(searchString.Trim)
                     Position = Position + 1
@@ -846,13 +846,13 @@ Public Class KNERead
 
         End If
         'Beginn Verarbeitung Kost2 (12 Stellen)
-        If char1 = Convert.ToChar(188) Then
+        If char1 = Convert.ToChar(EDFibuKost2) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
 
-                If char1 = Convert.ToChar(28) Then
+                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.Kost2 = Universal.ReplaceDatevAsciiMutation(searchString.Trim)
                     Position = Position + 1
@@ -871,7 +871,7 @@ Public Class KNERead
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
                 ' Abbruch bei Skonto, Buchungstext, EU-Ident-Nr, EU-Steuersatz, Waehrungskennzeichen
-                If char1 = "h" Or char1 = Convert.ToChar(30) Or char1 = Convert.ToChar(186) Or char1 = "j" Or char1 = Convert.ToChar(179) Or char1 = "y" Then
+                If char1 = "h" Or char1 = Convert.ToChar(EDFibuBuchungsText) Or char1 = Convert.ToChar(EDFibuEUID) Or char1 = "j" Or char1 = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or char1 = "y" Then
 
                     Dim Kostmenge As Decimal = 0
                     If Decimal.TryParse(searchString.Trim, Kostmenge) Then
@@ -900,7 +900,7 @@ Public Class KNERead
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
                 ' Abbruch bei Buchungstext, EU-Ident-Nr, EU-Steuersatz, Waehrungskennzeichen
-                If char1 = Convert.ToChar(30) Or char1 = Convert.ToChar(186) Or char1 = "j" Or char1 = Convert.ToChar(179) Or char1 = "y" Then
+                If char1 = Convert.ToChar(EDFibuBuchungsText) Or char1 = Convert.ToChar(EDFibuEUID) Or char1 = "j" Or char1 = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or char1 = "y" Then
                     Position = i
                     Dim Skonto As Decimal = 0
                     If Decimal.TryParse(searchString.Trim, Skonto) Then
@@ -920,12 +920,12 @@ Public Class KNERead
         End If
 
         'Beginn Verarbeitung Buchungstext (55 Stellen oder 35 Stellen -> **, no-nothing)
-        If char1 = Convert.ToChar(30) Then
+        If char1 = Convert.ToChar(EDFibuBuchungsText) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(28) Then
+                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.Buchungstext = Universal.ReplaceDatevAsciiMutation(searchString.Trim)
                     Position = Position + 1
@@ -939,12 +939,12 @@ Public Class KNERead
         End If
 
         'Beginn Verarbeitung EU-Ident-Nr
-        If char1 = Convert.ToChar(186) Then
+        If char1 = Convert.ToChar(EDFibuEUID) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(28) Then
+                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
                     EDBuRow.EUID = searchString.Trim
                     Position = i
                     Position = Position + 1
@@ -964,7 +964,7 @@ Public Class KNERead
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(179) Or char1 = "y" Then
+                If char1 = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or char1 = "y" Then
                     Position = i
 
                     Dim EuSteuerSatz As Decimal = 0
@@ -987,12 +987,12 @@ Public Class KNERead
         End If
 
         'Beginn Verarbeitung Waehrungskennzeichen_Umsatz³ Alphanumerisch (^ für EU-weit gültige Währungen)
-        If char1 = Convert.ToChar(179) Then
+        If char1 = Convert.ToChar(EDFibuWaehrungsKennzeichen) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(28) Then
+                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.WaehrungsKZUmsatz = searchString.Trim
                     Position = Position + 1
@@ -1012,7 +1012,7 @@ Public Class KNERead
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
                 ' Abbruchbedingung: Nach 180 kann Waehrungskennzeichen_WHR_Basiswaehrung kommen
-                If char1 = Convert.ToChar(180) Or char1 = "n" Or char1 = "g" Or char1 = Convert.ToChar(176) Or char1 = Convert.ToChar(177) Or char1 = Convert.ToChar(178) Or char1 = "f" Or char1 = "p" Or char1 = "q" Or char1 = "y" Then
+                If char1 = Convert.ToChar(EDFibuWaehrungskennzeichenBasisWaehrung) Or char1 = "n" Or char1 = "g" Or char1 = Convert.ToChar(EDFibuReserviert2) Or char1 = Convert.ToChar(EDFibuReserviert3) Or char1 = Convert.ToChar(EDFibuReserviert4) Or char1 = "f" Or char1 = "p" Or char1 = "q" Or char1 = "y" Then
                     Position = i
 
                     Dim Basiswaehrungsbetrag As Decimal = 0
@@ -1033,12 +1033,12 @@ Public Class KNERead
         End If
 
         'Beginn Verarbeitung Waehrungskennzeichen_WHR_Basiswaehrung Alphanumerisch (^ für EU-weit gültige Währungen)
-        If char1 = Convert.ToChar(180) Then
+        If char1 = Convert.ToChar(EDFibuWaehrungskennzeichenBasisWaehrung) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(28) Then
+                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.WaehrungsKZBasiswaehrung = Universal.ReplaceDatevAsciiMutation(searchString.Trim)
                     Position = Position + 1
@@ -1056,7 +1056,7 @@ Public Class KNERead
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
                 char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = "g" Or char1 = Convert.ToChar(176) Or char1 = Convert.ToChar(177) Or char1 = Convert.ToChar(178) Or char1 = "f" Or char1 = "p" Or char1 = "q" Or char1 = "y" Then
+                If char1 = "g" Or char1 = Convert.ToChar(EDFibuReserviert2) Or char1 = Convert.ToChar(EDFibuReserviert3) Or char1 = Convert.ToChar(EDFibuReserviert4) Or char1 = "f" Or char1 = "p" Or char1 = "q" Or char1 = "y" Then
                     Position = i
 
                     Dim Waehrungskurs As Decimal = 0
@@ -1099,12 +1099,12 @@ Public Class KNERead
             char1 = ZusatzinfoSatz.Substring(i, 1)
 
             ' Suchen nach  ·  -> 183, 184
-            If char1 = Convert.ToChar(183) And bZusatzinfoBegriffeFound = False Then
+            If char1 = Convert.ToChar(EDFibuZusatzInfoArt) And bZusatzinfoBegriffeFound = False Then
                 bZusatzInfoTextFound = True
                 bZusatzinfoBegriffeFound = True
 
             End If
-            If char1 = Convert.ToChar(184) And bZusatzinfoBegriffeFound = False Then
+            If char1 = Convert.ToChar(EDFibuZusatzInfoInhalt) And bZusatzinfoBegriffeFound = False Then
                 bZusatzInfoBesitzerFound = True
                 bZusatzinfoBegriffeFound = True
             End If
@@ -1114,7 +1114,7 @@ Public Class KNERead
                 ' A part starts at 183 (text) or 184 (owner) and ends at char 28. Only one part is
                 ' open at a time, and chars outside both parts, such as the closing "y", are
                 ' ignored.
-                If char1 <> Convert.ToChar(28) Then
+                If char1 <> Convert.ToChar(EDFibuFeldEnde) Then
                     ZusatzinfoText = ZusatzinfoText + char1
 
                 Else
@@ -1125,7 +1125,7 @@ Public Class KNERead
             End If
 
             If bZusatzInfoBesitzerFound And bZusatzinfoBegriffeFound = True Then
-                If char1 <> Convert.ToChar(28) Then
+                If char1 <> Convert.ToChar(EDFibuFeldEnde) Then
                     ZusatzinfoBesitzer = ZusatzinfoBesitzer + char1
 
                 Else
@@ -1138,11 +1138,11 @@ Public Class KNERead
         Next
         ' Finale Ausgabe
 
-        If ZusatzinfoText.StartsWith(Convert.ToChar(183)) Then
+        If ZusatzinfoText.StartsWith(Convert.ToChar(EDFibuZusatzInfoArt)) Then
             ' The opening marker was collected with the part and is removed here.
             ZusatzinfoText = ZusatzinfoText.Substring(1)
         End If
-        If ZusatzinfoBesitzer.StartsWith(Convert.ToChar(184)) Then
+        If ZusatzinfoBesitzer.StartsWith(Convert.ToChar(EDFibuZusatzInfoInhalt)) Then
             ZusatzinfoBesitzer = ZusatzinfoBesitzer.Substring(1)
         End If
 
@@ -1263,19 +1263,19 @@ Public Class KNERead
                         ' Satzende suchen
                         If (bSatzTypFound = True And bWriteEDKontenstammRow = False) Then
 
-                            If char1 = Convert.ToChar(30) Then
+                            If char1 = Convert.ToChar(EDStammTextStart) Then
                                 bSatzEndeFound = True
 
                             End If
 
-                            If char1 = Convert.ToChar(28) And bSatzEndeFound Then
+                            If char1 = Convert.ToChar(EDStammFeldEnde) And bSatzEndeFound Then
                                 bSatzEndeFound = False
                             End If
 
                         End If
 
                         ' Kontenstammsatz sammeln bis y oder z
-                        If char1 <> Convert.ToChar(0) Then
+                        If char1 <> Convert.ToChar(DatevFuellZeichen) Then
 
                             If bSatzTypFound = True And bWriteEDKontenstammRow = False Then
                                 KontenstammSatz = KontenstammSatz + char1
@@ -1361,7 +1361,7 @@ Public Class KNERead
             For i = position To Satz.Length - 1 Step 1
                 char1 = Satz.Substring(i, 1)
                 ' The account number ends at the name field (30), the "u" field or the record end.
-                If char1 = Convert.ToChar(30) Or char1 = "u" Or char1 = "y" Then
+                If char1 = Convert.ToChar(EDStammTextStart) Or char1 = "u" Or char1 = "y" Then
                     position = i
                     EDRow.KontoNr = searchstring.Trim
                     Exit For
@@ -1373,7 +1373,7 @@ Public Class KNERead
         End If
 
 
-        If char1 = Convert.ToChar(30) Then
+        If char1 = Convert.ToChar(EDStammTextStart) Then
             ' Kennung 30 Konto-Bezeichnung
 
             searchstring = ""
@@ -1381,7 +1381,7 @@ Public Class KNERead
 
             For i = position To Satz.Length - 1 Step 1
                 char1 = Satz.Substring(i, 1)
-                If char1 = Convert.ToChar(28) Then
+                If char1 = Convert.ToChar(EDStammFeldEnde) Then
                     position = i
                     EDRow.KontoBezeichnung = Universal.ReplaceDatevAsciiMutation(searchstring.Trim)
 
@@ -1394,13 +1394,13 @@ Public Class KNERead
             Next i
         End If
 
-        If char1 = Convert.ToChar("u") Then
+        If char1 = "u" Then
             ' Kennung u Verdichtung/Korrektur
             searchstring = ""
             position = position + 1
             For i = position To Satz.Length - 1 Step 1
                 char1 = Satz.Substring(i, 1)
-                If char1 = Convert.ToChar("y") Then
+                If char1 = "y" Then
                     position = i
                     EDRow.VerdichtungKorrektur = searchstring.Trim
                     Return
@@ -1491,19 +1491,19 @@ Public Class KNERead
                         ' Satzende suchen
                         If (bSatzTypFound = True And bWritePersonenstammRow = False) Then
 
-                            If char1 = Convert.ToChar(30) Then
+                            If char1 = Convert.ToChar(EDStammTextStart) Then
                                 bSatzEndeFound = True
 
                             End If
 
-                            If char1 = Convert.ToChar(28) And bSatzEndeFound Then
+                            If char1 = Convert.ToChar(EDStammFeldEnde) And bSatzEndeFound Then
                                 bSatzEndeFound = False
                             End If
 
                         End If
 
                         ' Personenstammsatz sammeln bis y oder z
-                        If char1 <> Convert.ToChar(0) Then
+                        If char1 <> Convert.ToChar(DatevFuellZeichen) Then
 
                             If bSatzTypFound = True And bWritePersonenstammRow = False Then
                                 PersonenstammSatz = PersonenstammSatz + char1
@@ -1699,7 +1699,7 @@ Public Class KNERead
 
             For i = position To satz.Length - 1 Step 1
                 char1 = satz.Substring(i, 1)
-                If char1 = Convert.ToChar(30) Or char1 = "u" Or char1 = "y" Then
+                If char1 = Convert.ToChar(EDStammTextStart) Or char1 = "u" Or char1 = "y" Then
                     position = i
                     Kennziffer = searchstring.Trim
                     Exit For
@@ -1711,7 +1711,7 @@ Public Class KNERead
         End If
 
 
-        If char1 = Convert.ToChar(30) Then
+        If char1 = Convert.ToChar(EDStammTextStart) Then
             ' Kennung 30 Kennziffer-Wert
 
             searchstring = ""
@@ -1719,7 +1719,7 @@ Public Class KNERead
 
             For i = position To satz.Length - 1 Step 1
                 char1 = satz.Substring(i, 1)
-                If char1 = Convert.ToChar(28) Then
+                If char1 = Convert.ToChar(EDStammFeldEnde) Then
                     position = i
 
                     KennzifferWert = Universal.ReplaceDatevAsciiMutation(searchstring.Trim)
@@ -1733,13 +1733,13 @@ Public Class KNERead
             Next i
         End If
 
-        If char1 = Convert.ToChar("u") Then
+        If char1 = "u" Then
             ' Kennung u Verdichtung/Korrektur
             searchstring = ""
             position = position + 1
             For i = position To satz.Length - 1 Step 1
                 char1 = satz.Substring(i, 1)
-                If char1 = Convert.ToChar("y") Then
+                If char1 = "y" Then
                     position = i
                     VerdichtungKorrektur = searchstring.Trim
                     Return
