@@ -22,8 +22,8 @@ Public Class OBERead
     Private Function IsSatzAnfang(ByRef buffer As Char(), Position As Integer) As Boolean
         IsSatzAnfang = True
         For i = (Position - 1) To 0 Step -1
-            If buffer(i) <> " " And buffer(i) <> System.Convert.ToChar(0) Then
-                If System.Convert.ToChar(buffer(i)) = "y" Then
+            If buffer(i) <> " " And buffer(i) <> System.Convert.ToChar(DatevFuellZeichen) Then
+                If buffer(i) = "y" Then
                     IsSatzAnfang = True
                 Else
                     IsSatzAnfang = False
@@ -333,7 +333,7 @@ Public Class OBERead
                     StartPosition = 0
                 End If
                 For Position = StartPosition To BlockSize - 1
-                    Zeichen = System.Convert.ToChar(puffer(Position))
+                    Zeichen = puffer(Position)
                     ' BlockCounter counts 256-character blocks and buchungsartCounter is the
                     ' offset within the current one. Positions are chunk-relative, so the count
                     ' matches file blocks only while every chunk length is a multiple of 256. The
@@ -361,7 +361,7 @@ Public Class OBERead
                     ' 28. Only booking records honour this guard; client totals and page changes
                     ' close on the first "y"/"z".
                     If BewegungssatzAnfangGefunden = True Then
-                        If Zeichen = System.Convert.ToChar(30) Or Zeichen = System.Convert.ToChar(186) Then
+                        If Zeichen = System.Convert.ToChar(DEFibuBuchungsText) Or Zeichen = System.Convert.ToChar(DEFibuEUID) Then
                             BewegungssatzWiederhergestellt = True
                         End If
                     End If
@@ -387,7 +387,7 @@ Public Class OBERead
                     End If
 
                     If BewegungssatzWiederhergestellt = True Then
-                        If Zeichen = System.Convert.ToChar(28) Then
+                        If Zeichen = System.Convert.ToChar(DEFibuFeldEnde) Then
                             BewegungssatzWiederhergestellt = False
                         End If
                     End If
@@ -397,7 +397,7 @@ Public Class OBERead
                     ' reads the record kind from index 0, and the client total strips the last
                     ' character. NUL characters are never appended, which also drops the unread
                     ' tail of a short chunk.
-                    If Zeichen <> System.Convert.ToChar(0) Then
+                    If Zeichen <> System.Convert.ToChar(DatevFuellZeichen) Then
                         If BewegungssatzAnfangGefunden = True And BewegungssatzEndeGefunden = False Then
                             BewegungssatzBuffer = BewegungssatzBuffer + Zeichen
                             If BewegungssatzWiederhergestellt = False Then
@@ -584,8 +584,8 @@ Public Class OBERead
                     Or Zeichen = "f" _
                     Or Zeichen = "g" _
                     Or Zeichen = "h" _
-                    Or Zeichen = System.Convert.ToChar(30) _
-                    Or Zeichen = System.Convert.ToChar(186) Or Zeichen = "j" Or Zeichen = "o" Then
+                    Or Zeichen = System.Convert.ToChar(DEFibuBuchungsText) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuEUID) Or Zeichen = "j" Or Zeichen = "o" Then
                     LastPosition = Position
                     DEBuRow.GegenKonto = Text.Trim
                     Exit For
@@ -608,8 +608,8 @@ Public Class OBERead
                     Or Zeichen = "g" _
                     Or Zeichen = "h" _
                     Or Zeichen = "h" _
-                    Or Zeichen = System.Convert.ToChar(30) _
-                    Or Zeichen = System.Convert.ToChar(186) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuBuchungsText) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuEUID) _
                     Or Zeichen = "j" _
                     Or Zeichen = "o" Then
                     LastPosition = Position
@@ -632,8 +632,8 @@ Public Class OBERead
                     Or Zeichen = "f" _
                     Or Zeichen = "g" _
                     Or Zeichen = "h" _
-                    Or Zeichen = System.Convert.ToChar(30) _
-                    Or Zeichen = System.Convert.ToChar(186) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuBuchungsText) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuEUID) _
                     Or Zeichen = "j" _
                     Or Zeichen = "o" Then
                     LastPosition = Position
@@ -655,8 +655,8 @@ Public Class OBERead
                     Or Zeichen = "f" _
                     Or Zeichen = "g" _
                     Or Zeichen = "h" _
-                    Or Zeichen = System.Convert.ToChar(30) _
-                    Or Zeichen = System.Convert.ToChar(186) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuBuchungsText) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuEUID) _
                     Or Zeichen = "j" _
                     Or Zeichen = "o" Then
                     LastPosition = Position
@@ -681,8 +681,8 @@ Public Class OBERead
                 If Zeichen = "f" _
                     Or Zeichen = "g" _
                     Or Zeichen = "h" _
-                    Or Zeichen = System.Convert.ToChar(30) _
-                    Or Zeichen = System.Convert.ToChar(186) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuBuchungsText) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuEUID) _
                     Or Zeichen = "j" _
                     Or Zeichen = "o" _
                     Or Zeichen = "y" Then
@@ -703,8 +703,8 @@ Public Class OBERead
                 Zeichen = Satz.Substring(Position, 1)
                 If Zeichen = "g" _
                     Or Zeichen = "h" _
-                    Or Zeichen = System.Convert.ToChar(System.Convert.ToChar(30)) _
-                    Or Zeichen = System.Convert.ToChar(186) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuBuchungsText) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuEUID) _
                     Or Zeichen = "j" _
                     Or Zeichen = "o" Or Zeichen = "y" Then
                     LastPosition = Position
@@ -723,8 +723,8 @@ Public Class OBERead
             For Position = LastPosition To Satz.Length - 1
                 Zeichen = Satz.Substring(Position, 1)
                 If Zeichen = "h" _
-                    Or Zeichen = System.Convert.ToChar(System.Convert.ToChar(30)) _
-                    Or Zeichen = System.Convert.ToChar(186) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuBuchungsText) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuEUID) _
                     Or Zeichen = "j" _
                     Or Zeichen = "o" Or Zeichen = "y" Then
                     LastPosition = Position
@@ -742,8 +742,8 @@ Public Class OBERead
             LastPosition = LastPosition + 1
             For Position = LastPosition To Satz.Length - 1
                 Zeichen = Satz.Substring(Position, 1)
-                If Zeichen = System.Convert.ToChar(30) _
-                    Or Zeichen = System.Convert.ToChar(186) _
+                If Zeichen = System.Convert.ToChar(DEFibuBuchungsText) _
+                    Or Zeichen = System.Convert.ToChar(DEFibuEUID) _
                     Or Zeichen = "j" _
                     Or Zeichen = "o" Or Zeichen = "y" Then
                     LastPosition = Position
@@ -767,7 +767,7 @@ Public Class OBERead
 
         End If
 
-        If Zeichen = System.Convert.ToChar(30) Then
+        If Zeichen = System.Convert.ToChar(DEFibuBuchungsText) Then
             Text = ""
             LastPosition = LastPosition + 1
             For Position = LastPosition To Satz.Length - 1
@@ -775,7 +775,7 @@ Public Class OBERead
                 ' A text field ends at 28, and Zeichen moves to the character after it so the next
                 ' label test sees it. The record always ends with its closing "y" or "z", so a
                 ' character after 28 exists.
-                If Zeichen = System.Convert.ToChar(28) Then
+                If Zeichen = System.Convert.ToChar(DEFibuFeldEnde) Then
                     LastPosition = Position
                     DEBuRow.Buchungstext = ReplaceDatevAsciiMutation(Text.Trim)
                     LastPosition = LastPosition + 1
@@ -788,12 +788,12 @@ Public Class OBERead
 
         End If
 
-        If Zeichen = System.Convert.ToChar(186) Then
+        If Zeichen = System.Convert.ToChar(DEFibuEUID) Then
             Text = ""
             LastPosition = LastPosition + 1
             For Position = LastPosition To Satz.Length - 1
                 Zeichen = Satz.Substring(Position, 1)
-                If Zeichen = System.Convert.ToChar(28) Then
+                If Zeichen = System.Convert.ToChar(DEFibuFeldEnde) Then
                     LastPosition = Position
                     DEBuRow.EUID = ReplaceDatevAsciiMutation(Text.Trim)
                     LastPosition = LastPosition + 1
@@ -938,7 +938,7 @@ Public Class OBERead
                     StartPosition = 0
                 End If
                 For Position = StartPosition To BlockSize - 1
-                    Zeichen = CType(puffer(Position), String)
+                    Zeichen = puffer(Position)
                     If Position Mod DEBlocSize = 0 Then
                         BlockCounter = BlockCounter + 1
                         buchungsartCounter = -1
@@ -954,16 +954,16 @@ Public Class OBERead
                     ' Character 30 opens the account name, and "y"/"z" do not close the record
                     ' until character 28.
                     If StartOfKontenStammSatzReached = True And EndOfKontenStammSatzReached = False Then
-                        If Zeichen = System.Convert.ToChar(30) Then
+                        If Zeichen = System.Convert.ToChar(DEStammTextStart) Then
                             NeueZeile = True
                         End If
 
-                        If Zeichen = System.Convert.ToChar(28) And NeueZeile = True Then
+                        If Zeichen = System.Convert.ToChar(DEStammFeldEnde) And NeueZeile = True Then
                             NeueZeile = False
                         End If
                     End If
 
-                    If Zeichen <> System.Convert.ToChar(0) Then
+                    If Zeichen <> System.Convert.ToChar(DatevFuellZeichen) Then
                         If StartOfKontenStammSatzReached = True And EndOfKontenStammSatzReached = False Then
                             KontenStammsBuffer = KontenStammsBuffer + Zeichen
                             If NeueZeile = False Then
@@ -1043,7 +1043,7 @@ Public Class OBERead
             LastPosition = LastPosition + 1
             For Position = LastPosition To Satz.Length - 1
                 Zeichen = Satz.Substring(Position, 1)
-                If Zeichen = System.Convert.ToChar(30) _
+                If Zeichen = System.Convert.ToChar(DEStammTextStart) _
                         Or Zeichen = "u" _
                         Or Zeichen = "y" Then
                     LastPosition = Position
@@ -1055,12 +1055,12 @@ Public Class OBERead
             Next
         End If
 
-        If Zeichen = System.Convert.ToChar(30) Then
+        If Zeichen = System.Convert.ToChar(DEStammTextStart) Then
             Text = ""
             LastPosition = LastPosition + 1
             For Position = LastPosition To Satz.Length - 1
                 Zeichen = Satz.Substring(Position, 1)
-                If Zeichen = System.Convert.ToChar(28) Then
+                If Zeichen = System.Convert.ToChar(DEStammFeldEnde) Then
                     LastPosition = Position
                     DERow.KontoBezeichnung = ReplaceDatevAsciiMutation(Text.Trim)
                     LastPosition = LastPosition + 1
@@ -1072,12 +1072,12 @@ Public Class OBERead
             Next
         End If
 
-        If Zeichen = System.Convert.ToChar("u") Then
+        If Zeichen = "u" Then
             Text = ""
             LastPosition = LastPosition + 1
             For Position = LastPosition To Satz.Length - 1
                 Zeichen = Satz.Substring(Position, 1)
-                If Zeichen = System.Convert.ToChar("y") Then
+                If Zeichen = "y" Then
                     LastPosition = Position
                     DERow.VerdichtungKorrektur = Text.Trim
                     Exit Sub
@@ -1148,7 +1148,7 @@ Public Class OBERead
                     StartPosition = 0
                 End If
                 For Position = StartPosition To BlockSize - 1
-                    Zeichen = CType(puffer(Position), String)
+                    Zeichen = puffer(Position)
                     If Position Mod DEBlocSize = 0 Then
                         BlockCounter = BlockCounter + 1
                         buchungsartCounter = -1
@@ -1161,17 +1161,17 @@ Public Class OBERead
                     End If
 
                     If StartOfPersonenStammSatzReached = True And EndOfPersonenStammSatzReached = False Then
-                        If Zeichen = System.Convert.ToChar(30) Then
+                        If Zeichen = System.Convert.ToChar(DEStammTextStart) Then
                             NeueZeile = True
                         End If
 
-                        If Zeichen = System.Convert.ToChar(28) And NeueZeile = True Then
+                        If Zeichen = System.Convert.ToChar(DEStammFeldEnde) And NeueZeile = True Then
                             NeueZeile = False
                         End If
 
                     End If
 
-                    If Zeichen <> System.Convert.ToChar(0) Then
+                    If Zeichen <> System.Convert.ToChar(DatevFuellZeichen) Then
                         If StartOfPersonenStammSatzReached = True And EndOfPersonenStammSatzReached = False Then
                             PersonenStammsBuffer = PersonenStammsBuffer + Zeichen
                             If NeueZeile = False Then
@@ -1325,7 +1325,7 @@ Public Class OBERead
             LastPosition = LastPosition + 1
             For Position = LastPosition To satz.Length - 1
                 Zeichen = satz.Substring(Position, 1)
-                If Zeichen = System.Convert.ToChar(30) _
+                If Zeichen = System.Convert.ToChar(DEStammTextStart) _
                         Or Zeichen = "u" _
                         Or Zeichen = "y" Then
                     LastPosition = Position
@@ -1337,12 +1337,12 @@ Public Class OBERead
             Next
         End If
 
-        If Zeichen = System.Convert.ToChar(30) Then
+        If Zeichen = System.Convert.ToChar(DEStammTextStart) Then
             Text = ""
             LastPosition = LastPosition + 1
             For Position = LastPosition To satz.Length - 1
                 Zeichen = satz.Substring(Position, 1)
-                If Zeichen = System.Convert.ToChar(28) Then
+                If Zeichen = System.Convert.ToChar(DEStammFeldEnde) Then
                     LastPosition = Position
                     KennzifferWert = ReplaceDatevAsciiMutation(Text.Trim)
                     LastPosition = LastPosition + 1
@@ -1354,12 +1354,12 @@ Public Class OBERead
             Next
         End If
 
-        If Zeichen = System.Convert.ToChar("u") Then
+        If Zeichen = "u" Then
             Text = ""
             LastPosition = LastPosition + 1
             For Position = LastPosition To satz.Length - 1
                 Zeichen = satz.Substring(Position, 1)
-                If Zeichen = System.Convert.ToChar("y") Then
+                If Zeichen = "y" Then
                     LastPosition = Position
                     VerdichtungKorrektur = Text.Trim
                     Exit Sub
