@@ -946,7 +946,7 @@ Friend Class DatevCsvWriter
 		AppendNumber(sb, "", False) ' BU 49 Funktionsergänzung
 
 		' allowed enthält alle Infotypen mit Präfix D_, die an DATEV weitergegeben werden dürfen.
-		Dim allowed() As String = ALLOWED_ADDITIONALINFO_FIELDS.Split(CChar(","))
+		Dim allowed() As String = ALLOWED_ADDITIONALINFO_FIELDS.Split(","c)
 		For Each Info As AdditionalInfo In accountingInfos.Infos
 			' Only D_ types are checked, and all other types pass as they are. A D_ type
 			' outside ALLOWED_ADDITIONALINFO_FIELDS marks the row as error but is still

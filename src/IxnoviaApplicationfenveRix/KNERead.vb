@@ -519,7 +519,6 @@ Public Class KNERead
                         If bBewegungsSatzFound = True And bBewegungsSatzEndFound = True Then
                             ' The row is added to the table and kept in BuchungsdatenRow, so
                             ' following Zusatzinfo records fill it.
-                            BuchungsdatenRow = Nothing
                             BuchungsdatenRow = EDTable.NewEDBuchungsdatenRow
 
                             ' A failed posting still gets added below. bContinueRead only takes
@@ -546,7 +545,6 @@ Public Class KNERead
 
                         ' Mandantensummensatz schreiben
                         If bMandantenSummenSatzFound = True And bMandantenSummenSatzEndFound = True Then
-                            BuchungsdatenRow = Nothing
                             BuchungsdatenRow = EDTable.NewEDBuchungsdatenRow
 
                             GetEDBuchungsdatenRowFromMandantenSummenSatz(MandantenEndSumme, BuchungsdatenRow)
@@ -592,7 +590,6 @@ Public Class KNERead
 
                         ' Primanoteseitenwechselsatz schreiben
                         If (bPNSeitenWechselSatzFound = True And bPNSeitenWechselSatzEndFound = True) Then
-                            BuchungsdatenRow = Nothing
                             BuchungsdatenRow = EDTable.NewEDBuchungsdatenRow
 
                             GetEDBuchungsdatenRowFromPNSeitenWechselSatz(PNSeitenWechselSatz, BuchungsdatenRow)
@@ -1220,7 +1217,6 @@ Public Class KNERead
         Dim bContinueRead As Boolean = True
 
 
-        Dim swKontenStammSatz As New Stopwatch
 
         LastBlocNo = 0
 
@@ -1444,7 +1440,6 @@ Public Class KNERead
 
         Dim bContinueRead As Boolean = True
 
-        Dim swPersonenStammSatz As New Stopwatch
         Dim bKennziffer101Found As Boolean = False
 
         LastBlocNo = 0
@@ -1601,7 +1596,7 @@ Public Class KNERead
                                         ' A non-numeric Kennziffer makes Convert.ToInt32 in the
                                         ' condition above throw inside this Catch. That ends the
                                         ' whole read as ReadError through the outer handler.
-                                        Dim newColumn As New Data.DataColumn
+                                        Dim newColumn As Data.DataColumn
 
                                         newColumn = EDTable.Columns.Add(Kennziffer, GetType(String))
                                         newColumn.AllowDBNull = True

@@ -66,7 +66,7 @@ Public Class OBERead
                 BlockErr = ReadReturnValue.ReadError
                 ' The header row is found by the ID that ReadDEHeader returns. That ID is set only
                 ' after the row was added, so this lookup depends on the ReadOK check above.
-                DEHdRow = DirectCast(dsOBE.DEHeader.Select("ID=" + (DEHeaderID).ToString)(0), DEHeaderRow)
+                DEHdRow = DirectCast(dsOBE.DEHeader.Select("ID=" + DEHeaderID.ToString)(0), DEHeaderRow)
                 If DEHdRow.Vollvorlauf = True Then
                     BlockNr = 0
                     LetzterBlock = 0
@@ -434,7 +434,6 @@ Public Class OBERead
                     End If
 
                     If BewegungssatzAnfangGefunden = True And BewegungssatzEndeGefunden = True Then
-                        DEBuRow = Nothing
                         DEBuRow = DETable.NewDEBuchungsdatenRow
 
                         ' A parse failure still adds the row with whatever fields were set.
@@ -446,7 +445,7 @@ Public Class OBERead
                         End If
 
                         With DEBuRow
-                            .DEHeaderID = (DEHeaderID)
+                            .DEHeaderID = DEHeaderID
                             .BlockNr = BlockCounter.ToString
                         End With
                         DETable.Rows.Add(DEBuRow)
@@ -458,7 +457,6 @@ Public Class OBERead
 
                     If MandantenSummeAnfangGefunden = True And MandantenSummeEndeGefunden = True Then
 
-                        DEBuRow = Nothing
                         DEBuRow = DETable.NewDEBuchungsdatenRow
                         GetDEBuchungsdatenRowFromMandantenSummenSatz(MandantenSummeBuffer, DEBuRow)
                         With DEBuRow
@@ -473,7 +471,6 @@ Public Class OBERead
                     End If
 
                     If PersonenKontenFolgeblattAnfangGefunden = True And PersonenKontenFolgeblattEndeGefunden = True Then
-                        DEBuRow = Nothing
                         DEBuRow = DETable.NewDEBuchungsdatenRow
                         GetDEBuchungsdatenRowFromPNSeitenWechselSatz(PersonenKontenFolgeblattBuffer, DEBuRow)
                         With DEBuRow
@@ -558,7 +555,6 @@ Public Class OBERead
                 If Zeichen = "a" Then
                     Dim Umsatz As Decimal
                     LastPosition = Position
-                    Umsatz = Nothing
                     If Decimal.TryParse(Text.Trim, Umsatz) = True Then
                         Umsatz = Umsatz / 100
                     Else
@@ -749,7 +745,6 @@ Public Class OBERead
                     LastPosition = Position
                     Dim Skonto As Decimal
 
-                    Skonto = Nothing
                     ' Same rule as the amount: the value is in hundredths, and a failure stores 0,
                     ' logs, and returns False.
                     If Decimal.TryParse(Text.Trim, Skonto) = True Then
@@ -912,7 +907,6 @@ Public Class OBERead
         Const StartPositionFirstBlock As Integer = 65
 
         ReadDEKontenstamm = ReadReturnValue.ReadOK
-        Dim MyTime As New Stopwatch
 
         Try
             LastBlocNo = 0
@@ -1119,7 +1113,6 @@ Public Class OBERead
         Dim NextReadingOk As Boolean = True
         Dim sr As System.IO.StreamReader = Nothing
         Dim HeaderSatzeingelesen As Boolean = False
-        Dim MyTime As New Stopwatch
         Dim ReadingEnd As Boolean = False
         Const StartPositionFirstBlock As Integer = 65
 
@@ -1244,7 +1237,7 @@ Public Class OBERead
                                 ' TypeMissMatch. A non-numeric code throws from this handler and
                                 ' ends the read with ReadError.
                                 If System.Convert.ToInt32(Kennziffer) > 100 And System.Convert.ToInt32(Kennziffer) < 1000 Then
-                                    Dim dc As New DataColumn
+                                    Dim dc As DataColumn
                                     dc = DETable.Columns.Add(Kennziffer, GetType(System.String))
                                     dc.AllowDBNull = True
                                     DEPersonenRow.Item(Kennziffer) = KennzifferWert

@@ -154,7 +154,6 @@ Public Class ObeToKneTransferer
         dsObe.DEKontenStammDaten.Columns("DEHeaderID").ColumnName = "EDHeaderID"
         dsObe.DEKontenStammDaten.CopyToDataTable(dsKne.EDKontenStammDaten, LoadOption.OverwriteChanges)
         dsKne.AcceptChanges()
-        dsKne.AcceptChanges()
         Return OK
     End Function
 
