@@ -395,18 +395,18 @@ Friend Class AccountMapper
 
                     ' Konteninformationen in Zeile ersetzen.
                     Dim NewLine As New StringBuilder
-                    For TmpCount As Integer = 0 To DataLineFields.Count() - 1
-                        Dim LineItemToAdd As String = DataLineFields(TmpCount)
+                    For FieldIndex As Integer = 0 To DataLineFields.Count() - 1
+                        Dim LineItemToAdd As String = DataLineFields(FieldIndex)
 
                         If SpecificColumns(NeededColumns.BookingKey) IsNot Nothing AndAlso
                                 SpecificColumns(NeededColumns.BookingKey).Count > 0 AndAlso
-                                SpecificColumns(NeededColumns.BookingKey)(0) = TmpCount Then
+                                SpecificColumns(NeededColumns.BookingKey)(0) = FieldIndex Then
                             LineItemToAdd = """" & BookingKey & """"
                         End If
 
                         If SpecificColumns(NeededColumns.BookingRelatedAccounts) IsNot Nothing AndAlso
                                 SpecificColumns(NeededColumns.BookingRelatedAccounts).Count > 0 AndAlso
-                                SpecificColumns(NeededColumns.BookingRelatedAccounts)(0) = TmpCount Then
+                                SpecificColumns(NeededColumns.BookingRelatedAccounts)(0) = FieldIndex Then
                             LineItemToAdd = BookingAccount
                             ' An account mapped to "-1" drops the whole data line from the output.
                             If LineItemToAdd.Trim() = "-1" Then
@@ -417,7 +417,7 @@ Friend Class AccountMapper
 
                         If SpecificColumns(NeededColumns.OtherAccounts) IsNot Nothing AndAlso
                                 SpecificColumns(NeededColumns.OtherAccounts).Count > 0 AndAlso
-                                SpecificColumns(NeededColumns.OtherAccounts).Contains(TmpCount) Then
+                                SpecificColumns(NeededColumns.OtherAccounts).Contains(FieldIndex) Then
                             Dim OtherAccountMappingResult As GetMappingResult = GetAccountMapping(LineItemToAdd, "")
 
                             If OtherAccountMappingResult.HasError Then

@@ -276,7 +276,7 @@ Public Class OBERead
         Dim LastBlockSize As Integer = 0
         Dim BlocCount As Integer = 0
         Dim BlockCounter As Integer = 1
-        Dim buchungsartCounter As Integer = 0
+        Dim PositionInBlock As Integer = 0
         Dim PrimanotaSeitenNR As Integer = 1
         Dim Zeichen As String = ""
         Dim Position As Integer = 0
@@ -334,15 +334,15 @@ Public Class OBERead
                 End If
                 For Position = StartPosition To BlockSize - 1
                     Zeichen = puffer(Position)
-                    ' BlockCounter counts 256-character blocks and buchungsartCounter is the
+                    ' BlockCounter counts 256-character blocks and PositionInBlock is the
                     ' offset within the current one. Positions are chunk-relative, so the count
                     ' matches file blocks only while every chunk length is a multiple of 256. The
                     ' first chunk starts at 79 and so never hits position 0.
                     If Position Mod DEBlocSize = 0 Then
                         BlockCounter = BlockCounter + 1
-                        buchungsartCounter = -1
+                        PositionInBlock = -1
                     End If
-                    buchungsartCounter = buchungsartCounter + 1
+                    PositionInBlock = PositionInBlock + 1
                     ' Opening any record sets BewegungssatzEingelesen, and that blocks every other
                     ' kind from opening until the closing "y"/"z" clears it. This is what keeps
                     ' the three buffers from filling at the same time.
@@ -429,7 +429,7 @@ Public Class OBERead
                     ' Example: a "z" at position 600 of a later chunk gives 600 Mod 256 = 88.
                     If BewegungssatzEingelesen = False And BewegungssatzWiederhergestellt = False Then
                         If Zeichen = "z" Then
-                            LastBlocPosition = buchungsartCounter
+                            LastBlocPosition = PositionInBlock
                         End If
                     End If
 
@@ -892,7 +892,7 @@ Public Class OBERead
         Dim LastBlockSize As Integer = 0
         Dim BlocCount As Integer = 0
         Dim BlockCounter As Integer = 1
-        Dim buchungsartCounter As Integer = 0
+        Dim PositionInBlock As Integer = 0
         Dim DataReadStarted As Boolean = False
         Dim KontenStammSatzCounter As Integer = 0
         Dim KontenStammsBuffer As String = ""
@@ -935,9 +935,9 @@ Public Class OBERead
                     Zeichen = puffer(Position)
                     If Position Mod DEBlocSize = 0 Then
                         BlockCounter = BlockCounter + 1
-                        buchungsartCounter = -1
+                        PositionInBlock = -1
                     End If
-                    buchungsartCounter = buchungsartCounter + 1
+                    PositionInBlock = PositionInBlock + 1
                     If StartOfKontenStammSatzReached = False And EndOfKontenStammSatzReached = False And IsSatzAnfang(puffer, Position) Then
                         If Zeichen = "t" Then
                             StartOfKontenStammSatzReached = True
@@ -974,7 +974,7 @@ Public Class OBERead
                     ' LastBlocPosition.
                     If StartOfKontenStammSatzReached = False And EndOfKontenStammSatzReached = False And NeueZeile = False Then
                         If Zeichen = "z" Then
-                            LastBlocPosition = buchungsartCounter
+                            LastBlocPosition = PositionInBlock
                         End If
                     End If
 
@@ -1099,7 +1099,7 @@ Public Class OBERead
         Dim LastBlockSize As Integer = 0
         Dim BlocCount As Integer = 0
         Dim BlockCounter As Integer = 1
-        Dim buchungsartCounter As Integer = 0
+        Dim PositionInBlock As Integer = 0
         Dim DataReadStarted As Boolean = False
         Dim PersonenStammSatzCounter As Integer = 0
         Dim PersonenStammsBuffer As String = ""
@@ -1144,9 +1144,9 @@ Public Class OBERead
                     Zeichen = puffer(Position)
                     If Position Mod DEBlocSize = 0 Then
                         BlockCounter = BlockCounter + 1
-                        buchungsartCounter = -1
+                        PositionInBlock = -1
                     End If
-                    buchungsartCounter = buchungsartCounter + 1
+                    PositionInBlock = PositionInBlock + 1
                     If StartOfPersonenStammSatzReached = False And EndOfPersonenStammSatzReached = False Then
                         If Zeichen = "t" Then
                             StartOfPersonenStammSatzReached = True
@@ -1185,7 +1185,7 @@ Public Class OBERead
                                 ReadingEnd = True
                             End If
                             If Zeichen = "z" Then
-                                LastBlocPosition = buchungsartCounter
+                                LastBlocPosition = PositionInBlock
                             End If
                         End If
                     End If
@@ -1280,7 +1280,7 @@ Public Class OBERead
             LastBlocNo = BlockCounter
             ' Overwrites any "z" offset recorded above with the offset at which scanning stopped.
             ' On a read error the initial zeros remain.
-            LastBlocPosition = buchungsartCounter
+            LastBlocPosition = PositionInBlock
 
         Catch ex As Exception
             ' The file is closed on a failure too.

@@ -118,9 +118,9 @@ Public Class ObeToKneTransferer
                 ' longer values the leading characters become the booking key: "1234567" gives
                 ' Buchungsschluessel "12" and GegenKonto "34567".
                 If gkt.Length > 5 Then
-                    Dim iSchlNeu As String = gkt.Substring(0, gkt.Length - 5)
+                    Dim schluesselNeu As String = gkt.Substring(0, gkt.Length - 5)
                     gkt = gkt.Substring(gkt.Length - 5, 5)
-                    rowKne.Buchungsschluessel = iSchlNeu
+                    rowKne.Buchungsschluessel = schluesselNeu
                     rowKne.GegenKonto = gkt
                 End If
             End If

@@ -50,21 +50,21 @@ Friend Class UstIdHelper
 
                 ' Second attempt on a normalised form: upper case with everything but A-Z and
                 ' 0-9 removed, e.g. "de 123.456.789" becomes "DE123456789".
-                Dim helper As String = Regex.Replace(ustId.ToUpper(), "[^A-Z0-9]", "")
+                Dim cleanedUstId As String = Regex.Replace(ustId.ToUpper(), "[^A-Z0-9]", "")
                 ' The nested call recurses at most once, because cleaning the cleaned string
                 ' changes nothing.
-                If ustId <> helper Then
-                    Dim helperResult As SplitUstIdResult = SplitUstId(helper)
-                    If helperResult.Result = ResultLevel.OK Then
+                If ustId <> cleanedUstId Then
+                    Dim cleanedResult As SplitUstIdResult = SplitUstId(cleanedUstId)
+                    If cleanedResult.Result = ResultLevel.OK Then
                         ' A number valid only after cleaning is a Warning, not OK, and keeps
                         ' the first error plus a note naming both forms.
                         result.Result = ResultLevel.Warning
-                        result.EUCountryCodeISO2 = helperResult.EUCountryCodeISO2
-                        result.UstIdnr13 = helperResult.UstIdnr13
-                        result.Messages.Add(String.Format(My.Resources.warningUsedFormattedUstId, helper, ustId))
+                        result.EUCountryCodeISO2 = cleanedResult.EUCountryCodeISO2
+                        result.UstIdnr13 = cleanedResult.UstIdnr13
+                        result.Messages.Add(String.Format(My.Resources.warningUsedFormattedUstId, cleanedUstId, ustId))
                     Else
                         ' Both attempts' error texts are returned.
-                        result.Messages.AddRange(helperResult.Messages)
+                        result.Messages.AddRange(cleanedResult.Messages)
                     End If
                 End If
             End If
