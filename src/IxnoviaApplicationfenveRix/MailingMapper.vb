@@ -217,7 +217,7 @@ Friend Class MailingMapper
         Dim sourceFilename = System.IO.Path.GetFileName(fullFilename)
 
         '' 1. Lesen
-        If Reader.ReadEDFile(fullFilename, MyDatabase) <> ResultLevel.OK Then
+        If Reader.ReadEDFile(fullFilename, MyDatabase) <> Declarations.ReadReturnValue.ReadOK Then
             '' Fehler protokolliert der Reader selber
             Result = ResultLevel.Error
             ' The check is against OK, so a reader warning also makes the file fail.
@@ -251,7 +251,7 @@ Friend Class MailingMapper
         Dim sourceFilename = System.IO.Path.GetFileName(fullFilename)
 
         '' step 1: read data file
-        If Reader.ReadDEFile(fullFilename, MyDatabaseOBE) <> ResultLevel.OK Then
+        If Reader.ReadDEFile(fullFilename, MyDatabaseOBE) <> Declarations.ReadReturnValue.ReadOK Then
             '' Fehler protokolliert der Reader selber
             Result = ResultLevel.Error
             _log.AddLogEntry(LogTypes.Failure, String.Format(My.Resources.errErrorReadingObeFile, fullFilename))
