@@ -303,7 +303,7 @@ Public Class KNERead
         Dim BlocCounter As Integer = 0
         Dim PrimanotaPage As Integer = 1
         Dim AktBlocNr As Integer = 1
-        Dim char1 As String = ""
+        Dim Zeichen As String = ""
         Dim i As Integer
         Dim BuchungsdatenRow As DataBaseKNE.EDBuchungsdatenRow = Nothing
         Dim PositionStart = 0
@@ -361,7 +361,7 @@ Public Class KNERead
 
 
                     For i = PositionStart To buffersize - 1
-                        char1 = Buffer(i)
+                        Zeichen = Buffer(i)
                         ' The block counter follows the buffer index, not the file offset. In the
                         ' first buffer i starts at 87, so the count first rises at i = 256, to 2.
                         ' In later buffers i starts at 0, so it rises as soon as the buffer
@@ -374,7 +374,7 @@ Public Class KNERead
 
                         ' Satzanfang suchen
                         If Not bBewegungsSatzFound And Not bBewegungsSatzEndFound And Not bSatzAnfangFound Then
-                            If (char1 = "+" Or char1 = "-") And IsSatzAnfang(Buffer, i) Then
+                            If (Zeichen = "+" Or Zeichen = "-") And IsSatzAnfang(Buffer, i) Then
                                 bBewegungsSatzFound = True
                                 bBewegungsSatzEndFound = False
                                 Bewegungssatz = ""
@@ -399,7 +399,7 @@ Public Class KNERead
                             ' 176 = ° Waehrungscode Umsatz
                             ' 177 = ± Waehrungscode Basiswaehrung
                             ' 178 = ² Basis-Sachkonto
-                            If char1 = Convert.ToChar(EDFibuBeleg1) Or char1 = Convert.ToChar(EDFibuBeleg2) Or char1 = Convert.ToChar(EDFibuKost1) Or char1 = Convert.ToChar(EDFibuKost2) Or char1 = Convert.ToChar(EDFibuBuchungsText) Or char1 = Convert.ToChar(EDFibuEUID) Or char1 = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or char1 = Convert.ToChar(EDFibuWaehrungskennzeichenBasisWaehrung) Or char1 = Convert.ToChar(EDFibuReserviert2) Or char1 = Convert.ToChar(EDFibuReserviert3) Or char1 = Convert.ToChar(EDFibuReserviert4) Then
+                            If Zeichen = Convert.ToChar(EDFibuBeleg1) Or Zeichen = Convert.ToChar(EDFibuBeleg2) Or Zeichen = Convert.ToChar(EDFibuKost1) Or Zeichen = Convert.ToChar(EDFibuKost2) Or Zeichen = Convert.ToChar(EDFibuBuchungsText) Or Zeichen = Convert.ToChar(EDFibuEUID) Or Zeichen = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or Zeichen = Convert.ToChar(EDFibuWaehrungskennzeichenBasisWaehrung) Or Zeichen = Convert.ToChar(EDFibuReserviert2) Or Zeichen = Convert.ToChar(EDFibuReserviert3) Or Zeichen = Convert.ToChar(EDFibuReserviert4) Then
                                 ' Every optional field in a posting starts with one of these
                                 ' markers and ends with char 28. Setting bSatzEndeFound here keeps
                                 ' the collection step from ending the record on a "y" or "z" in
@@ -410,7 +410,7 @@ Public Class KNERead
 
                         ' Mandantensummensatz Satzanfang suchen
                         If Not bMandantenSummenSatzFound And Not bMandantenSummenSatzEndFound And Not bSatzAnfangFound Then
-                            If char1 = "x" Or char1 = "w" And IsSatzAnfang(Buffer, i) Then
+                            If Zeichen = "x" Or Zeichen = "w" And IsSatzAnfang(Buffer, i) Then
                                 bMandantenSummenSatzFound = True
                                 bMandantenSummenSatzEndFound = False
                                 MandantenEndSumme = ""
@@ -421,7 +421,7 @@ Public Class KNERead
 
                         ' Zusatzinfosatz Satzanfang suchen
                         If Not bZusatzinfoSatzFound And Not bZusatzinfoSatzEndFound And Not bSatzAnfangFound Then
-                            If (char1 = Convert.ToChar(EDFibuZusatzInfoArt)) And IsSatzAnfang(Buffer, i) Then
+                            If (Zeichen = Convert.ToChar(EDFibuZusatzInfoArt)) And IsSatzAnfang(Buffer, i) Then
                                 bZusatzinfoSatzFound = True
                                 bZusatzinfoSatzEndFound = False
                                 ZusatzInfoSatz = ""
@@ -435,7 +435,7 @@ Public Class KNERead
                             ' Abbruchbedingungen 
                             ' 183
                             ' 184
-                            If char1 = Convert.ToChar(EDFibuZusatzInfoArt) Or char1 = Convert.ToChar(EDFibuZusatzInfoInhalt) Then
+                            If Zeichen = Convert.ToChar(EDFibuZusatzInfoArt) Or Zeichen = Convert.ToChar(EDFibuZusatzInfoInhalt) Then
                                 bSatzEndeFound = True
                             End If
 
@@ -444,7 +444,7 @@ Public Class KNERead
 
                         ' PrimanotaSeitewechselsatz Satzanfang suchen
                         If Not bPNSeitenWechselSatzFound And Not bPNSeitenWechselSatzEndFound And Not bSatzAnfangFound Then
-                            If (char1 = "v") Then
+                            If (Zeichen = "v") Then
                                 bPNSeitenWechselSatzFound = True
                                 bPNSeitenWechselSatzEndFound = False
                                 PNSeitenWechselSatz = ""
@@ -459,7 +459,7 @@ Public Class KNERead
                         ' collection step below, so the 28 itself is collected with the field
                         ' already closed.
                         If bSatzEndeFound = True Then
-                            If char1 = Convert.ToChar(EDFibuFeldEnde) Then
+                            If Zeichen = Convert.ToChar(EDFibuFeldEnde) Then
                                 bSatzEndeFound = False
 
                             End If
@@ -467,14 +467,14 @@ Public Class KNERead
                         End If
 
                         ' Sammeln aller Zeichen ausser Nullzeichen
-                        If char1 <> Convert.ToChar(DatevFuellZeichen) Then
+                        If Zeichen <> Convert.ToChar(DatevFuellZeichen) Then
                             ' Bewegungssatz sammeln.
                             If bBewegungsSatzFound = True And bBewegungsSatzEndFound = False Then
                                 ' NUL chars are never collected. A "y" or "z" ends the posting
                                 ' only when no field is open.
-                                Bewegungssatz = Bewegungssatz + char1
+                                Bewegungssatz = Bewegungssatz + Zeichen
                                 If bSatzEndeFound = False Then
-                                    If char1 = "y" Or char1 = "z" Then
+                                    If Zeichen = "y" Or Zeichen = "z" Then
                                         bBewegungsSatzEndFound = True
                                         bSatzAnfangFound = False
                                     End If
@@ -485,8 +485,8 @@ Public Class KNERead
                             If bMandantenSummenSatzFound = True And bMandantenSummenSatzEndFound = False Then
                                 ' Totals and page change records have no open-field check, so
                                 ' their first "y" or "z" ends them.
-                                MandantenEndSumme = MandantenEndSumme + char1
-                                If char1 = "y" Or char1 = "z" Then
+                                MandantenEndSumme = MandantenEndSumme + Zeichen
+                                If Zeichen = "y" Or Zeichen = "z" Then
                                     bMandantenSummenSatzEndFound = True
                                     bSatzAnfangFound = False
                                 End If
@@ -495,9 +495,9 @@ Public Class KNERead
 
                             ' Zusatzinfosatz der EDBuchung zuordnen
                             If bZusatzinfoSatzFound = True And bZusatzinfoSatzEndFound = False Then
-                                ZusatzInfoSatz = ZusatzInfoSatz + char1
+                                ZusatzInfoSatz = ZusatzInfoSatz + Zeichen
                                 If bSatzEndeFound = False Then
-                                    If char1 = "y" Or char1 = "z" Then
+                                    If Zeichen = "y" Or Zeichen = "z" Then
                                         ZusatzInfoCounter = ZusatzInfoCounter + 1
                                         bZusatzinfoSatzEndFound = True
                                         bSatzAnfangFound = False
@@ -507,8 +507,8 @@ Public Class KNERead
 
                             ' PrimaNoteseitenWechselsatz einsammeln.
                             If bPNSeitenWechselSatzFound = True And bPNSeitenWechselSatzEndFound = False Then
-                                PNSeitenWechselSatz = PNSeitenWechselSatz + char1
-                                If char1 = "y" Or char1 = "z" Then
+                                PNSeitenWechselSatz = PNSeitenWechselSatz + Zeichen
+                                If Zeichen = "y" Or Zeichen = "z" Then
                                     bPNSeitenWechselSatzEndFound = True
                                     bSatzAnfangFound = False
                                 End If
@@ -651,7 +651,7 @@ Public Class KNERead
 
     End Function
     ''' <summary>
-    ''' Fields are parsed in one fixed order. Each section runs only if char1 holds its marker,
+    ''' Fields are parsed in one fixed order. Each section runs only if Zeichen holds its marker,
     ''' which is the terminator the previous section stopped on. A field that appears out of this
     ''' order is skipped together with all fields after it. Returns False only when a numeric field
     ''' fails to parse, while the text fields are still stored.
@@ -660,17 +660,17 @@ Public Class KNERead
 
         Dim retval As Boolean = True
         Dim i As Integer = 0
-        Dim char1 As String
+        Dim Zeichen As String
         Dim Position As Integer = 0
         Dim searchString As String = ""
 
-        char1 = Bewegungssatz.Substring(Position, 1)
+        Zeichen = Bewegungssatz.Substring(Position, 1)
 
         EDBuRow.SatzTyp = EDDEBuchungsDatenSatzTypen.Buchungssatz
 
         ' Satz hat den richtigen Anfang. Satzende wird per Abbruchbedingung ermittelt
 
-        If char1 = "+" Or char1 = "-" Then
+        If Zeichen = "+" Or Zeichen = "-" Then
             'Beginn Verarbeitung Bewegungssatz
 
             'Ab hier 1 Bewegungssatz in Einzelbestandteile zerlegen.
@@ -681,10 +681,10 @@ Public Class KNERead
 
             For i = Position To Bewegungssatz.Length - 1 Step 1
 
-                char1 = Bewegungssatz.Substring(i, 1)
+                Zeichen = Bewegungssatz.Substring(i, 1)
                 ' If neither "l" nor "a" follows the amount, Umsatz is never set and no later
                 ' field is parsed.
-                If char1 = "l" Or char1 = "a" Then
+                If Zeichen = "l" Or Zeichen = "a" Then
                     Position = i
 
                     Dim Umsatz As Decimal = 0
@@ -702,24 +702,24 @@ Public Class KNERead
                     EDBuRow.Umsatz = Umsatz
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
         End If
 
-        If char1 = "l" Then
+        If Zeichen = "l" Then
             'auslesen Buchungsschluessel
             ' Feldlaenge vom Buchungsschluessel = 2 ------>  01 bis 99
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = "a" Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = "a" Then
                     EDBuRow.Buchungsschluessel = searchString
                     Position = i
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
 
@@ -727,72 +727,72 @@ Public Class KNERead
         End If
 
         'Beginn Verarbeitung Gegenkonto (7 Stellen oder alphanumerisch bis 5 Stellen)
-        If char1 = "a" Then
+        If Zeichen = "a" Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDFibuBeleg1) Or char1 = Convert.ToChar(EDFibuBeleg2) Or char1 = "d" Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDFibuBeleg1) Or Zeichen = Convert.ToChar(EDFibuBeleg2) Or Zeichen = "d" Then
                     Position = i
                     EDBuRow.GegenKonto = searchString.Trim
 
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
 
         End If
 
         ' Belegfeld1 (Kennung ½)
-        If char1 = Convert.ToChar(EDFibuBeleg1) Then
+        If Zeichen = Convert.ToChar(EDFibuBeleg1) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.Belegfeld1 = Universal.ReplaceDatevAsciiMutation(searchString.Trim)
                     Position = Position + 1
-                    ' Fields closed by char 28 move char1 on to the next field's marker. Fields
-                    ' closed by a marker leave char1 on that marker.
-                    char1 = Bewegungssatz.Substring(Position, 1)
+                    ' Fields closed by char 28 move Zeichen on to the next field's marker. Fields
+                    ' closed by a marker leave Zeichen on that marker.
+                    Zeichen = Bewegungssatz.Substring(Position, 1)
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
 
         End If
 
         ' Belegfeld2 (Kennung ¾)
-        If char1 = Convert.ToChar(EDFibuBeleg2) Then
+        If Zeichen = Convert.ToChar(EDFibuBeleg2) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.Belegfeld2 = Universal.ReplaceDatevAsciiMutation(searchString.Trim)
                     Position = Position + 1
-                    char1 = Bewegungssatz.Substring(Position, 1)
+                    Zeichen = Bewegungssatz.Substring(Position, 1)
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
 
         End If
 
 
-        If char1 = "d" Then
+        If Zeichen = "d" Then
             'Beginn Verarbeitung Belegdatum (4 Stellen)
 
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = "e" Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = "e" Then
                     Position = i
                     searchString = searchString.Trim
                     ' Example: " 512" is trimmed and padded to "0512", so Datum always has at
@@ -801,74 +801,74 @@ Public Class KNERead
                     EDBuRow.Datum = searchString
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
 
         End If
-        If char1 = "e" Then
+        If Zeichen = "e" Then
             'Beginn Verarbeitung Konto (7 Stellen oder alphanumerisch bis 5 Stellen)
 
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDFibuKost1) Or char1 = Convert.ToChar(EDFibuKost2) Or char1 = "k" Or char1 = "h" Or char1 = Convert.ToChar(EDFibuBuchungsText) Or char1 = Convert.ToChar(EDFibuEUID) Or char1 = "j" Or char1 = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or char1 = "y" Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDFibuKost1) Or Zeichen = Convert.ToChar(EDFibuKost2) Or Zeichen = "k" Or Zeichen = "h" Or Zeichen = Convert.ToChar(EDFibuBuchungsText) Or Zeichen = Convert.ToChar(EDFibuEUID) Or Zeichen = "j" Or Zeichen = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or Zeichen = "y" Then
                     Position = i
                     EDBuRow.Konto = searchString.Trim
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
 
         End If
 
         'Beginn Verarbeitung Kost1 (12 Stellen)
-        If char1 = Convert.ToChar(EDFibuKost1) Then
+        If Zeichen = Convert.ToChar(EDFibuKost1) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.Kost1 = Universal.ReplaceDatevAsciiMutation(searchString.Trim)
                     Position = Position + 1
-                    char1 = Bewegungssatz.Substring(Position, 1)
+                    Zeichen = Bewegungssatz.Substring(Position, 1)
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
 
         End If
         'Beginn Verarbeitung Kost2 (12 Stellen)
-        If char1 = Convert.ToChar(EDFibuKost2) Then
+        If Zeichen = Convert.ToChar(EDFibuKost2) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
+                Zeichen = Bewegungssatz.Substring(i, 1)
 
-                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
+                If Zeichen = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.Kost2 = Universal.ReplaceDatevAsciiMutation(searchString.Trim)
                     Position = Position + 1
-                    char1 = Bewegungssatz.Substring(Position, 1)
+                    Zeichen = Bewegungssatz.Substring(Position, 1)
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
         End If
         'Beginn Verarbeitung Kostmenge k (4 Stellen)
-        If char1 = "k" Then
+        If Zeichen = "k" Then
 
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
+                Zeichen = Bewegungssatz.Substring(i, 1)
                 ' Abbruch bei Skonto, Buchungstext, EU-Ident-Nr, EU-Steuersatz, Waehrungskennzeichen
-                If char1 = "h" Or char1 = Convert.ToChar(EDFibuBuchungsText) Or char1 = Convert.ToChar(EDFibuEUID) Or char1 = "j" Or char1 = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or char1 = "y" Then
+                If Zeichen = "h" Or Zeichen = Convert.ToChar(EDFibuBuchungsText) Or Zeichen = Convert.ToChar(EDFibuEUID) Or Zeichen = "j" Or Zeichen = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or Zeichen = "y" Then
 
                     Dim Kostmenge As Decimal = 0
                     If Decimal.TryParse(searchString.Trim, Kostmenge) Then
@@ -884,20 +884,20 @@ Public Class KNERead
 
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
         End If
 
 
         'Beginn Verarbeitung Skonto (Zweitstellig mit 1 Nachkommastelle, Größte Skonto 20,0)
-        If char1 = "h" Then
+        If Zeichen = "h" Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
+                Zeichen = Bewegungssatz.Substring(i, 1)
                 ' Abbruch bei Buchungstext, EU-Ident-Nr, EU-Steuersatz, Waehrungskennzeichen
-                If char1 = Convert.ToChar(EDFibuBuchungsText) Or char1 = Convert.ToChar(EDFibuEUID) Or char1 = "j" Or char1 = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or char1 = "y" Then
+                If Zeichen = Convert.ToChar(EDFibuBuchungsText) Or Zeichen = Convert.ToChar(EDFibuEUID) Or Zeichen = "j" Or Zeichen = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or Zeichen = "y" Then
                     Position = i
                     Dim Skonto As Decimal = 0
                     If Decimal.TryParse(searchString.Trim, Skonto) Then
@@ -911,44 +911,44 @@ Public Class KNERead
 
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
         End If
 
         'Beginn Verarbeitung Buchungstext (55 Stellen oder 35 Stellen -> **, no-nothing)
-        If char1 = Convert.ToChar(EDFibuBuchungsText) Then
+        If Zeichen = Convert.ToChar(EDFibuBuchungsText) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.Buchungstext = Universal.ReplaceDatevAsciiMutation(searchString.Trim)
                     Position = Position + 1
-                    char1 = Bewegungssatz.Substring(Position, 1)
+                    Zeichen = Bewegungssatz.Substring(Position, 1)
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
 
         End If
 
         'Beginn Verarbeitung EU-Ident-Nr
-        If char1 = Convert.ToChar(EDFibuEUID) Then
+        If Zeichen = Convert.ToChar(EDFibuEUID) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDFibuFeldEnde) Then
                     EDBuRow.EUID = searchString.Trim
                     Position = i
                     Position = Position + 1
-                    char1 = Bewegungssatz.Substring(Position, 1)
+                    Zeichen = Bewegungssatz.Substring(Position, 1)
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
 
             Next i
@@ -956,12 +956,12 @@ Public Class KNERead
         End If
 
         'Beginn Verarbeitung EU-Steuer-Satz 2-stellig + 1 Nachkomma weil 19,0 möglich ist
-        If char1 = "j" Then
+        If Zeichen = "j" Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or char1 = "y" Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDFibuWaehrungsKennzeichen) Or Zeichen = "y" Then
                     Position = i
 
                     Dim EuSteuerSatz As Decimal = 0
@@ -976,7 +976,7 @@ Public Class KNERead
                     EDBuRow.EUSteuerSatz = EuSteuerSatz
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
 
             Next i
@@ -984,32 +984,32 @@ Public Class KNERead
         End If
 
         'Beginn Verarbeitung Waehrungskennzeichen_Umsatz³ Alphanumerisch (^ für EU-weit gültige Währungen)
-        If char1 = Convert.ToChar(EDFibuWaehrungsKennzeichen) Then
+        If Zeichen = Convert.ToChar(EDFibuWaehrungsKennzeichen) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.WaehrungsKZUmsatz = searchString.Trim
                     Position = Position + 1
-                    char1 = Bewegungssatz.Substring(Position, 1)
+                    Zeichen = Bewegungssatz.Substring(Position, 1)
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
 
         End If
 
         'Beginn Verarbeitung Basiswaeherungsbetrag
-        If char1 = "m" Then
+        If Zeichen = "m" Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
+                Zeichen = Bewegungssatz.Substring(i, 1)
                 ' Abbruchbedingung: Nach 180 kann Waehrungskennzeichen_WHR_Basiswaehrung kommen
-                If char1 = Convert.ToChar(EDFibuWaehrungskennzeichenBasisWaehrung) Or char1 = "n" Or char1 = "g" Or char1 = Convert.ToChar(EDFibuReserviert2) Or char1 = Convert.ToChar(EDFibuReserviert3) Or char1 = Convert.ToChar(EDFibuReserviert4) Or char1 = "f" Or char1 = "p" Or char1 = "q" Or char1 = "y" Then
+                If Zeichen = Convert.ToChar(EDFibuWaehrungskennzeichenBasisWaehrung) Or Zeichen = "n" Or Zeichen = "g" Or Zeichen = Convert.ToChar(EDFibuReserviert2) Or Zeichen = Convert.ToChar(EDFibuReserviert3) Or Zeichen = Convert.ToChar(EDFibuReserviert4) Or Zeichen = "f" Or Zeichen = "p" Or Zeichen = "q" Or Zeichen = "y" Then
                     Position = i
 
                     Dim Basiswaehrungsbetrag As Decimal = 0
@@ -1024,36 +1024,36 @@ Public Class KNERead
                     EDBuRow.BasisWaeherungsbetrag = Basiswaehrungsbetrag
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
         End If
 
         'Beginn Verarbeitung Waehrungskennzeichen_WHR_Basiswaehrung Alphanumerisch (^ für EU-weit gültige Währungen)
-        If char1 = Convert.ToChar(EDFibuWaehrungskennzeichenBasisWaehrung) Then
+        If Zeichen = Convert.ToChar(EDFibuWaehrungskennzeichenBasisWaehrung) Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDFibuFeldEnde) Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDFibuFeldEnde) Then
                     Position = i
                     EDBuRow.WaehrungsKZBasiswaehrung = Universal.ReplaceDatevAsciiMutation(searchString.Trim)
                     Position = Position + 1
-                    char1 = Bewegungssatz.Substring(Position, 1)
+                    Zeichen = Bewegungssatz.Substring(Position, 1)
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
         End If
 
         'Beginn Verarbeitung Waehrungskurs (garantierte 7 Stellen z.B. Yen)
-        If char1 = "n" Then
+        If Zeichen = "n" Then
             searchString = ""
             Position = Position + 1
             For i = Position To Bewegungssatz.Length - 1 Step 1
-                char1 = Bewegungssatz.Substring(i, 1)
-                If char1 = "g" Or char1 = Convert.ToChar(EDFibuReserviert2) Or char1 = Convert.ToChar(EDFibuReserviert3) Or char1 = Convert.ToChar(EDFibuReserviert4) Or char1 = "f" Or char1 = "p" Or char1 = "q" Or char1 = "y" Then
+                Zeichen = Bewegungssatz.Substring(i, 1)
+                If Zeichen = "g" Or Zeichen = Convert.ToChar(EDFibuReserviert2) Or Zeichen = Convert.ToChar(EDFibuReserviert3) Or Zeichen = Convert.ToChar(EDFibuReserviert4) Or Zeichen = "f" Or Zeichen = "p" Or Zeichen = "q" Or Zeichen = "y" Then
                     Position = i
 
                     Dim Waehrungskurs As Decimal = 0
@@ -1070,7 +1070,7 @@ Public Class KNERead
                     EDBuRow.Waehrungskurs = Waehrungskurs
                     Exit For
                 Else
-                    searchString = searchString + char1
+                    searchString = searchString + Zeichen
                 End If
             Next i
 
@@ -1090,18 +1090,18 @@ Public Class KNERead
         Dim bZusatzInfoTextFound As Boolean = False
         Dim bZusatzInfoBesitzerFound As Boolean = False
         Dim bZusatzinfoBegriffeFound As Boolean = False
-        Dim char1 As String = ""
+        Dim Zeichen As String = ""
 
         For i As Integer = 0 To ZusatzinfoSatz.Length - 1
-            char1 = ZusatzinfoSatz.Substring(i, 1)
+            Zeichen = ZusatzinfoSatz.Substring(i, 1)
 
             ' Suchen nach  ·  -> 183, 184
-            If char1 = Convert.ToChar(EDFibuZusatzInfoArt) And bZusatzinfoBegriffeFound = False Then
+            If Zeichen = Convert.ToChar(EDFibuZusatzInfoArt) And bZusatzinfoBegriffeFound = False Then
                 bZusatzInfoTextFound = True
                 bZusatzinfoBegriffeFound = True
 
             End If
-            If char1 = Convert.ToChar(EDFibuZusatzInfoInhalt) And bZusatzinfoBegriffeFound = False Then
+            If Zeichen = Convert.ToChar(EDFibuZusatzInfoInhalt) And bZusatzinfoBegriffeFound = False Then
                 bZusatzInfoBesitzerFound = True
                 bZusatzinfoBegriffeFound = True
             End If
@@ -1111,8 +1111,8 @@ Public Class KNERead
                 ' A part starts at 183 (text) or 184 (owner) and ends at char 28. Only one part is
                 ' open at a time, and chars outside both parts, such as the closing "y", are
                 ' ignored.
-                If char1 <> Convert.ToChar(EDFibuFeldEnde) Then
-                    ZusatzinfoText = ZusatzinfoText + char1
+                If Zeichen <> Convert.ToChar(EDFibuFeldEnde) Then
+                    ZusatzinfoText = ZusatzinfoText + Zeichen
 
                 Else
                     bZusatzInfoTextFound = False
@@ -1122,8 +1122,8 @@ Public Class KNERead
             End If
 
             If bZusatzInfoBesitzerFound And bZusatzinfoBegriffeFound = True Then
-                If char1 <> Convert.ToChar(EDFibuFeldEnde) Then
-                    ZusatzinfoBesitzer = ZusatzinfoBesitzer + char1
+                If Zeichen <> Convert.ToChar(EDFibuFeldEnde) Then
+                    ZusatzinfoBesitzer = ZusatzinfoBesitzer + Zeichen
 
                 Else
                     bZusatzInfoBesitzerFound = False
@@ -1210,7 +1210,7 @@ Public Class KNERead
         Dim KontenstammSatz As String = ""
 
 
-        Dim char1 As String = ""
+        Dim Zeichen As String = ""
         Dim i As Integer
         Dim PositionStart = 0
 
@@ -1246,10 +1246,10 @@ Public Class KNERead
 
                         End If
 
-                        char1 = Buffer(i)
+                        Zeichen = Buffer(i)
                         ' Satzanfang suchen
                         If Not bSatzTypFound And Not bWriteEDKontenstammRow And IsSatzAnfang(Buffer, i) Then
-                            If char1 = "t" Then
+                            If Zeichen = "t" Then
                                 'Satzanfang gefunden
                                 KontenstammSatz = ""
                                 bSatzTypFound = True
@@ -1259,25 +1259,25 @@ Public Class KNERead
                         ' Satzende suchen
                         If (bSatzTypFound = True And bWriteEDKontenstammRow = False) Then
 
-                            If char1 = Convert.ToChar(EDStammTextStart) Then
+                            If Zeichen = Convert.ToChar(EDStammTextStart) Then
                                 bSatzEndeFound = True
 
                             End If
 
-                            If char1 = Convert.ToChar(EDStammFeldEnde) And bSatzEndeFound Then
+                            If Zeichen = Convert.ToChar(EDStammFeldEnde) And bSatzEndeFound Then
                                 bSatzEndeFound = False
                             End If
 
                         End If
 
                         ' Kontenstammsatz sammeln bis y oder z
-                        If char1 <> Convert.ToChar(DatevFuellZeichen) Then
+                        If Zeichen <> Convert.ToChar(DatevFuellZeichen) Then
 
                             If bSatzTypFound = True And bWriteEDKontenstammRow = False Then
-                                KontenstammSatz = KontenstammSatz + char1
+                                KontenstammSatz = KontenstammSatz + Zeichen
 
                                 If bSatzEndeFound = False Then
-                                    If char1 = "y" Or char1 = "z" Then
+                                    If Zeichen = "y" Or Zeichen = "z" Then
 
                                         bWriteEDKontenstammRow = True
 
@@ -1340,69 +1340,69 @@ Public Class KNERead
     ''' </summary>
     Private Sub GetEDKontenstammRowFromKontenStammSatz(ByVal Satz As String, ByRef EDRow As DataBaseKNE.EDKontenStammDatenRow)
         Dim position As Integer = 0
-        Dim char1 As String = ""
+        Dim Zeichen As String = ""
         Dim searchstring As String = ""
         Dim i As Integer = 0
 
-        char1 = Satz.Substring(0, 1)
+        Zeichen = Satz.Substring(0, 1)
 
         ' Satz hat den richtigen Anfang.
 
-        If char1 = "t" Then
+        If Zeichen = "t" Then
 
             ' Kennung t Konto-Nummer
             searchstring = ""
             position = position + 1
 
             For i = position To Satz.Length - 1 Step 1
-                char1 = Satz.Substring(i, 1)
+                Zeichen = Satz.Substring(i, 1)
                 ' The account number ends at the name field (30), the "u" field or the record end.
-                If char1 = Convert.ToChar(EDStammTextStart) Or char1 = "u" Or char1 = "y" Then
+                If Zeichen = Convert.ToChar(EDStammTextStart) Or Zeichen = "u" Or Zeichen = "y" Then
                     position = i
                     EDRow.KontoNr = searchstring.Trim
                     Exit For
                 Else
-                    searchstring = searchstring + char1
+                    searchstring = searchstring + Zeichen
                 End If
             Next i
 
         End If
 
 
-        If char1 = Convert.ToChar(EDStammTextStart) Then
+        If Zeichen = Convert.ToChar(EDStammTextStart) Then
             ' Kennung 30 Konto-Bezeichnung
 
             searchstring = ""
             position = position + 1
 
             For i = position To Satz.Length - 1 Step 1
-                char1 = Satz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDStammFeldEnde) Then
+                Zeichen = Satz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDStammFeldEnde) Then
                     position = i
                     EDRow.KontoBezeichnung = Universal.ReplaceDatevAsciiMutation(searchstring.Trim)
 
                     position = position + 1
-                    char1 = Satz.Substring(position, 1)
+                    Zeichen = Satz.Substring(position, 1)
                     Exit For
                 Else
-                    searchstring = searchstring + char1
+                    searchstring = searchstring + Zeichen
                 End If
             Next i
         End If
 
-        If char1 = "u" Then
+        If Zeichen = "u" Then
             ' Kennung u Verdichtung/Korrektur
             searchstring = ""
             position = position + 1
             For i = position To Satz.Length - 1 Step 1
-                char1 = Satz.Substring(i, 1)
-                If char1 = "y" Then
+                Zeichen = Satz.Substring(i, 1)
+                If Zeichen = "y" Then
                     position = i
                     EDRow.VerdichtungKorrektur = searchstring.Trim
                     Return
                 Else
 
-                    searchstring = searchstring + char1
+                    searchstring = searchstring + Zeichen
                 End If
             Next i
         End If
@@ -1434,7 +1434,7 @@ Public Class KNERead
         Dim PersonenstammRow As DataBaseKNE.EDPersonenstammdatenRow = Nothing
 
 
-        Dim char1 As String = ""
+        Dim Zeichen As String = ""
         Dim i As Integer
         Dim PositionStart = 0
 
@@ -1466,7 +1466,7 @@ Public Class KNERead
 
                     For i = PositionStart To buffersize - 1
 
-                        char1 = Buffer(i)
+                        Zeichen = Buffer(i)
                         If i Mod EDBlocSize = 0 Then
                             AktBlocNr = AktBlocNr + 1
 
@@ -1476,7 +1476,7 @@ Public Class KNERead
                         If Not bSatzTypFound And Not bWritePersonenstammRow Then
                             ' Here any "t" outside an open record starts one, without the
                             ' IsSatzAnfang check used for Kontenstamm.
-                            If char1 = "t" Then
+                            If Zeichen = "t" Then
                                 'Satzanfang gefunden
                                 PersonenstammSatz = ""
                                 bSatzTypFound = True
@@ -1486,25 +1486,25 @@ Public Class KNERead
                         ' Satzende suchen
                         If (bSatzTypFound = True And bWritePersonenstammRow = False) Then
 
-                            If char1 = Convert.ToChar(EDStammTextStart) Then
+                            If Zeichen = Convert.ToChar(EDStammTextStart) Then
                                 bSatzEndeFound = True
 
                             End If
 
-                            If char1 = Convert.ToChar(EDStammFeldEnde) And bSatzEndeFound Then
+                            If Zeichen = Convert.ToChar(EDStammFeldEnde) And bSatzEndeFound Then
                                 bSatzEndeFound = False
                             End If
 
                         End If
 
                         ' Personenstammsatz sammeln bis y oder z
-                        If char1 <> Convert.ToChar(DatevFuellZeichen) Then
+                        If Zeichen <> Convert.ToChar(DatevFuellZeichen) Then
 
                             If bSatzTypFound = True And bWritePersonenstammRow = False Then
-                                PersonenstammSatz = PersonenstammSatz + char1
+                                PersonenstammSatz = PersonenstammSatz + Zeichen
 
                                 If bSatzEndeFound = False Then
-                                    If char1 = "y" Or char1 = "z" Then
+                                    If Zeichen = "y" Or Zeichen = "z" Then
                                         bWritePersonenstammRow = True
 
 
@@ -1517,7 +1517,7 @@ Public Class KNERead
                         If bSatzTypFound = False And bWritePersonenstammRow = False Then
                             If bSatzEndeFound = False Then
                                 ' Es wird kein neuer Satz gelesen
-                                If char1 = "y" Or char1 = "z" Or (i = Filesize - 1) Then
+                                If Zeichen = "y" Or Zeichen = "z" Or (i = Filesize - 1) Then
                                     bSatzEndeYZFound = True
                                 End If
                             End If
@@ -1672,7 +1672,7 @@ Public Class KNERead
     ''' </summary>
     Private Sub GetEDPersonenstammRowFromPersonenStammSatz(ByVal satz As String, ByRef Kennziffer As String, ByRef KennzifferWert As String, ByRef VerdichtungKorrektur As String)
         Dim position As Integer = 0
-        Dim char1 As String = ""
+        Dim Zeichen As String = ""
         Dim searchstring As String = ""
         Dim i As Integer = 0
 
@@ -1682,65 +1682,65 @@ Public Class KNERead
         KennzifferWert = ""
         VerdichtungKorrektur = ""
 
-        char1 = satz.Substring(0, 1)
+        Zeichen = satz.Substring(0, 1)
 
         ' Satz hat den richtigen Anfang.
 
-        If char1 = "t" Then
+        If Zeichen = "t" Then
 
             ' Kennung t Kennziffer
             searchstring = ""
             position = position + 1
 
             For i = position To satz.Length - 1 Step 1
-                char1 = satz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDStammTextStart) Or char1 = "u" Or char1 = "y" Then
+                Zeichen = satz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDStammTextStart) Or Zeichen = "u" Or Zeichen = "y" Then
                     position = i
                     Kennziffer = searchstring.Trim
                     Exit For
                 Else
-                    searchstring = searchstring + char1
+                    searchstring = searchstring + Zeichen
                 End If
             Next i
 
         End If
 
 
-        If char1 = Convert.ToChar(EDStammTextStart) Then
+        If Zeichen = Convert.ToChar(EDStammTextStart) Then
             ' Kennung 30 Kennziffer-Wert
 
             searchstring = ""
             position = position + 1
 
             For i = position To satz.Length - 1 Step 1
-                char1 = satz.Substring(i, 1)
-                If char1 = Convert.ToChar(EDStammFeldEnde) Then
+                Zeichen = satz.Substring(i, 1)
+                If Zeichen = Convert.ToChar(EDStammFeldEnde) Then
                     position = i
 
                     KennzifferWert = Universal.ReplaceDatevAsciiMutation(searchstring.Trim)
 
                     position = position + 1
-                    char1 = satz.Substring(position, 1)
+                    Zeichen = satz.Substring(position, 1)
                     Exit For
                 Else
-                    searchstring = searchstring + char1
+                    searchstring = searchstring + Zeichen
                 End If
             Next i
         End If
 
-        If char1 = "u" Then
+        If Zeichen = "u" Then
             ' Kennung u Verdichtung/Korrektur
             searchstring = ""
             position = position + 1
             For i = position To satz.Length - 1 Step 1
-                char1 = satz.Substring(i, 1)
-                If char1 = "y" Then
+                Zeichen = satz.Substring(i, 1)
+                If Zeichen = "y" Then
                     position = i
                     VerdichtungKorrektur = searchstring.Trim
                     Return
                 Else
 
-                    searchstring = searchstring + char1
+                    searchstring = searchstring + Zeichen
                 End If
             Next i
         End If
