@@ -167,14 +167,14 @@ Public Class DataGridview
             Try
                 ' Header clicks give an index of -1 and throw here, leaving ClickedCell as Nothing
                 ' so nothing opens.
-                ClickedCell = (Rows(e.RowIndex).Cells(e.ColumnIndex))
+                ClickedCell = Rows(e.RowIndex).Cells(e.ColumnIndex)
                 If ClickedCell.ReadOnly Then ClickedCell = Nothing
             Catch ex As Exception
 
             End Try
         End If
 
-        If DoIt AndAlso Not ClickedCell IsNot Nothing Then
+        If DoIt AndAlso ClickedCell Is Nothing Then
             DoIt = False
         End If
 
