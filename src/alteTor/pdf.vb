@@ -155,11 +155,11 @@ Public Class PDF
                                         ' dropped. The text is not trimmed again, so spaces left
                                         ' around a removed part stay in the item.
                                         If Text.Length > 0 Then
-                                            Dim Top, Left, Right, Width, Height As Decimal
+                                            Dim Top, Left, Corner4A, Width, Height As Decimal
                                             Dim Corner2A, Corner2B, Corner3A, Corner3B, Bottom As Decimal
                                             Top = 0
                                             Left = 0
-                                            Right = 0
+                                            Corner4A = 0
                                             Width = 0
                                             Height = 0
 
@@ -182,13 +182,13 @@ Public Class PDF
                                                     Corner2B = Fields(3)
                                                     Corner3A = Fields(4)
                                                     Corner3B = Fields(5)
-                                                    Right = Fields(6)
+                                                    Corner4A = Fields(6)
                                                     ' Example for rotation 0: Fields(1) = 100 and
                                                     ' Fields(7) = 112 give Top = 100 and Height = 12.
                                                     ' Fields(4) = 250 and Fields(6) = 200 give Width =
                                                     ' 50.
                                                     Height = CDec(Fields(7)) - Top
-                                                    Width = Corner3A - Right
+                                                    Width = Corner3A - Corner4A
                                                 Case 90
                                                     'Links und Rechts an der Y-Achse (unten / oben) spiegeln
                                                     'y-Koordinaten nach unten hin immer negativ
@@ -198,7 +198,7 @@ Public Class PDF
                                                     Corner2B = Fields(2)
                                                     Corner3A = CDec(Fields(5)) * -1
                                                     Corner3B = Fields(4)
-                                                    Right = CDec(Fields(7)) * -1
+                                                    Corner4A = CDec(Fields(7)) * -1
                                                     Bottom = Fields(6)
                                                     Width = System.Math.Abs(CDec(Fields(7)) - CDec(Fields(3)))
                                                     Height = System.Math.Abs(CDec(Fields(4)) - CDec(Fields(0)))
@@ -209,7 +209,7 @@ Public Class PDF
                                                     Corner2B = Fields(7)
                                                     Corner3A = Fields(0)
                                                     Corner3B = Fields(1)
-                                                    Right = Fields(2)
+                                                    Corner4A = Fields(2)
                                                     Bottom = Fields(3)
                                                     Width = System.Math.Abs(CDec(Fields(0)) - CDec(Fields(2)))
                                                     Height = System.Math.Abs(CDec(Fields(1)) - CDec(Fields(7)))
@@ -220,7 +220,7 @@ Public Class PDF
                                                     Corner2B = CDec(Fields(2)) * -1
                                                     Corner3A = Fields(5)
                                                     Corner3B = CDec(Fields(4)) * -1
-                                                    Right = Fields(7)
+                                                    Corner4A = Fields(7)
                                                     Bottom = CDec(Fields(6)) * -1
                                                     Width = System.Math.Abs(CDec(Fields(3)) - CDec(Fields(1)))
                                                     Height = System.Math.Abs(CDec(Fields(0)) - CDec(Fields(6)))
