@@ -44,7 +44,7 @@ Public Class OBERead
     ''' <summary>
     ''' Reads and checks the header first. Only when it is ReadOK is the stored header row looked up
     ''' and a body reader chosen. A full header means booking data (Dateityp 20). Otherwise the
-    ''' BERNummer taken from AbrechnungsNr selects the reader: "0189" gives person master data (41),
+    ''' AbrechnungsNoPart1 taken from AbrechnungsNr selects the reader: "0189" gives person master data (41),
     ''' "1181" gives person master data (42), "0099" gives account master data (40). Any other value
     ''' is logged and gives TypeMissMatch. Block counters and the page number are written back only
     ''' on ReadOK.
@@ -82,11 +82,11 @@ Public Class OBERead
                 Else
                     BlockNr = 0
                     LetzterBlock = 0
-                    Dim BERNummer As String = ""
-                    Dim mandantnummer As String = ""
+                    Dim AbrechnungsNoPart1 As String = ""
+                    Dim AbrechnungsNoPart2 As String = ""
 
-                    Call GetAbrechnungsNr(DEHdRow.AbrechnungsNr, BERNummer, mandantnummer)
-                    Select Case BERNummer
+                    Call GetAbrechnungsNr(DEHdRow.AbrechnungsNr, AbrechnungsNoPart1, AbrechnungsNoPart2)
+                    Select Case AbrechnungsNoPart1
                         Case DatevAbrNrPersStamm
                             BlockErr = ReadDEPersonenstamm(FileName, DEHeaderID, BlockNr, LetzterBlock, dsOBE.DEPersonenstammdaten)
                             If BlockErr = ReadReturnValue.ReadOK Then
@@ -111,7 +111,7 @@ Public Class OBERead
 
                         Case Else
                             BlockErr = ReadReturnValue.TypeMissMatch
-                            _log.AddLogEntry(LogTypes.Failure, String.Format(My.Resources.Resources.errFieldValueInvalid, "Abrechnungsnummer", BERNummer))
+                            _log.AddLogEntry(LogTypes.Failure, String.Format(My.Resources.Resources.errFieldValueInvalid, "Abrechnungsnummer", AbrechnungsNoPart1))
                     End Select
 
                 End If
