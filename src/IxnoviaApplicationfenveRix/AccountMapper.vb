@@ -262,7 +262,6 @@ Friend Class AccountMapper
     ''' check or mapping fails. fileHeader and dataLines are replaced only when it returns True.
     ''' </summary>
     Protected Friend Function CheckAndMapFileContents(ByRef fileHeader As String, ByRef columnHeader As String, ByRef dataLines As List(Of String)) As Boolean
-        Dim RowEditAllowed As Boolean = True
         Dim FileOk As Boolean = True
 
         Dim MissingAccountMappings As Dictionary(Of String, List(Of String)) =

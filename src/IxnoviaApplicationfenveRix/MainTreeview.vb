@@ -10,7 +10,6 @@ Class MainTreeview
     Inherits TreeView
 
     Private _Session As Session = Nothing
-    Private _ObjectIDCounter As Int32 = -1
     Private _RootInfoNode As TreeNode = Nothing
     Private _AccountMappingsNode As TreeNode = Nothing
     Private _TreeIsBuilding As Boolean = False
