@@ -70,7 +70,7 @@ Friend Class AccountMapper
     ''' when no row or more than one row matches, or when reading fails.
     ''' </summary>
     Private Function IdentifyFile(ByVal FileName As String) As Integer
-        Dim DevFileInfoID As Integer = -1
+        Dim DatevFileInfoID As Integer = -1
 
         Dim oSR As StreamReader = Nothing
         Dim oEnc As Encoding = Encoding.GetEncoding(1252)
@@ -91,7 +91,7 @@ Friend Class AccountMapper
                                          "Zur Datev-Datei der Datenkategorie " & DataCategory.ToString() & " konnte " &
                                          "nicht genau eine Info in der tabDatevFileInfos gefunden werden.")
             Else
-                DevFileInfoID = DatevFileInfo(0).DatevFileInfoID
+                DatevFileInfoID = DatevFileInfo(0).DatevFileInfoID
             End If
 
             If oSR IsNot Nothing Then
@@ -100,7 +100,7 @@ Friend Class AccountMapper
                 oSR = Nothing
             End If
         Catch ex As Exception
-            DevFileInfoID = -1
+            DatevFileInfoID = -1
 
             If oSR IsNot Nothing Then
                 oSR.Close()
@@ -115,7 +115,7 @@ Friend Class AccountMapper
                                      ex.Message)
         End Try
 
-        Return DevFileInfoID
+        Return DatevFileInfoID
     End Function
 
     ''' <summary>
