@@ -8,7 +8,7 @@ Friend Class frmAccountMapping
     Private _AccountMappings As AccountMappings = Nothing         ' reference on the logic and data instances
     Private _ErrorProvider As ErrorProvider = Nothing           ' reference on the ErrorProvider instance
     ''' <summary>
-    ''' Together with _HasBeenInvisible, this decides in frmAccountMappings_Shown whether a
+    ''' Together with _HasBeenInvisible, this decides in frmAccountMapping_Shown whether a
     ''' visibility change needs a reload.
     ''' </summary>
     Private _HasShown As Boolean = False                        ' flag variable: True when form was shown once, false else
@@ -250,7 +250,7 @@ Friend Class frmAccountMapping
     ''' hidden to visible, so the FilesConverted handler is attached once per visible period and
     ''' detached again when the form is hidden.
     ''' </summary>
-    Private Sub frmAccountMappings_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown, Me.VisibleChanged
+    Private Sub frmAccountMapping_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown, Me.VisibleChanged
 
         ' Before the first show this branch is entered whatever Visible reports; afterwards only
         ' when the form is visible.
