@@ -124,9 +124,9 @@ Friend Class frmMandateSettings
         End If
     End Sub
     Private Sub TextBox_GotFocus(sender As Object, e As EventArgs) Handles TextBoxMandateName.GotFocus, TextBoxMandateNo.GotFocus, txtInitials.GotFocus, txtDatevAdvisorNo.GotFocus, TextBoxFiscalYear.GotFocus, TextBoxOldImpersonalAccountsLength.GotFocus, TextBoxNewImpersonalAccountsLength.GotFocus, TextBoxImportPath.GotFocus, TextBoxExportPath.GotFocus, TextBoxArchivePath.GotFocus, CheckBoxDoAccountMapping.GotFocus, CheckBoxLockingUp.GotFocus
-        Dim _IsValid As Boolean = True
-        If sender Is Nothing Then _IsValid = False
-        If _IsValid Then
+        Dim execute As Boolean = True
+        If sender Is Nothing Then execute = False
+        If execute Then
             DirectCast(sender, Control).BackColor = Me._MandateSettings.Parent.Parent.ixnoviaColorLight
             ' Stops the browse button from validating the path box, so an invalid path does not
             ' block the click that lets the user pick a folder.
@@ -136,20 +136,20 @@ Friend Class frmMandateSettings
         End If
     End Sub
     Private Sub TextBox_LostFocus(sender As Object, e As EventArgs) Handles TextBoxMandateName.LostFocus, TextBoxMandateNo.LostFocus, txtInitials.LostFocus, txtDatevAdvisorNo.LostFocus, TextBoxFiscalYear.LostFocus, TextBoxOldImpersonalAccountsLength.LostFocus, TextBoxNewImpersonalAccountsLength.LostFocus, TextBoxImportPath.LostFocus, TextBoxExportPath.LostFocus, TextBoxArchivePath.LostFocus, CheckBoxDoAccountMapping.LostFocus, CheckBoxLockingUp.LostFocus
-        Dim _IsValid As Boolean = True
-        If sender Is Nothing Then _IsValid = False
-        If _IsValid Then
+        Dim execute As Boolean = True
+        If sender Is Nothing Then execute = False
+        If execute Then
             DirectCast(sender, Control).BackColor = System.Drawing.SystemColors.Window
         End If
     End Sub
     Private Sub TextBox_Validating(sender As Object, e As CancelEventArgs) Handles TextBoxMandateName.Validating, TextBoxMandateNo.Validating, txtInitials.Validating, txtDatevAdvisorNo.Validating, TextBoxFiscalYear.Validating, TextBoxOldImpersonalAccountsLength.Validating, TextBoxNewImpersonalAccountsLength.Validating, TextBoxImportPath.Validating, TextBoxExportPath.Validating, TextBoxArchivePath.Validating
-        Dim _IsValid As Boolean = True
+        Dim execute As Boolean = True
         ' Cancelling keeps focus in the box until Validate accepts the value. Each failure also
         ' shows a message box.
         e.Cancel = False
-        If sender Is Nothing Then _IsValid = False
-        If Not _DoValidateEvents Then _IsValid = False
-        If _IsValid Then
+        If sender Is Nothing Then execute = False
+        If Not _DoValidateEvents Then execute = False
+        If execute Then
             Try
                 With Me._ErrorProvider
                     ' The old error is cleared first, so a value that is now valid leaves no icon
