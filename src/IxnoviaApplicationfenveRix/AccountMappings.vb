@@ -283,8 +283,7 @@ Friend Class AccountMappings
             tValue = CType(c, TextBox).Text
         End If
         If TypeOf c Is ComboBox Then
-            Dim ControlCombobox As ComboBox = CType(c, ComboBox)
-            tValue = ControlCombobox.SelectedValue?.ToString()
+            tValue = CType(c, ComboBox).SelectedValue?.ToString()
             ' A ComboBox with no selection is validated as an empty value.
             If tValue Is Nothing Then tValue = ""
         End If

@@ -1195,7 +1195,7 @@ Friend Class DatevCsvWriter
 	Private Function CreateLogEntryForCompressionCorrection(edRows As DataBaseKNE.EDPersonenstammdatenDataTable) As Boolean
 		' Matches any column whose name ends in VerdichtungKorrektur and logs at most once per
 		' file.
-		Dim result = edRows.Columns.Cast(Of Object).Where(Function(c) CType(c, Data.DataColumn).ColumnName Like "*VerdichtungKorrektur").Any()
+		Dim result = edRows.Columns.Cast(Of Data.DataColumn).Where(Function(c) c.ColumnName Like "*VerdichtungKorrektur").Any()
 		If result Then _log.AddLogEntry(LogTypes.Info, My.Resources.infoCompressionCorrectionColumns)
 		Return result
 	End Function
