@@ -365,15 +365,15 @@ Namespace Countries
 
                 If FoundVATS IsNot Nothing AndAlso FoundVATS.Count > 0 Then
 
-                    Dim LastVatType As VAT = Nothing
+                    Dim LastAddedVat As VAT = Nothing
 
                     For Index As Integer = 0 To FoundVATS.Count - 1
 
                         Dim CurrentVat As VAT = FoundVATS(Index)
 
-                        If LastVatType Is Nothing OrElse CurrentVat.VATType <> LastVatType.VATType Then
+                        If LastAddedVat Is Nothing OrElse CurrentVat.VATType <> LastAddedVat.VATType Then
 
-                            LastVatType = CurrentVat
+                            LastAddedVat = CurrentVat
 
                             Result.Add(CurrentVat)
 
