@@ -397,7 +397,7 @@ Namespace Countries
         ''' type.
         ''' </summary>
         Public Function GetVATType(CurrentDate As Date, VATPercentage As Decimal) As VAT.VATTypes
-            Dim Result As VAT.VATTypes = Nothing
+            Dim Result As VAT.VATTypes = VAT.VATTypes.UnKnown
 
             Dim CurrentVATs = GetVATs(CurrentDate)
 
