@@ -5,7 +5,7 @@ Namespace PDFTable
     ''' </summary>
     Friend Class TableExtractor
 
-#Region "TerminationSequence Class"
+#Region "TableTerminationInfo Class"
 
         ''' <summary>
         ''' Vertical extent of the table on one page. GetPageTableRows keeps a line when its
